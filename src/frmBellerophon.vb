@@ -1,0 +1,145 @@
+Imports System.Data.OleDb
+
+''' <summary>
+''' The main window: opens both connections to S3MS, identifies the user, records the login and
+''' hosts every screen inside PanelControl1, right of nbcMain and below ribsMain.
+''' </summary>
+Public Class frmBellerophon
+    Public myConnection As ADODB.Connection
+    Public myOleConnection As OleDbConnection
+    Public UserId As Integer
+    Public bShowShortcuts As Boolean
+    Public bMyShorts As Boolean
+    Public bHelpDeskMain As Boolean
+    Public bGeograph As Boolean
+    Public bMyMachineProclist As Boolean
+
+    Private Sub frmBellerophon_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        OpenDatabase()
+        Dim myExec As New OleDbCommand("SELECT SYSID FROM s3USER WHERE USERNAME = ? AND ENABLED = 1", myOleConnection)
+        myExec.Parameters.AddWithValue("@USERNAME", Environment.UserName)
+        Dim myID As Object = myExec.ExecuteScalar()
+        If myID Is Nothing OrElse IsDBNull(myID) Then
+            cMsgBoxOK("OK", "The account '" & Environment.UserName & "' is not a user of S3MS.", "Login", False, False)
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+            Exit Sub
+        End If
+        UserId = CInt(myID)
+        UserMovement("LOGIN")
+        MyTopMenu1.myDad = Me
+        MyTopMenu1.myMum = Me
+        MyTopMenu1.lblTitle.Text = "S3MS - " & Environment.UserName
+        AddScreens()
+        checkfordesktop()
+    End Sub
+
+    Private Sub frmBellerophon_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If UserId <> 0 Then UserMovement("LOGOUT")
+    End Sub
+
+    ''' <summary>
+    ''' Opens both connections; a server without S3MS gets the database, its tables and its default
+    ''' rows from the scripts in the resources.
+    ''' </summary>
+    Private Sub OpenDatabase()
+        Dim sConn As String = My.Settings.S3MSConnectionString
+        myOleConnection = New OleDbConnection("Provider=SQLOLEDB;" & sConn)
+        Try
+            myOleConnection.Open()
+        Catch ex As Exception
+            Dim myMaster As New System.Data.Common.DbConnectionStringBuilder
+            myMaster.ConnectionString = sConn
+            Dim myServer As New OleDbConnection("Provider=SQLOLEDB;" & Replace(sConn, myMaster("Initial Catalog"), "master"))
+            myServer.Open()
+            Call New OleDbCommand(String.Format(My.Resources.CreateDB, myMaster("Initial Catalog")), myServer).ExecuteNonQuery()
+            myServer.Close()
+            myOleConnection.Open()
+        End Try
+        Try
+            Call New OleDbCommand("SELECT COUNT(*) FROM s3USER", myOleConnection).ExecuteScalar()
+        Catch ex As Exception
+            myOleConnection.Close()
+            myOleConnection.Open()
+            Call New OleDbCommand(My.Resources.CreateTables, myOleConnection).ExecuteNonQuery()
+            Call New OleDbCommand(My.Resources.CreateDefaultData, myOleConnection).ExecuteNonQuery()
+        End Try
+        myConnection = New ADODB.Connection
+        myConnection.Open("Provider=SQLOLEDB;" & sConn)
+    End Sub
+
+    Private Sub UserMovement(ByVal sStatus As String)
+        Dim myExec As New OleDbCommand("INSERT INTO s3USERMOVEMENTS (SYSID, USERID, STATUS, DMOVEMENT) VALUES (?, ?, ?, ?)", myOleConnection)
+        myExec.Parameters.AddWithValue("@SYSID", GetNewSeed(Me))
+        myExec.Parameters.AddWithValue("@USERID", UserId)
+        myExec.Parameters.AddWithValue("@STATUS", sStatus)
+        myExec.Parameters.AddWithValue("@DMOVEMENT", Now)
+        myExec.ExecuteNonQuery()
+    End Sub
+
+    ''' <summary>One navigation item a screen; each opens its screen through OpenScreen.</summary>
+    Private Sub AddScreens()
+    End Sub
+
+    Private Sub AddScreen(ByVal sCaption As String, ByVal sFormName As String)
+        Dim myItem As New DevExpress.XtraNavBar.NavBarItem
+        myItem.Caption = sCaption
+        myItem.Name = "nbi" & sFormName
+        myItem.Tag = sFormName
+        AddHandler myItem.LinkClicked, AddressOf NavItem_LinkClicked
+        nbcMain.Controls.Add(myItem)
+    End Sub
+
+    Private Sub NavItem_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        OpenScreen(sender.Tag)
+    End Sub
+
+    ''' <summary>
+    ''' Opens a screen by its form name, as the navigation items and the desktop shortcuts do: sets
+    ''' myDad, myMum and Tag, sets its open flag, hosts it in PanelControl1 and calls its start.
+    ''' </summary>
+    Public Sub OpenScreen(ByVal sFormName As String)
+        Select Case sFormName
+        End Select
+    End Sub
+
+    Private Sub HostScreen(ByVal myScreen As Form)
+        myScreen.Tag = myScreen.Name
+        myScreen.TopLevel = False
+        myScreen.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        myScreen.Dock = DockStyle.Fill
+        PanelControl1.Controls.Add(myScreen)
+        myScreen.Show()
+        myScreen.BringToFront()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the user's shortcuts on the desktop as buttons when SHOWSHORTCUTS is set, hides them
+    ''' when not; each button opens the form its shortcut names.
+    ''' </summary>
+    Public Sub checkfordesktop()
+        Dim myExec As New OleDbCommand("SELECT ISNULL(SHOWSHORTCUTS, 'False') FROM S3USERCUSTOM WHERE USERID = ?", myOleConnection)
+        myExec.Parameters.AddWithValue("@USERID", UserId)
+        bShowShortcuts = FixNullBool(myExec.ExecuteScalar())
+        FlowLayoutPanel1.Controls.Clear()
+        If bShowShortcuts Then
+            Dim myShortcuts As New DataTable
+            Dim myAdapter As New OleDbDataAdapter("SELECT SCNAME, FORMNAME, FORMID FROM s3SHORTCUTS WHERE USERID = ? ORDER BY SYSSHORTCUTS", myOleConnection)
+            myAdapter.SelectCommand.Parameters.AddWithValue("@USERID", UserId)
+            myAdapter.Fill(myShortcuts)
+            For Each myRow As DataRow In myShortcuts.Rows
+                Dim myButton As New DevExpress.XtraEditors.SimpleButton
+                myButton.Text = FixNull(myRow("SCNAME")).TrimEnd
+                myButton.Tag = FixNull(myRow("FORMNAME")).TrimEnd
+                myButton.AccessibleDescription = FixNull(myRow("FORMID")).TrimEnd
+                myButton.Size = New Size(96, 64)
+                AddHandler myButton.Click, AddressOf Shortcut_Click
+                FlowLayoutPanel1.Controls.Add(myButton)
+            Next
+        End If
+        FlowLayoutPanel1.Visible = bShowShortcuts
+    End Sub
+
+    Private Sub Shortcut_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        OpenScreen(sender.Tag)
+    End Sub
+End Class

@@ -1,0 +1,84 @@
+Imports System.Data.OleDb
+
+''' <summary>
+''' The program's shared helpers and constants, called qualified as s3GBCode.X and unqualified.
+''' </summary>
+Public Module s3GBCode
+    ''' <summary>The server of the connection setting.</summary>
+    Public ReadOnly cnstSERVERNAME As String = ServerOf(My.Settings.S3MSConnectionString)
+    ''' <summary>The main window's caption while it is minimised.</summary>
+    Public Const cnstMainTabPageOn As String = "S3MS"
+
+    Private Function ServerOf(ByVal sConn As String) As String
+        Dim myBuilder As New System.Data.Common.DbConnectionStringBuilder
+        myBuilder.ConnectionString = sConn
+        Return myBuilder("Data Source")
+    End Function
+
+    ''' <summary>The program's one-button message box.</summary>
+    Public Function cMsgBoxOK(ByVal sButton As String, ByVal sMessage As String, ByVal sTitle As String, ByVal bFlag1 As Boolean, ByVal bFlag2 As Boolean) As Integer
+        Return ShowBox(New String() {sButton}, sMessage, sTitle)
+    End Function
+
+    ''' <summary>The program's two-button message box: 1 (DialogResult.OK) for the first button.</summary>
+    Public Function cMsgBox(ByVal sButton1 As String, ByVal sButton2 As String, ByVal sMessage As String, ByVal sTitle As String, ByVal bFlag1 As Boolean, ByVal bFlag2 As Boolean) As Integer
+        Return ShowBox(New String() {sButton1, sButton2}, sMessage, sTitle)
+    End Function
+
+    Private Function ShowBox(ByVal sButtons() As String, ByVal sMessage As String, ByVal sTitle As String) As Integer
+        Dim myBox As New DevExpress.XtraEditors.XtraForm
+        myBox.Text = sTitle
+        myBox.FormBorderStyle = FormBorderStyle.FixedDialog
+        myBox.StartPosition = FormStartPosition.CenterScreen
+        myBox.ClientSize = New Size(360, 130)
+        myBox.MinimizeBox = False
+        myBox.MaximizeBox = False
+        Dim myLabel As New DevExpress.XtraEditors.LabelControl
+        myLabel.Text = sMessage
+        myLabel.SetBounds(12, 12, 336, 70)
+        myBox.Controls.Add(myLabel)
+        For i As Integer = 0 To sButtons.Length - 1
+            Dim myButton As New DevExpress.XtraEditors.SimpleButton
+            myButton.Text = sButtons(i)
+            myButton.SetBounds(myBox.ClientSize.Width - 90 * (sButtons.Length - i), 92, 80, 26)
+            myButton.DialogResult = IIf(i = 0, DialogResult.OK, DialogResult.Cancel)
+            myBox.Controls.Add(myButton)
+        Next
+        Return myBox.ShowDialog()
+    End Function
+
+    ''' <summary>Hands out the next unique key from the database.</summary>
+    Public Function GetNewSeed(ByVal myDad As frmBellerophon) As Long
+        Call New OleDbCommand("UPDATE s3SEEDS SET NEXTSEED = NEXTSEED + 1", myDad.myOleConnection).ExecuteNonQuery()
+        Return CLng(New OleDbCommand("SELECT NEXTSEED FROM s3SEEDS", myDad.myOleConnection).ExecuteScalar())
+    End Function
+
+    ''' <summary>Unregisters a screen that closes and brings the desktop up to date.</summary>
+    Public Sub DelUserScreen(ByVal myTag As Object, ByVal myDad As frmBellerophon, ByVal iMode As Integer)
+        If myDad Is Nothing OrElse myDad.IsDisposed OrElse myDad.Disposing Then Exit Sub
+        myDad.checkfordesktop()
+    End Sub
+
+    ''' <summary>Shows a control's help, its caption, in the main window's message area.</summary>
+    Public Sub ShowHelp(ByVal sForm As String, ByVal sControl As String, ByVal myDad As frmBellerophon, ByVal sText As String, ByVal myExtra As Object)
+        If myDad Is Nothing Then Exit Sub
+        myDad.MyTopMenu1.pMessages.Controls.Clear()
+        Dim myLabel As New Label
+        myLabel.Dock = DockStyle.Fill
+        myLabel.TextAlign = ContentAlignment.MiddleLeft
+        myLabel.Text = sText
+        myLabel.Tag = sForm & "." & sControl
+        myDad.MyTopMenu1.pMessages.Controls.Add(myLabel)
+    End Sub
+
+    ''' <summary>Null-safe conversions.</summary>
+    Public Function FixNull(ByVal myValue As Object) As String
+        If myValue Is Nothing OrElse IsDBNull(myValue) Then Return ""
+        Return myValue.ToString
+    End Function
+
+    Public Function FixNullBool(ByVal myValue As Object) As Boolean
+        If myValue Is Nothing OrElse IsDBNull(myValue) OrElse myValue.ToString = "" Then Return False
+        Return CBool(myValue)
+    End Function
+End Module

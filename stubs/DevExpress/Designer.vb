@@ -1,0 +1,3575 @@
+' Stand-in for the DevExpress suite and the other outside libraries: designer-only members,
+' made by /work/tools/stubgen.py from the program's use of them (plain properties that keep
+' a value, methods that do nothing).  The behaviour that jobs rest on is in the other files.
+Option Strict Off
+
+Namespace Global.AxGrFingerXLib
+    Partial Public Class AxGrFingerXCtrl
+        Public Event [ImageAcquired](ByVal sender As System.Object, ByVal e As AxGrFingerXLib._IGrFingerXCtrlEvents_ImageAcquiredEvent)
+        Public Event [SensorPlug](ByVal sender As System.Object, ByVal e As AxGrFingerXLib._IGrFingerXCtrlEvents_SensorPlugEvent)
+        Public Event [SensorUnplug](ByVal sender As System.Object, ByVal e As AxGrFingerXLib._IGrFingerXCtrlEvents_SensorUnplugEvent)
+        Public Function [Initialize](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [CapInitialize](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [CapFinalize](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [CapRawImageToHandle](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [Extract](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [CapStartCapture](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [CapStopCapture](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class _IGrFingerXCtrlEvents_ImageAcquiredEvent
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [rawImage] As Object
+        Public Property [width] As Object
+        Public Property [height] As Object
+        Public Property [res] As Object
+    End Class
+    Public Class _IGrFingerXCtrlEvents_SensorPlugEvent
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [idSensor] As Object
+    End Class
+    Public Class _IGrFingerXCtrlEvents_SensorUnplugEvent
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [idSensor] As Object
+    End Class
+End Namespace
+
+Namespace Global.CrystalDecisions.CrystalReports.Engine
+    Public Class ReportDocument
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Load](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [PrintOptions] As New CrystalDecisions.CrystalReports.Engine.ReportDocument_PrintOptions
+        Public Function [PrintToPrinter](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class ReportDocument_PrintOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [PrinterName] As Object
+    End Class
+End Namespace
+
+Namespace Global.CrystalDecisions.CrystalReports.Engine.s3GBCode
+    Public Class GetID
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.CrystalDecisions.Shared.s3GBCode
+    Public Class FixNullInt
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class GetID
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.Data
+    Public Enum ColumnSortOrder
+        [None]
+    End Enum
+    Public Class SelectionChangedEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.Utils
+    Public Enum DefaultBoolean
+        [False]
+        [True]
+    End Enum
+    Public Class FormatType
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Numeric] As Object
+    End Class
+    Public Enum HorzAlignment
+        [Near]
+        [Center]
+    End Enum
+    Public Class ImageCollection
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ImageSize] As Object
+        Public Property [ImageStream] As Object
+        Public Property [Images] As New DevExpress.Utils.ImageCollection_Images
+    End Class
+    Public Class ImageCollectionStreamer
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class ImageCollection_Images
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Item](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Enum VertAlignment
+        [Top]
+        [Bottom]
+    End Enum
+    Public Class WordWrap
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [NoWrap] As Object
+        Public Property [Wrap] As Object
+    End Class
+    Public Class frmCustServJobs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [gridviewJobs] As New DevExpress.Utils.frmCustServJobs_gridviewJobs
+        Public Property [sInfoSearch] As Object
+        Public Function [frmCustServJobs_Load](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [gridJobs] As New DevExpress.Utils.frmCustServJobs_gridJobs
+        Public Property [myJobsFilter] As Object
+        Public Property [memoNotes] As New DevExpress.Utils.frmCustServJobs_memoNotes
+        Public Property [myDad] As Object
+        Public Property [myMum] As Object
+        Public Property [myDeptID] As Object
+    End Class
+    Public Class frmCustServJobs_gridJobs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_gridviewJobs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_memoNotes
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraBars
+    Public Class BarButtonGroup
+        Inherits DevExpress.XtraBars.BarItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Caption] As Object
+        Public Property [Id] As Object
+        Public Property [Name] As Object
+    End Class
+    Public Class BarButtonItem
+        Inherits DevExpress.XtraBars.BarItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [ItemClick](ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+        Public Event [DownChanged](ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+        Public Property [ActAsDropDown] As Object
+        Public Property [ButtonStyle] As Object
+        Public Property [Caption] As Object
+        Public Property [Id] As Object
+        Public Property [ImageIndex] As Object
+        Public Property [LargeImageIndex] As Object
+        Public Property [LargeWidth] As Object
+        Public Property [Name] As Object
+        Public Property [RibbonStyle] As Object
+        Public Property [Visibility] As Object
+        Public Property [Down] As Object
+        Public Property [Enabled] As Object
+        Public Property [DropDownControl] As Object
+    End Class
+    Public Enum BarButtonStyle
+        [DropDown]
+        [Check]
+    End Enum
+    Public Class BarCheckItem
+        Inherits DevExpress.XtraBars.BarItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [CheckedChanged](ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+        Public Property [Caption] As Object
+        Public Property [Id] As Object
+        Public Property [Name] As Object
+        Public Property [Visibility] As Object
+        Public Property [Checked] As Object
+    End Class
+    Public Class BarDockControl
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Partial Public Class BarEditItem
+        Public Event [ShowingEditor](ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemCancelEventArgs)
+        Public Event [EditValueChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Public Event [ItemClick](ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+        Public Property [Caption] As Object
+        Public Property [Edit] As Object
+        Public Property [Id] As Object
+        Public Property [Name] As Object
+        Public Property [Width] As Object
+        Public Property [RibbonStyle] As Object
+        Public Property [EditValue] As Object
+        Public Property [Alignment] As Object
+    End Class
+    Public Class BarEditItemLink
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Edit] As Object = New DevExpress.XtraBars.BarEditItemLink_Edit
+        Public Property [Item] As New DevExpress.XtraBars.BarEditItemLink_Item
+        Public Property [Caption] As Object
+        Public Property [EditValue] As Object
+    End Class
+    Public Class BarEditItemLink_Edit
+        Inherits DevExpress.XtraEditors.Repository.RepositoryItemPopupContainerEdit
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Name] As New DevExpress.XtraBars.BarEditItemLink_Edit_Name
+    End Class
+    Public Class BarEditItemLink_Edit_Name
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class BarEditItemLink_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Name] As New DevExpress.XtraBars.BarEditItemLink_Item_Name
+    End Class
+    Public Class BarEditItemLink_Item_Name
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [StartsWith](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class BarItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class BarItemLink
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Caption] As Object
+        Public Property [Visible] As Object
+    End Class
+    Public Enum BarItemLinkAlignment
+        [Right]
+    End Enum
+    Public Enum BarItemVisibility
+        [Never]
+    End Enum
+    Public Class BarListItem
+        Inherits DevExpress.XtraBars.BarItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [ListItemClick](ByVal sender As Object, ByVal e As DevExpress.XtraBars.ListItemClickEventArgs)
+        Public Property [Caption] As Object
+        Public Property [Id] As Object
+        Public Property [LargeImageIndex] As Object
+        Public Property [Name] As Object
+        Public Property [RibbonStyle] As Object
+        Public Property [ImageIndex] As Object
+        Public Property [Strings] As New DevExpress.XtraBars.BarListItem_Strings
+        Public Function [ItemLinks](ByVal ParamArray args() As Object) As DevExpress.XtraBars.BarListItem_ItemLinks
+            Return New DevExpress.XtraBars.BarListItem_ItemLinks
+        End Function
+        Public Property [ItemIndex] As Object
+    End Class
+    Public Class BarListItem_ItemLinks
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Caption] As Object
+        Public Property [Count] As Object
+        Public Function [Item](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class BarListItem_Strings
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [Clear](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraBars.BarListItem_Strings_Item
+            Get
+                Return New DevExpress.XtraBars.BarListItem_Strings_Item
+            End Get
+        End Property
+    End Class
+    Public Class BarListItem_Strings_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class BarManager
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [DockControls] As New DevExpress.XtraBars.BarManager_DockControls
+        Public Property [Form] As Object
+        Public Property [Items] As New DevExpress.XtraBars.BarManager_Items
+        Public Property [MaxItemId] As Object
+    End Class
+    Public Class BarManager_DockControls
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class BarManager_Items
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class ItemCancelEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class ItemClickEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Item] As New DevExpress.XtraBars.ItemClickEventArgs_Item
+    End Class
+    Public Class ItemClickEventArgs_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Name] As Object
+    End Class
+    Public Class LinkPersistInfo
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class ListItemClickEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Index] As Object
+    End Class
+    Partial Public Class PopupMenu
+        Public Event [BeforePopup](ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+        Public Function [ShowPopup](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [LinksPersistInfo] As New DevExpress.XtraBars.PopupMenu_LinksPersistInfo
+        Public Property [Manager] As Object
+        Public Property [Name] As Object
+    End Class
+    Public Class PopupMenu_LinksPersistInfo
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class frmCustServJobs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [myDad] As Object
+        Public Property [myMum] As Object
+        Public Property [myDeptID] As Object
+        Public Property [comboboxAssigned] As New DevExpress.XtraBars.frmCustServJobs_comboboxAssigned
+        Public Property [comboboxRequest] As New DevExpress.XtraBars.frmCustServJobs_comboboxRequest
+        Public Property [comboboxPriority] As New DevExpress.XtraBars.frmCustServJobs_comboboxPriority
+        Public Property [comboboxStatus] As New DevExpress.XtraBars.frmCustServJobs_comboboxStatus
+        Public Property [memoexAdd] As New DevExpress.XtraBars.frmCustServJobs_memoexAdd
+        Public Function [arrRequestFrom](ByVal ParamArray args() As Object) As DevExpress.XtraBars.frmCustServJobs_arrRequestFrom
+            Return New DevExpress.XtraBars.frmCustServJobs_arrRequestFrom
+        End Function
+        Public Function [arrStatus](ByVal ParamArray args() As Object) As DevExpress.XtraBars.frmCustServJobs_arrStatus
+            Return New DevExpress.XtraBars.frmCustServJobs_arrStatus
+        End Function
+        Public Function [arrPriority](ByVal ParamArray args() As Object) As DevExpress.XtraBars.frmCustServJobs_arrPriority
+            Return New DevExpress.XtraBars.frmCustServJobs_arrPriority
+        End Function
+    End Class
+    Public Class frmCustServJobs_arrPriority
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_arrRequestFrom
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_arrStatus
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_comboboxAssigned
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_comboboxPriority
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_comboboxRequest
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_comboboxStatus
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_memoexAdd
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraBars.Ribbon
+    Partial Public Class RibbonControl
+        Public Event [ItemClick](ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+        Public Event [SelectedPageChanged](ByVal sender As Object, ByVal e As EventArgs)
+        Public Event [SelectedPageChanging](ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.Ribbon.RibbonPageChangingEventArgs)
+        Public Property [ApplicationButtonKeyTip] As Object
+        Public Property [ApplicationIcon] As Object
+        Public Property [Images] As Object
+        Public Property [Items] As New DevExpress.XtraBars.Ribbon.RibbonControl_Items
+        Public Property [ItemsVertAlign] As Object
+        Public Property [LargeImages] As Object
+        Public Property [MaxItemId] As Object
+        Public Property [Pages] As New DevExpress.XtraBars.Ribbon.RibbonControl_Pages
+        Public Property [RepositoryItems] As New DevExpress.XtraBars.Ribbon.RibbonControl_RepositoryItems
+        Public Property [SelectedPage] As Object
+        Public Property [ShowToolbarCustomizeItem] As Object
+        Public Property [Toolbar] As New DevExpress.XtraBars.Ribbon.RibbonControl_Toolbar
+        Public Property [ToolbarLocation] As Object
+    End Class
+    Public Class RibbonControl_Items
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [Count] As Object
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraBars.Ribbon.RibbonControl_Items_Item
+            Get
+                Return New DevExpress.XtraBars.Ribbon.RibbonControl_Items_Item
+            End Get
+        End Property
+    End Class
+    Public Class RibbonControl_Items_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Name] As Object
+        Public Property [Enabled] As Object
+    End Class
+    Public Class RibbonControl_Pages
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraBars.Ribbon.RibbonControl_Pages_Item
+            Get
+                Return New DevExpress.XtraBars.Ribbon.RibbonControl_Pages_Item
+            End Get
+        End Property
+    End Class
+    Public Class RibbonControl_Pages_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class RibbonControl_RepositoryItems
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class RibbonControl_Toolbar
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ShowCustomizeItem] As Object
+    End Class
+    Public Enum RibbonItemStyles
+        [Large]
+        [SmallWithText]
+    End Enum
+    Public Class RibbonPage
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Groups] As New DevExpress.XtraBars.Ribbon.RibbonPage_Groups
+        Public Property [KeyTip] As Object
+        Public Property [Name] As Object
+        Public Property [Text] As Object
+        Public Property [Visible] As Object
+    End Class
+    Public Class RibbonPageChangingEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Page] As New DevExpress.XtraBars.Ribbon.RibbonPageChangingEventArgs_Page
+    End Class
+    Public Class RibbonPageChangingEventArgs_Page
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Text] As New DevExpress.XtraBars.Ribbon.RibbonPageChangingEventArgs_Page_Text
+    End Class
+    Public Class RibbonPageChangingEventArgs_Page_Text
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Contains](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class RibbonPageGroup
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [KeyTip] As Object
+        Public Property [Name] As Object
+        Public Property [Text] As Object
+        Public Property [ItemLinks] As New DevExpress.XtraBars.Ribbon.RibbonPageGroup_ItemLinks
+        Public Property [AllowMinimize] As Object
+        Public Property [ShowCaptionButton] As Object
+        Public Property [Visible] As Object
+    End Class
+    Public Class RibbonPageGroup_ItemLinks
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [Count] As Object
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraBars.Ribbon.RibbonPageGroup_ItemLinks_Item
+            Get
+                Return New DevExpress.XtraBars.Ribbon.RibbonPageGroup_ItemLinks_Item
+            End Get
+        End Property
+        Public Function [RemoveAt](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class RibbonPageGroup_ItemLinks_Item
+        Inherits DevExpress.XtraBars.BarEditItemLink
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class RibbonPage_Groups
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Enum RibbonQuickAccessToolbarLocation
+        [Hidden]
+    End Enum
+End Namespace
+
+Namespace Global.DevExpress.XtraCharts
+    Public Class ChartControl
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [BoundDataChanged](ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Event [Paint](ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+        Public Property [AppearanceName] As Object
+        Public Property [Diagram] As Object
+        Public Property [OptionsPrint] As New DevExpress.XtraCharts.ChartControl_OptionsPrint
+        Public Property [PaletteName] As Object
+        Public Property [PaletteRepository] As New DevExpress.XtraCharts.ChartControl_PaletteRepository
+        Public Property [SeriesSerializable] As Object
+        Public Property [SeriesTemplate] As New DevExpress.XtraCharts.ChartControl_SeriesTemplate
+        Public Property [Titles] As New DevExpress.XtraCharts.ChartControl_Titles
+        Public Property [DataSource] As Object
+        Public Function [Series](ByVal ParamArray args() As Object) As DevExpress.XtraCharts.ChartControl_Series
+            Return New DevExpress.XtraCharts.ChartControl_Series
+        End Function
+        Public Function [RefreshData](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class ChartControl_OptionsPrint
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [SizeMode] As Object
+    End Class
+    Public Class ChartControl_PaletteRepository
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class ChartControl_Series
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ArgumentDataMember] As Object
+        Public Property [ValueDataMembers] As New DevExpress.XtraCharts.ChartControl_Series_ValueDataMembers
+        Public Property [ArgumentScaleType] As Object
+        Public Property [Count] As Object
+        Public Function [Clear](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [Remove](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [Label] As New DevExpress.XtraCharts.ChartControl_Series_Label
+        Public Function [ChangeView](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class ChartControl_SeriesTemplate
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [View] As Object
+    End Class
+    Public Class ChartControl_Series_Label
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Visible] As Object
+    End Class
+    Public Class ChartControl_Series_ValueDataMembers
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class ChartControl_Titles
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraCharts.ChartControl_Titles_Item
+            Get
+                Return New DevExpress.XtraCharts.ChartControl_Titles_Item
+            End Get
+        End Property
+    End Class
+    Public Class ChartControl_Titles_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Text] As Object
+    End Class
+    Public Class ChartTitle
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Font] As Object
+        Public Property [Text] As Object
+    End Class
+    Public Class ConstantLine
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [AxisValueSerializable] As Object
+        Public Property [LineStyle] As New DevExpress.XtraCharts.ConstantLine_LineStyle
+        Public Property [Color] As Object
+        Public Property [Name] As Object
+    End Class
+    Public Class ConstantLine_LineStyle
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Thickness] As Object
+        Public Property [DashStyle] As Object
+    End Class
+    Public Class DashStyle
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Dash] As Object
+    End Class
+    Public Class LineSeriesView
+        Inherits DevExpress.XtraCharts.Series_View
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Enum NumericFormat
+        [FixedPoint]
+        [Percent]
+    End Enum
+    Public Class Palette
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class PaletteEntry
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Enum PaletteScaleMode
+        [Repeat]
+    End Enum
+    Public Class PointOptions
+        Inherits DevExpress.XtraCharts.Series_PointOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ValueNumericOptions] As New DevExpress.XtraCharts.PointOptions_ValueNumericOptions
+    End Class
+    Public Class PointOptions_ValueNumericOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Format] As Object
+    End Class
+    Public Class PointSeriesView
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [PointMarkerOptions] As New DevExpress.XtraCharts.PointSeriesView_PointMarkerOptions
+    End Class
+    Public Class PointSeriesView_PointMarkerOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Kind] As Object
+    End Class
+    Public Enum ScaleType
+        [DateTime]
+        [Numerical]
+    End Enum
+    Public Class Series
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Name] As Object
+        Public Property [View] As Object = New DevExpress.XtraCharts.Series_View
+        Public Property [ArgumentScaleType] As Object
+        Public Property [PointOptions] As Object = New DevExpress.XtraCharts.Series_PointOptions
+        Public Property [ValueScaleType] As Object
+        Public Property [Visible] As Object
+        Public Function [ChangeView](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [Points] As New DevExpress.XtraCharts.Series_Points
+    End Class
+    Public Class SeriesPoint
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class Series_PointOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ValueNumericOptions] As New DevExpress.XtraCharts.Series_PointOptions_ValueNumericOptions
+    End Class
+    Public Class Series_PointOptions_ValueNumericOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class Series_Points
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class Series_View
+        Inherits DevExpress.XtraCharts.PointSeriesView
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Color] As Object
+    End Class
+    Public Class ViewType
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Line] As Object
+        Public Property [SplineArea] As Object
+        Public Property [Area] As Object
+        Public Property [Doughnut] As Object
+        Public Property [FullStackedArea] As Object
+        Public Property [FullStackedBar] As Object
+        Public Property [FullStackedSplineArea] As Object
+        Public Property [ManhattanBar] As Object
+        Public Property [Pie] As Object
+        Public Property [SideBySideGantt] As Object
+        Public Property [Spline] As Object
+        Public Property [StackedArea] As Object
+        Public Property [StackedBar] As Object
+        Public Property [StackedSplineArea] As Object
+        Public Property [StepLine] As Object
+        Public Property [CandleStick] As Object
+        Public Property [Gantt] As Object
+        Public Property [Point] As Object
+        Public Property [PolarArea] As Object
+        Public Property [PolarLine] As Object
+        Public Property [PolarPoint] As Object
+        Public Property [RadarArea] As Object
+        Public Property [RadarLine] As Object
+        Public Property [RadarPoint] As Object
+        Public Property [RangeBar] As Object
+        Public Property [SideBySideRangeBar] As Object
+        Public Property [Stock] As Object
+        Public Property [Area3D] As Object
+        Public Property [Doughnut3D] As Object
+        Public Property [FullStackedArea3D] As Object
+        Public Property [FullStackedBar3D] As Object
+        Public Property [FullStackedSplineArea3D] As Object
+        Public Property [Line3D] As Object
+        Public Property [Pie3D] As Object
+        Public Property [SplineArea3D] As Object
+        Public Property [Spline3D] As Object
+        Public Property [StackedArea3D] As Object
+        Public Property [StackedBar3D] As Object
+        Public Property [StackedSplineArea3D] As Object
+        Public Property [StepLine3D] As Object
+    End Class
+    Public Class XYDiagram
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [AxisX] As New DevExpress.XtraCharts.XYDiagram_AxisX
+        Public Property [AxisY] As New DevExpress.XtraCharts.XYDiagram_AxisY
+    End Class
+    Public Class XYDiagram_AxisX
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Label] As New DevExpress.XtraCharts.XYDiagram_AxisX_Label
+        Public Property [VisibleInPanesSerializable] As Object
+        Public Property [Range] As New DevExpress.XtraCharts.XYDiagram_AxisX_Range
+    End Class
+    Public Class XYDiagram_AxisX_Label
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Staggered] As Object
+    End Class
+    Public Class XYDiagram_AxisX_Range
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [SideMarginsEnabled] As Object
+        Public Property [Auto] As Object
+        Public Property [MinValue] As Object
+        Public Property [MaxValue] As Object
+    End Class
+    Public Class XYDiagram_AxisY
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ConstantLines] As New DevExpress.XtraCharts.XYDiagram_AxisY_ConstantLines
+        Public Property [VisibleInPanesSerializable] As Object
+        Public Property [Range] As New DevExpress.XtraCharts.XYDiagram_AxisY_Range
+        Public Property [NumericOptions] As New DevExpress.XtraCharts.XYDiagram_AxisY_NumericOptions
+    End Class
+    Public Class XYDiagram_AxisY_ConstantLines
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [Count] As Object
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraCharts.XYDiagram_AxisY_ConstantLines_Item
+            Get
+                Return New DevExpress.XtraCharts.XYDiagram_AxisY_ConstantLines_Item
+            End Get
+        End Property
+    End Class
+    Public Class XYDiagram_AxisY_ConstantLines_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [AxisValue] As Object
+    End Class
+    Public Class XYDiagram_AxisY_NumericOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Format] As Object
+        Public Property [Precision] As Object
+    End Class
+    Public Class XYDiagram_AxisY_Range
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [MinValueSerializable] As Object
+        Public Property [MaxValueSerializable] As Object
+        Public Property [Auto] As Object
+        Public Property [SideMarginsEnabled] As Object
+        Public Property [MaxValue] As Object
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraCharts.Printing
+    Public Class PrintSizeMode
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Zoom] As Object
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraCharts.s3GBCode
+    Public Class FixNullDbl
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraEditors.BaseCheckedListBoxControl
+    Public Class CheckedIndexCollection
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Count] As Object
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraEditors
+    Public Class BaseEdit
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [EditValue] As Object
+    End Class
+    Partial Public Class CheckEdit
+        Public Event [CheckedChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Public Event [Click](ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Public Property [Checked] As Object = New DevExpress.XtraEditors.CheckEdit_Checked
+        Public Property [Properties] As New DevExpress.XtraEditors.CheckEdit_Properties
+        Public Property [Location] As Object
+        Public Property [Name] As Object
+        Public Property [Size] As Object
+        Public Property [TabIndex] As Object
+        Public Property [EditValue] As Object
+        Public Property [Enabled] As Object
+    End Class
+    Public Class CheckEdit_Checked
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class CheckEdit_Properties
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Appearance] As New DevExpress.XtraEditors.CheckEdit_Properties_Appearance
+        Public Property [Caption] As Object
+    End Class
+    Public Class CheckEdit_Properties_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Font] As Object
+        Public Property [Options] As New DevExpress.XtraEditors.CheckEdit_Properties_Appearance_Options
+        Public Property [ForeColor] As Object
+    End Class
+    Public Class CheckEdit_Properties_Appearance_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseFont] As Object
+        Public Property [UseForeColor] As Object
+    End Class
+    Public Class CheckedListBoxControl
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [ItemCheck](ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ItemCheckEventArgs)
+        Public Property [CheckOnClick] As Object
+        Public Property [Items] As New DevExpress.XtraEditors.CheckedListBoxControl_Items
+        Public Property [SortOrder] As Object
+        Public Property [CheckedItems] As New DevExpress.XtraEditors.CheckedListBoxControl_CheckedItems
+        Public Property [CheckedIndices] As Object
+        Public Property [ItemCount] As Object
+        Public Property [SelectedItems] As New DevExpress.XtraEditors.CheckedListBoxControl_SelectedItems
+    End Class
+    Public Class CheckedListBoxControl_CheckedItems
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Count] As Object
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraEditors.CheckedListBoxControl_CheckedItems_Item
+            Get
+                Return New DevExpress.XtraEditors.CheckedListBoxControl_CheckedItems_Item
+            End Get
+        End Property
+    End Class
+    Public Class CheckedListBoxControl_CheckedItems_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class CheckedListBoxControl_Items
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Clear](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraEditors.CheckedListBoxControl_Items_Item
+            Get
+                Return New DevExpress.XtraEditors.CheckedListBoxControl_Items_Item
+            End Get
+        End Property
+        Public Property [Count] As Object
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class CheckedListBoxControl_Items_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [CheckState] As Object
+    End Class
+    Public Class CheckedListBoxControl_SelectedItems
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Count] As Object
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraEditors.CheckedListBoxControl_SelectedItems_Item
+            Get
+                Return New DevExpress.XtraEditors.CheckedListBoxControl_SelectedItems_Item
+            End Get
+        End Property
+    End Class
+    Public Class CheckedListBoxControl_SelectedItems_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class ComboBoxEdit
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [SelectedIndexChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Public Event [Click](ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Public Event [SelectedValueChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Public Event [ButtonClick](ByVal sender As System.Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs)
+        Public Event [EditValueChanged](ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Property [Properties] As New DevExpress.XtraEditors.ComboBoxEdit_Properties
+        Public Property [EditValue] As Object
+        Public Property [SelectedIndex] As Object
+        Public Property [SelectedItem] As New DevExpress.XtraEditors.ComboBoxEdit_SelectedItem
+        Public Property [SelectedText] As Object = New DevExpress.XtraEditors.ComboBoxEdit_SelectedText
+    End Class
+    Public Class ComboBoxEdit_Properties
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Buttons] As New DevExpress.XtraEditors.ComboBoxEdit_Properties_Buttons
+        Public Property [Items] As New DevExpress.XtraEditors.ComboBoxEdit_Properties_Items
+        Public Property [TextEditStyle] As Object
+        Public Property [Appearance] As New DevExpress.XtraEditors.ComboBoxEdit_Properties_Appearance
+    End Class
+    Public Class ComboBoxEdit_Properties_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [Options] As New DevExpress.XtraEditors.ComboBoxEdit_Properties_Appearance_Options
+    End Class
+    Public Class ComboBoxEdit_Properties_Appearance_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseBackColor] As Object
+    End Class
+    Public Class ComboBoxEdit_Properties_Buttons
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraEditors.ComboBoxEdit_Properties_Buttons_Item
+            Get
+                Return New DevExpress.XtraEditors.ComboBoxEdit_Properties_Buttons_Item
+            End Get
+        End Property
+    End Class
+    Public Class ComboBoxEdit_Properties_Buttons_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Kind] As Object
+    End Class
+    Public Class ComboBoxEdit_Properties_Items
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Clear](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [Count] As Object
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class ComboBoxEdit_SelectedItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class ComboBoxEdit_SelectedText
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Partial Public Class DateEdit
+        Public Event [EditValueChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Public Event [DateTimeChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Public Property [EditValue] As Object
+        Public Property [DateTime] As Object = New DevExpress.XtraEditors.DateEdit_DateTime
+        Public Property [Text] As Object
+        Public Property [Location] As Object
+        Public Property [Name] As Object
+        Public Property [Tag] As Object
+        Public Property [Size] As Object
+        Public Event [Leave](ByVal Sender As Object, ByVal e As EventArgs)
+        Public Property [Properties] As New DevExpress.XtraEditors.DateEdit_Properties
+        Public Property [TabIndex] As Object
+    End Class
+    Public Class DateEdit_DateTime
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [DayOfWeek] As Object
+        Public Function [AddDays](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class DateEdit_Properties
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ReadOnly] As Object
+        Public Property [VistaTimeProperties] As New DevExpress.XtraEditors.DateEdit_Properties_VistaTimeProperties
+        Public Property [Buttons] As New DevExpress.XtraEditors.DateEdit_Properties_Buttons
+    End Class
+    Public Class DateEdit_Properties_Buttons
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class DateEdit_Properties_VistaTimeProperties
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Buttons] As New DevExpress.XtraEditors.DateEdit_Properties_VistaTimeProperties_Buttons
+    End Class
+    Public Class DateEdit_Properties_VistaTimeProperties_Buttons
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class GroupControl
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [SuspendLayout](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [Appearance] As New DevExpress.XtraEditors.GroupControl_Appearance
+        Public Property [Controls] As New DevExpress.XtraEditors.GroupControl_Controls
+        Public Property [Dock] As Object
+        Public Property [Location] As Object
+        Public Property [Name] As Object
+        Public Property [Size] As Object
+        Public Property [TabIndex] As Object
+        Public Property [Text] As Object
+        Public Function [ResumeLayout](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [PerformLayout](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class GroupControl_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [Options] As New DevExpress.XtraEditors.GroupControl_Appearance_Options
+    End Class
+    Public Class GroupControl_Appearance_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseBackColor] As Object
+    End Class
+    Public Class GroupControl_Controls
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class ImageAlignToText
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [TopCenter] As Object
+    End Class
+    Public Class ImageListBoxControl
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ImageList] As Object
+        Public Property [Items] As New DevExpress.XtraEditors.ImageListBoxControl_Items
+        Public Property [SelectedIndex] As Object
+    End Class
+    Public Class ImageListBoxControl_Items
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Enum LabelAutoSizeMode
+        [None]
+        [Vertical]
+        [Horizontal]
+    End Enum
+    Partial Public Class LabelControl
+        Public Property [AutoSizeMode] As Object
+        Public Property [Appearance] As New DevExpress.XtraEditors.LabelControl_Appearance
+        Public Property [LookAndFeel] As New DevExpress.XtraEditors.LabelControl_LookAndFeel
+        Public Property [ImageAlignToText] As Object
+    End Class
+    Public Class LabelControl_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Options] As New DevExpress.XtraEditors.LabelControl_Appearance_Options
+        Public Property [TextOptions] As New DevExpress.XtraEditors.LabelControl_Appearance_TextOptions
+        Public Property [Font] As Object
+        Public Property [BackColor] As Object
+        Public Property [ForeColor] As Object
+        Public Property [ImageList] As Object
+        Public Property [Image] As Object
+    End Class
+    Public Class LabelControl_Appearance_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseTextOptions] As Object
+        Public Property [UseFont] As Object
+        Public Property [UseBackColor] As Object
+        Public Property [UseForeColor] As Object
+    End Class
+    Public Class LabelControl_Appearance_TextOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [WordWrap] As Object
+        Public Property [HAlignment] As Object
+        Public Property [VAlignment] As Object
+    End Class
+    Public Class LabelControl_LookAndFeel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [SkinName] As Object
+    End Class
+    Public Class ListBoxControl
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [Click](ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Event [SelectedIndexChanged](ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Property [Items] As New DevExpress.XtraEditors.ListBoxControl_Items
+        Public Property [SelectedIndex] As Object
+        Public Property [SelectedItem] As Object = New DevExpress.XtraEditors.ListBoxControl_SelectedItem
+        Public Property [SelectedValue] As Object
+        Public Property [ItemCount] As Object
+        Public Property [DataSource] As Object
+        Public Property [DisplayMember] As Object
+    End Class
+    Public Class ListBoxControl_Items
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Clear](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraEditors.ListBoxControl_Items_Item
+            Get
+                Return New DevExpress.XtraEditors.ListBoxControl_Items_Item
+            End Get
+        End Property
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class ListBoxControl_Items_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class ListBoxControl_SelectedItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class MemoEdit
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Text] As Object = New DevExpress.XtraEditors.MemoEdit_Text
+    End Class
+    Public Class MemoEdit_Text
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Replace](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Partial Public Class PanelControl
+        Public Property [Appearance] As New DevExpress.XtraEditors.PanelControl_Appearance
+        Public Property [LookAndFeel] As New DevExpress.XtraEditors.PanelControl_LookAndFeel
+    End Class
+    Public Class PanelControl_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [BackColor2] As Object
+        Public Property [BorderColor] As Object
+        Public Property [GradientMode] As Object
+        Public Property [Options] As New DevExpress.XtraEditors.PanelControl_Appearance_Options
+    End Class
+    Public Class PanelControl_Appearance_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseBackColor] As Object
+        Public Property [UseBorderColor] As Object
+    End Class
+    Public Class PanelControl_LookAndFeel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseDefaultLookAndFeel] As Object
+        Public Property [UseWindowsXPTheme] As Object
+    End Class
+    Public Class PictureEdit
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Width] As Object
+        Public Property [Height] As Object
+        Public Property [Image] As Object
+        Public Function [Update](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [Size] As Object
+    End Class
+    Public Class PopupContainerControl
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Controls] As New DevExpress.XtraEditors.PopupContainerControl_Controls
+    End Class
+    Public Class PopupContainerControl_Controls
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class ProgressBarControl
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [EditValue] As Object
+        Public Property [Properties] As New DevExpress.XtraEditors.ProgressBarControl_Properties
+        Public Property [Dock] As Object
+        Public Property [Location] As Object
+        Public Property [Name] As Object
+        Public Property [Size] As Object
+        Public Property [TabIndex] As Object
+    End Class
+    Public Class ProgressBarControl_Properties
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Maximum] As Object
+    End Class
+    Partial Public Class RadioGroup
+        Public Event [SelectedIndexChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Public Property [SelectedIndex] As Object
+        Public Property [Properties] As New DevExpress.XtraEditors.RadioGroup_Properties
+        Public Property [Location] As Object
+        Public Property [Name] As Object
+        Public Property [Size] As Object
+        Public Property [TabIndex] As Object
+        Public Property [Dock] As Object
+        Public Property [EditValue] As Object
+        Public Property [Visible] As Object
+    End Class
+    Public Class RadioGroup_Properties
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Appearance] As New DevExpress.XtraEditors.RadioGroup_Properties_Appearance
+        Public Property [Items] As New DevExpress.XtraEditors.RadioGroup_Properties_Items
+        Public Property [BorderStyle] As Object
+    End Class
+    Public Class RadioGroup_Properties_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [Font] As Object
+        Public Property [Options] As New DevExpress.XtraEditors.RadioGroup_Properties_Appearance_Options
+        Public Property [TextOptions] As New DevExpress.XtraEditors.RadioGroup_Properties_Appearance_TextOptions
+    End Class
+    Public Class RadioGroup_Properties_Appearance_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseBackColor] As Object
+        Public Property [UseFont] As Object
+        Public Property [UseTextOptions] As Object
+    End Class
+    Public Class RadioGroup_Properties_Appearance_TextOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [WordWrap] As Object
+    End Class
+    Public Class RadioGroup_Properties_Items
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Partial Public Class SimpleButton
+        Public Event [ItemClick](ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+        Public Property [Appearance] As New DevExpress.XtraEditors.SimpleButton_Appearance
+        Public Property [ToolTip] As Object
+    End Class
+    Public Class SimpleButton_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Options] As New DevExpress.XtraEditors.SimpleButton_Appearance_Options
+        Public Property [TextOptions] As New DevExpress.XtraEditors.SimpleButton_Appearance_TextOptions
+    End Class
+    Public Class SimpleButton_Appearance_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseTextOptions] As Object
+    End Class
+    Public Class SimpleButton_Appearance_TextOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [WordWrap] As Object
+    End Class
+    Public Class SplitContainerControl
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [SizeChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Public Property [Panel1] As New DevExpress.XtraEditors.SplitContainerControl_Panel1
+        Public Property [Panel2] As New DevExpress.XtraEditors.SplitContainerControl_Panel2
+        Public Property [SplitterPosition] As Object
+        Public Property [Horizontal] As Object
+        Public Property [PanelVisibility] As Object
+    End Class
+    Public Class SplitContainerControl_Panel1
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BorderStyle] As Object
+        Public Property [Controls] As New DevExpress.XtraEditors.SplitContainerControl_Panel1_Controls
+        Public Property [Text] As Object
+    End Class
+    Public Class SplitContainerControl_Panel1_Controls
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class SplitContainerControl_Panel2
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BorderStyle] As Object
+        Public Property [Controls] As New DevExpress.XtraEditors.SplitContainerControl_Panel2_Controls
+        Public Property [Text] As Object
+    End Class
+    Public Class SplitContainerControl_Panel2_Controls
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Enum SplitPanelVisibility
+        [Panel1]
+        [Panel2]
+        [Both]
+    End Enum
+    Public Class TextEdit
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [EditValueChanged](ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Event [KeyDown](ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Public Event [Click](ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Public Property [Properties] As New DevExpress.XtraEditors.TextEdit_Properties
+        Public Property [EditValue] As Object
+        Public Property [ToolTip] As Object
+    End Class
+    Public Class TextEdit_Properties
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Appearance] As New DevExpress.XtraEditors.TextEdit_Properties_Appearance
+        Public Property [ReadOnly] As Object
+        Public Property [BorderStyle] As Object
+        Public Property [MaxLength] As Object
+    End Class
+    Public Class TextEdit_Properties_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Font] As Object
+        Public Property [Options] As New DevExpress.XtraEditors.TextEdit_Properties_Appearance_Options
+        Public Property [TextOptions] As New DevExpress.XtraEditors.TextEdit_Properties_Appearance_TextOptions
+        Public Property [BackColor] As Object
+    End Class
+    Public Class TextEdit_Properties_Appearance_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseFont] As Object
+        Public Property [UseTextOptions] As Object
+        Public Property [UseBackColor] As Object
+    End Class
+    Public Class TextEdit_Properties_Appearance_TextOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [HAlignment] As Object
+    End Class
+    Partial Public Class TimeEdit
+        Public Event [EditValueChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Public Property [Time] As Object
+        Public Property [EditValue] As Object
+        Public Property [Enabled] As Object
+        Public Property [Properties] As New DevExpress.XtraEditors.TimeEdit_Properties
+        Public Property [Location] As Object
+        Public Property [Name] As Object
+        Public Property [Size] As Object
+        Public Property [TabIndex] As Object
+    End Class
+    Public Class TimeEdit_Properties
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Buttons] As New DevExpress.XtraEditors.TimeEdit_Properties_Buttons
+    End Class
+    Public Class TimeEdit_Properties_Buttons
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class XtraScrollableControl
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [VisibleChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Public Event [Click](ByVal sender As System.Object, ByVal e As System.EventArgs)
+    End Class
+    Public Class frmDocumentStore
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [myDad] As Object
+        Public Property [myMumHelpDesk] As Object
+        Public Property [docCategory] As Object
+        Public Property [btnSearchCust] As New DevExpress.XtraEditors.frmDocumentStore_btnSearchCust
+        Public Property [TopLevel] As Object
+        Public Property [Visible] As Object
+        Public Property [Dock] As Object
+        Public Function [BringToFront](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [popDocGrid](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class frmDocumentStore_btnSearchCust
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Text] As Object
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraEditors.Controls
+    Public Enum BorderStyles
+        [NoBorder]
+        [Default]
+        [UltraFlat]
+        [Simple]
+        [HotFlat]
+    End Enum
+    Public Enum ButtonPredefines
+        [Ellipsis]
+        [Down]
+        [Glyph]
+        [Combo]
+    End Enum
+    Public Class ButtonPressedEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Button] As New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs_Button
+    End Class
+    Public Class ButtonPressedEventArgs_Button
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Kind] As Object
+    End Class
+    Public Class CheckedListBoxItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class CloseUpEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class EditorButton
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class ImageListBoxItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class ItemCheckEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Index] As Object
+    End Class
+    Public Class RadioGroupItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Enum TextEditStyles
+        [HideTextEditor]
+    End Enum
+End Namespace
+
+Namespace Global.DevExpress.XtraEditors.Repository
+    Public Class RepositoryItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class RepositoryItemButtonEdit
+        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [ButtonPressed](ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs)
+        Public Event [KeyDown](ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Public Event [KeyPress](ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        Public Event [KeyUp](ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Public Property [AllowNullInput] As Object
+        Public Property [AutoHeight] As Object
+        Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit_Buttons
+        Public Property [Name] As Object
+    End Class
+    Public Class RepositoryItemButtonEdit_Buttons
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class RepositoryItemCheckEdit
+        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Appearance] As New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit_Appearance
+        Public Property [AutoHeight] As Object
+        Public Property [Name] As Object
+    End Class
+    Public Class RepositoryItemCheckEdit_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [BackColor2] As Object
+        Public Property [BorderColor] As Object
+        Public Property [Options] As New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit_Appearance_Options
+    End Class
+    Public Class RepositoryItemCheckEdit_Appearance_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseBackColor] As Object
+        Public Property [UseBorderColor] As Object
+    End Class
+    Public Class RepositoryItemComboBox
+        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Items] As New DevExpress.XtraEditors.Repository.RepositoryItemComboBox_Items
+        Public Property [AutoHeight] As Object
+        Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemComboBox_Buttons
+        Public Property [Name] As Object
+    End Class
+    Public Class RepositoryItemComboBox_Buttons
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class RepositoryItemComboBox_Items
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Contains](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [Count] As Object
+        Public Function [Clear](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [IndexOf](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class RepositoryItemDateEdit
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [VistaTimeProperties] As New DevExpress.XtraEditors.Repository.RepositoryItemDateEdit_VistaTimeProperties
+        Public Property [AutoHeight] As Object
+        Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemDateEdit_Buttons
+        Public Property [Name] As Object
+        Public Property [AllowNullInput] As Object
+        Public Property [NullDate] As Object
+        Public Property [Mask] As New DevExpress.XtraEditors.Repository.RepositoryItemDateEdit_Mask
+        Public Property [DisplayFormat] As New DevExpress.XtraEditors.Repository.RepositoryItemDateEdit_DisplayFormat
+        Public Property [EditFormat] As New DevExpress.XtraEditors.Repository.RepositoryItemDateEdit_EditFormat
+    End Class
+    Public Class RepositoryItemDateEdit_Buttons
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class RepositoryItemDateEdit_DisplayFormat
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [FormatString] As Object
+    End Class
+    Public Class RepositoryItemDateEdit_EditFormat
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [FormatString] As Object
+    End Class
+    Public Class RepositoryItemDateEdit_Mask
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [EditMask] As Object
+        Public Property [UseMaskAsDisplayFormat] As Object
+    End Class
+    Public Class RepositoryItemDateEdit_VistaTimeProperties
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemDateEdit_VistaTimeProperties_Buttons
+    End Class
+    Public Class RepositoryItemDateEdit_VistaTimeProperties_Buttons
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class RepositoryItemFontEdit
+        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [AutoHeight] As Object
+        Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemFontEdit_Buttons
+        Public Property [Name] As Object
+    End Class
+    Public Class RepositoryItemFontEdit_Buttons
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class RepositoryItemGridLookUpEdit
+        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [AutoHeight] As Object
+        Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemGridLookUpEdit_Buttons
+        Public Property [Name] As Object
+        Public Property [ValidateOnEnterKey] As Object
+        Public Property [View] As Object = New DevExpress.XtraEditors.Repository.RepositoryItemGridLookUpEdit_View
+    End Class
+    Public Class RepositoryItemGridLookUpEdit_Buttons
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class RepositoryItemGridLookUpEdit_View
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [SelectedRowsCount] As Object
+        Public Property [GetSelectedRows] As Object
+    End Class
+    Public Class RepositoryItemLookUpEdit
+        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [AutoHeight] As Object
+        Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit_Buttons
+        Public Property [Name] As Object
+    End Class
+    Public Class RepositoryItemLookUpEdit_Buttons
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class RepositoryItemMRUEdit
+        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [AutoHeight] As Object
+        Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemMRUEdit_Buttons
+        Public Property [Name] As Object
+    End Class
+    Public Class RepositoryItemMRUEdit_Buttons
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class RepositoryItemPictureEdit
+        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Name] As Object
+    End Class
+    Public Class RepositoryItemPopupContainerEdit
+        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [AutoHeight] As Object
+        Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemPopupContainerEdit_Buttons
+        Public Property [Name] As Object
+        Public Property [PopupControl] As Object = New DevExpress.XtraEditors.Repository.RepositoryItemPopupContainerEdit_PopupControl
+    End Class
+    Public Class RepositoryItemPopupContainerEdit_Buttons
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class RepositoryItemPopupContainerEdit_PopupControl
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Controls] As New DevExpress.XtraEditors.Repository.RepositoryItemPopupContainerEdit_PopupControl_Controls
+    End Class
+    Public Class RepositoryItemPopupContainerEdit_PopupControl_Controls
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class RepositoryItemRadioGroup
+        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Name] As Object
+    End Class
+    Public Class RepositoryItemTextEdit
+        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [KeyDown](ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Public Property [AutoHeight] As Object
+        Public Property [DisplayFormat] As New DevExpress.XtraEditors.Repository.RepositoryItemTextEdit_DisplayFormat
+        Public Property [EditFormat] As New DevExpress.XtraEditors.Repository.RepositoryItemTextEdit_EditFormat
+        Public Property [Name] As Object
+    End Class
+    Public Class RepositoryItemTextEdit_DisplayFormat
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [FormatType] As Object
+    End Class
+    Public Class RepositoryItemTextEdit_EditFormat
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [FormatType] As Object
+    End Class
+    Public Class RepositoryItemTimeEdit
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Mask] As New DevExpress.XtraEditors.Repository.RepositoryItemTimeEdit_Mask
+        Public Property [DisplayFormat] As New DevExpress.XtraEditors.Repository.RepositoryItemTimeEdit_DisplayFormat
+        Public Property [EditFormat] As New DevExpress.XtraEditors.Repository.RepositoryItemTimeEdit_EditFormat
+    End Class
+    Public Class RepositoryItemTimeEdit_DisplayFormat
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [FormatString] As Object
+    End Class
+    Public Class RepositoryItemTimeEdit_EditFormat
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [FormatString] As Object
+    End Class
+    Public Class RepositoryItemTimeEdit_Mask
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [EditMask] As Object
+        Public Property [UseMaskAsDisplayFormat] As Object
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraEditors.s3GBCode
+    Public Class FixNullDbl
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class cnstINTERNAL
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class cnstNORMAL
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class cnstSERVICE
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraGauges.Core.Base
+    Public Class FactorF2D
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class PointF2D
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraGauges.Core.Drawing
+    Public Class SolidBrushObject
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Color] As Object
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraGauges.Core.Model
+    Public Class BackgroundLayerShapeType
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [CircularScale1] As Object
+        Public Property [LinearScale1] As Object
+    End Class
+    Public Class DigitalBackgroundShapeSetType
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Style10] As Object
+    End Class
+    Public Class EffectLayerShapeType
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [CircularScaleEffect2] As Object
+    End Class
+    Public Class LabelOrientation
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Opposite] As Object
+    End Class
+    Public Class NeedleShapeType
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Style9] As Object
+    End Class
+    Public Class SpindleCapShapeType
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Style7] As Object
+    End Class
+    Public Class TickmarkShapeType
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Circular3] As Object
+        Public Property [Circular2] As Object
+        Public Property [Linear8] As Object
+        Public Property [Linear6] As Object
+        Public Property [Linear7] As Object
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraGauges.Win.Base
+    Public Class GaugeBase
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraGauges.Win
+    Public Class GaugeControl
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [BorderStyle] As Object
+        Public Property [Dock] As Object
+        Public Property [Gauges] As New DevExpress.XtraGauges.Win.GaugeControl_Gauges
+        Public Property [Location] As Object
+        Public Property [Name] As Object
+        Public Property [Size] As Object
+        Public Property [TabIndex] As Object
+        Public Property [AutoLayout] As Object
+    End Class
+    Public Class GaugeControl_Gauges
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraGauges.Win.Gauges.Circular
+    Public Class ArcScaleBackgroundLayerComponent
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ArcScale] As Object
+        Public Property [Name] As Object
+        Public Property [ScaleCenterPos] As Object
+        Public Property [ShapeType] As Object
+        Public Property [Size] As Object
+        Public Property [ZOrder] As Object
+    End Class
+    Public Class ArcScaleComponent
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [AppearanceScale] As New DevExpress.XtraGauges.Win.Gauges.Circular.ArcScaleComponent_AppearanceScale
+        Public Property [AppearanceTickmarkText] As New DevExpress.XtraGauges.Win.Gauges.Circular.ArcScaleComponent_AppearanceTickmarkText
+        Public Property [Center] As Object
+        Public Property [EndAngle] As Object
+        Public Property [MajorTickmark] As New DevExpress.XtraGauges.Win.Gauges.Circular.ArcScaleComponent_MajorTickmark
+        Public Property [MaxValue] As Object
+        Public Property [MinorTickCount] As Object
+        Public Property [MinorTickmark] As New DevExpress.XtraGauges.Win.Gauges.Circular.ArcScaleComponent_MinorTickmark
+        Public Property [Name] As Object
+        Public Property [RadiusX] As Object
+        Public Property [RadiusY] As Object
+        Public Property [StartAngle] As Object
+    End Class
+    Public Class ArcScaleComponent_AppearanceScale
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Brush] As Object
+    End Class
+    Public Class ArcScaleComponent_AppearanceTickmarkText
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Font] As Object
+        Public Property [TextBrush] As Object
+    End Class
+    Public Class ArcScaleComponent_MajorTickmark
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [FormatString] As Object
+        Public Property [ShapeType] As Object
+        Public Property [TextOffset] As Object
+        Public Property [TextOrientation] As Object
+    End Class
+    Public Class ArcScaleComponent_MinorTickmark
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ShapeType] As Object
+    End Class
+    Public Class ArcScaleEffectLayerComponent
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ArcScale] As Object
+        Public Property [Name] As Object
+        Public Property [ShapeType] As Object
+        Public Property [Size] As Object
+        Public Property [ZOrder] As Object
+    End Class
+    Public Class ArcScaleNeedleComponent
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ArcScale] As Object
+        Public Property [Name] As Object
+        Public Property [ShapeType] As Object
+        Public Property [ZOrder] As Object
+    End Class
+    Public Class ArcScaleSpindleCapComponent
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ArcScale] As Object
+        Public Property [Name] As Object
+        Public Property [ShapeType] As Object
+        Public Property [Size] As Object
+        Public Property [ZOrder] As Object
+    End Class
+    Public Class CircularGauge
+        Inherits DevExpress.XtraGauges.Win.Base.GaugeBase
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Scales](ByVal ParamArray args() As Object) As DevExpress.XtraGauges.Win.Gauges.Circular.CircularGauge_Scales
+            Return New DevExpress.XtraGauges.Win.Gauges.Circular.CircularGauge_Scales
+        End Function
+        Public Property [BackgroundLayers] As New DevExpress.XtraGauges.Win.Gauges.Circular.CircularGauge_BackgroundLayers
+        Public Property [Bounds] As Object
+        Public Property [EffectLayers] As New DevExpress.XtraGauges.Win.Gauges.Circular.CircularGauge_EffectLayers
+        Public Property [Needles] As New DevExpress.XtraGauges.Win.Gauges.Circular.CircularGauge_Needles
+        Public Property [SpindleCaps] As New DevExpress.XtraGauges.Win.Gauges.Circular.CircularGauge_SpindleCaps
+    End Class
+    Public Class CircularGauge_BackgroundLayers
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class CircularGauge_EffectLayers
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class CircularGauge_Needles
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class CircularGauge_Scales
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Value] As Object
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class CircularGauge_SpindleCaps
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraGauges.Win.Gauges.Digital
+    Public Class DigitalBackgroundLayerComponent
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BottomRight] As Object
+        Public Property [Name] As Object
+        Public Property [ShapeType] As Object
+        Public Property [TopLeft] As Object
+        Public Property [ZOrder] As Object
+    End Class
+    Public Class DigitalGauge
+        Inherits DevExpress.XtraGauges.Win.Base.GaugeBase
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Text] As Object
+        Public Property [AppearanceOff] As New DevExpress.XtraGauges.Win.Gauges.Digital.DigitalGauge_AppearanceOff
+        Public Property [AppearanceOn] As New DevExpress.XtraGauges.Win.Gauges.Digital.DigitalGauge_AppearanceOn
+        Public Property [BackgroundLayers] As New DevExpress.XtraGauges.Win.Gauges.Digital.DigitalGauge_BackgroundLayers
+        Public Property [Bounds] As Object
+        Public Property [DigitCount] As Object
+    End Class
+    Public Class DigitalGauge_AppearanceOff
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ContentBrush] As Object
+    End Class
+    Public Class DigitalGauge_AppearanceOn
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ContentBrush] As Object
+    End Class
+    Public Class DigitalGauge_BackgroundLayers
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraGauges.Win.Gauges.Linear
+    Public Class LinearGauge
+        Inherits DevExpress.XtraGauges.Win.Base.GaugeBase
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Scales](ByVal ParamArray args() As Object) As DevExpress.XtraGauges.Win.Gauges.Linear.LinearGauge_Scales
+            Return New DevExpress.XtraGauges.Win.Gauges.Linear.LinearGauge_Scales
+        End Function
+        Public Property [BackgroundLayers] As New DevExpress.XtraGauges.Win.Gauges.Linear.LinearGauge_BackgroundLayers
+        Public Property [Bounds] As Object
+        Public Property [Levels] As New DevExpress.XtraGauges.Win.Gauges.Linear.LinearGauge_Levels
+    End Class
+    Public Class LinearGauge_BackgroundLayers
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class LinearGauge_Levels
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class LinearGauge_Scales
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [MaxValue] As Object
+        Public Property [Value] As Object
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class LinearScaleBackgroundLayerComponent
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [LinearScale] As Object
+        Public Property [Name] As Object
+        Public Property [ScaleEndPos] As Object
+        Public Property [ScaleStartPos] As Object
+        Public Property [ShapeType] As Object
+        Public Property [ZOrder] As Object
+    End Class
+    Public Class LinearScaleComponent
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [AppearanceTickmarkText] As New DevExpress.XtraGauges.Win.Gauges.Linear.LinearScaleComponent_AppearanceTickmarkText
+        Public Property [EndPoint] As Object
+        Public Property [MajorTickCount] As Object
+        Public Property [MajorTickmark] As New DevExpress.XtraGauges.Win.Gauges.Linear.LinearScaleComponent_MajorTickmark
+        Public Property [MaxValue] As Object
+        Public Property [MinorTickCount] As Object
+        Public Property [MinorTickmark] As New DevExpress.XtraGauges.Win.Gauges.Linear.LinearScaleComponent_MinorTickmark
+        Public Property [Name] As Object
+        Public Property [StartPoint] As Object
+        Public Property [Value] As Object
+    End Class
+    Public Class LinearScaleComponent_AppearanceTickmarkText
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Font] As Object
+        Public Property [TextBrush] As Object
+    End Class
+    Public Class LinearScaleComponent_MajorTickmark
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [FormatString] As Object
+        Public Property [ShapeOffset] As Object
+        Public Property [ShapeScale] As Object
+        Public Property [ShapeType] As Object
+        Public Property [TextOffset] As Object
+    End Class
+    Public Class LinearScaleComponent_MinorTickmark
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ShapeOffset] As Object
+        Public Property [ShapeType] As Object
+    End Class
+    Public Class LinearScaleLevelComponent
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [LinearScale] As Object
+        Public Property [Name] As Object
+        Public Property [ZOrder] As Object
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraGrid.Columns
+    Public Class GridColumnSortInfo
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [SortOrder] As Object
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraGrid
+    Public Class GridControl
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [Click](ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Event [MouseClick](ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        Public Property [EmbeddedNavigator] As New DevExpress.XtraGrid.GridControl_EmbeddedNavigator
+        Public Property [MainView] As Object
+        Public Property [ViewCollection] As New DevExpress.XtraGrid.GridControl_ViewCollection
+        Public Property [DataSource] As Object
+        Public Event [ViewRegistered](ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Function [RefreshDataSource](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [RepositoryItems] As New DevExpress.XtraGrid.GridControl_RepositoryItems
+    End Class
+    Public Class GridControl_EmbeddedNavigator
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Name] As Object
+    End Class
+    Public Class GridControl_RepositoryItems
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class GridControl_ViewCollection
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class ViewOperationEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [View] As Object
+    End Class
+    Public Delegate Sub ViewOperationEventHandler(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.ViewOperationEventArgs)
+End Namespace
+
+Namespace Global.DevExpress.XtraGrid.Views.Base
+    Public Class BaseView
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class CellValueChangedEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [RowHandle] As Object
+    End Class
+    Public Class FocusedColumnChangedEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [FocusedColumn] As New DevExpress.XtraGrid.Views.Base.FocusedColumnChangedEventArgs_FocusedColumn
+    End Class
+    Public Class FocusedColumnChangedEventArgs_FocusedColumn
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ColumnHandle] As Object
+        Public Property [Caption] As Object
+    End Class
+    Public Class FocusedRowChangedEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [FocusedRowHandle] As Object
+    End Class
+    Public Class RowCellCustomDrawEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Column] As New DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs_Column
+        Public Property [Appearance] As New DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs_Appearance
+    End Class
+    Public Class RowCellCustomDrawEventArgs_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Font] As Object
+    End Class
+    Public Class RowCellCustomDrawEventArgs_Column
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Caption] As Object
+    End Class
+    Public Enum ScrollVisibility
+        [Auto]
+    End Enum
+End Namespace
+
+Namespace Global.DevExpress.XtraGrid.Views.Card
+    Public Class CardCaptionCustomDrawEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [RowHandle] As Object
+        Public Property [Cache] As New DevExpress.XtraGrid.Views.Card.CardCaptionCustomDrawEventArgs_Cache
+        Public Property [Bounds] As Object
+        Public Property [Graphics] As Object = New DevExpress.XtraGrid.Views.Card.CardCaptionCustomDrawEventArgs_Graphics
+        Public Property [Appearance] As New DevExpress.XtraGrid.Views.Card.CardCaptionCustomDrawEventArgs_Appearance
+        Public Property [Handled] As Object
+    End Class
+    Public Class CardCaptionCustomDrawEventArgs_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [DrawString](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class CardCaptionCustomDrawEventArgs_Cache
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [GetGradientBrush](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class CardCaptionCustomDrawEventArgs_Graphics
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [FillRectangle](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class CardView
+        Inherits DevExpress.XtraGrid.Views.Base.BaseView
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [CustomDrawCardFieldValue](ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs)
+        Public Event [CustomDrawCardCaption](ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Card.CardCaptionCustomDrawEventArgs)
+        Public Property [FocusedCardTopFieldIndex] As Object
+        Public Property [GridControl] As Object
+        Public Property [Name] As Object
+        Public Property [OptionsBehavior] As New DevExpress.XtraGrid.Views.Card.CardView_OptionsBehavior
+        Public Property [OptionsView] As New DevExpress.XtraGrid.Views.Card.CardView_OptionsView
+        Public Property [VertScrollVisibility] As Object
+        Public Property [ViewCaption] As Object
+        Public Property [Columns] As New DevExpress.XtraGrid.Views.Card.CardView_Columns
+        Public Function [GetDataRow](ByVal ParamArray args() As Object) As DevExpress.XtraGrid.Views.Card.CardView_GetDataRow
+            Return New DevExpress.XtraGrid.Views.Card.CardView_GetDataRow
+        End Function
+        Public Property [FocusedRowHandle] As Object
+    End Class
+    Public Class CardView_Columns
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Count] As Object
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraGrid.Views.Card.CardView_Columns_Item
+            Get
+                Return New DevExpress.XtraGrid.Views.Card.CardView_Columns_Item
+            End Get
+        End Property
+    End Class
+    Public Class CardView_Columns_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ColumnEdit] As Object
+        Public Property [Visible] As Object
+    End Class
+    Public Class CardView_GetDataRow
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Item](ByVal ParamArray args() As Object) As DevExpress.XtraGrid.Views.Card.CardView_GetDataRow_Item
+            Return New DevExpress.XtraGrid.Views.Card.CardView_GetDataRow_Item
+        End Function
+    End Class
+    Public Class CardView_GetDataRow_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class CardView_OptionsBehavior
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Editable] As Object
+        Public Property [FieldAutoHeight] As Object
+    End Class
+    Public Class CardView_OptionsView
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ShowFieldCaptions] As Object
+        Public Property [ShowQuickCustomizeButton] As Object
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraGrid.Views.Grid
+    Public Enum DrawFocusRectStyle
+        [RowFocus]
+    End Enum
+    Public Class GridView
+        Inherits DevExpress.XtraGrid.Views.Base.BaseView
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [FocusedRowChanged](ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs)
+        Public Event [Click](ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Event [EndSorting](ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Public Event [SelectionChanged](ByVal sender As Object, ByVal e As DevExpress.Data.SelectionChangedEventArgs)
+        Public Event [StartSorting](ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Event [DoubleClick](ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Event [CellValueChanged](ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs)
+        Public Event [FocusedColumnChanged](ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedColumnChangedEventArgs)
+        Public Event [RowCellStyle](ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.RowCellStyleEventArgs)
+        Public Event [RowStyle](ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.RowStyleEventArgs)
+        Public Property [FocusRectStyle] As Object
+        Public Property [GridControl] As Object
+        Public Property [Name] As Object
+        Public Property [OptionsBehavior] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsBehavior
+        Public Property [OptionsSelection] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsSelection
+        Public Property [OptionsView] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsView
+        Public Property [SelectedRowsCount] As Object
+        Public Property [GetSelectedRows] As Object
+        Public Function [GetDataRow](ByVal ParamArray args() As Object) As Object
+            Return New DevExpress.XtraGrid.Views.Grid.GridView_GetDataRow
+        End Function
+        Public Property [FocusedRowHandle] As Object
+        Public Property [Columns] As New DevExpress.XtraGrid.Views.Grid.GridView_Columns
+        Public Property [OptionsCustomization] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsCustomization
+        Public Event [DataSourceChanged](ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Function [ClearSelection](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [RowCount] As Object
+        Public Function [RefreshData](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [GetRow](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [PopulateColumns](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [SelectAll](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [CopyToClipboard](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [FocusedColumn] As New DevExpress.XtraGrid.Views.Grid.GridView_FocusedColumn
+        Public Function [GetRowCellValue](ByVal ParamArray args() As Object) As Object
+            Return New DevExpress.XtraGrid.Views.Grid.GridView_GetRowCellValue
+        End Function
+        Public Function [IsRowSelected](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [UnselectRow](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [SelectRow](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [Appearance] As New DevExpress.XtraGrid.Views.Grid.GridView_Appearance
+        Public Property [OptionsFilter] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsFilter
+        Public Property [OptionsMenu] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsMenu
+    End Class
+    Public Class GridView_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Empty] As New DevExpress.XtraGrid.Views.Grid.GridView_Appearance_Empty
+        Public Property [Row] As New DevExpress.XtraGrid.Views.Grid.GridView_Appearance_Row
+    End Class
+    Public Class GridView_Appearance_Empty
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [Options] As New DevExpress.XtraGrid.Views.Grid.GridView_Appearance_Empty_Options
+    End Class
+    Public Class GridView_Appearance_Empty_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseBackColor] As Object
+    End Class
+    Public Class GridView_Appearance_Row
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Options] As New DevExpress.XtraGrid.Views.Grid.GridView_Appearance_Row_Options
+        Public Property [TextOptions] As New DevExpress.XtraGrid.Views.Grid.GridView_Appearance_Row_TextOptions
+    End Class
+    Public Class GridView_Appearance_Row_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseTextOptions] As Object
+    End Class
+    Public Class GridView_Appearance_Row_TextOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [HAlignment] As Object
+    End Class
+    Public Class GridView_Columns
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Clear](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [Count] As Object
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraGrid.Views.Grid.GridView_Columns_Item
+            Get
+                Return New DevExpress.XtraGrid.Views.Grid.GridView_Columns_Item
+            End Get
+        End Property
+    End Class
+    Public Class GridView_Columns_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Visible] As Object
+        Public Property [Caption] As Object = New DevExpress.XtraGrid.Views.Grid.GridView_Columns_Item_Caption
+        Public Property [VisibleIndex] As Object
+        Public Property [AbsoluteIndex] As Object
+        Public Property [AppearanceCell] As New DevExpress.XtraGrid.Views.Grid.GridView_Columns_Item_AppearanceCell
+        Public Property [DisplayFormat] As New DevExpress.XtraGrid.Views.Grid.GridView_Columns_Item_DisplayFormat
+        Public Property [SortOrder] As Object
+        Public Property [GroupIndex] As Object
+        Public Property [Name] As Object = New DevExpress.XtraGrid.Views.Grid.GridView_Columns_Item_Name
+        Public Property [ColumnEdit] As Object
+        Public Property [Width] As Object
+    End Class
+    Public Class GridView_Columns_Item_AppearanceCell
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [TextOptions] As New DevExpress.XtraGrid.Views.Grid.GridView_Columns_Item_AppearanceCell_TextOptions
+    End Class
+    Public Class GridView_Columns_Item_AppearanceCell_TextOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [HAlignment] As Object
+    End Class
+    Public Class GridView_Columns_Item_Caption
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class GridView_Columns_Item_DisplayFormat
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [FormatString] As Object
+    End Class
+    Public Class GridView_Columns_Item_Name
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class GridView_FocusedColumn
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [VisibleIndex] As Object
+        Public Property [ColumnHandle] As Object
+        Public Property [Caption] As Object
+    End Class
+    Public Class GridView_GetDataRow
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Item](ByVal ParamArray args() As Object) As DevExpress.XtraGrid.Views.Grid.GridView_GetDataRow_Item
+            Return New DevExpress.XtraGrid.Views.Grid.GridView_GetDataRow_Item
+        End Function
+    End Class
+    Public Class GridView_GetDataRow_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class GridView_GetRowCellValue
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class GridView_OptionsBehavior
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Editable] As Object
+    End Class
+    Public Class GridView_OptionsCustomization
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [AllowFilter] As Object
+        Public Property [AllowSort] As Object
+        Public Property [AllowGroup] As Object
+        Public Property [AllowColumnMoving] As Object
+        Public Property [AllowRowSizing] As Object
+    End Class
+    Public Class GridView_OptionsFilter
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [AllowColumnMRUFilterList] As Object
+        Public Property [AllowFilterEditor] As Object
+        Public Property [AllowMRUFilterList] As Object
+    End Class
+    Public Class GridView_OptionsMenu
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [EnableColumnMenu] As Object
+        Public Property [EnableFooterMenu] As Object
+        Public Property [EnableGroupPanelMenu] As Object
+    End Class
+    Public Class GridView_OptionsSelection
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [EnableAppearanceFocusedCell] As Object
+        Public Property [MultiSelect] As Object
+    End Class
+    Public Class GridView_OptionsView
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ShowGroupPanel] As Object
+        Public Property [ShowIndicator] As Object
+        Public Property [ColumnAutoWidth] As Object
+    End Class
+    Public Class RowCellStyleEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Column] As New DevExpress.XtraGrid.Views.Grid.RowCellStyleEventArgs_Column
+        Public Property [Appearance] As New DevExpress.XtraGrid.Views.Grid.RowCellStyleEventArgs_Appearance
+        Public Property [RowHandle] As Object
+    End Class
+    Public Class RowCellStyleEventArgs_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [ForeColor] As Object
+        Public Property [BackColor2] As Object
+        Public Property [GradientMode] As Object
+    End Class
+    Public Class RowCellStyleEventArgs_Column
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [FieldName] As Object
+    End Class
+    Public Class RowStyleEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [RowHandle] As Object
+        Public Property [Appearance] As New DevExpress.XtraGrid.Views.Grid.RowStyleEventArgs_Appearance
+    End Class
+    Public Class RowStyleEventArgs_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+    End Class
+    Public Class frmCustServJobs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [frmCustServJobs_Load](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [gridJobs] As New DevExpress.XtraGrid.Views.Grid.frmCustServJobs_gridJobs
+        Public Property [sJobNo] As Object
+        Public Property [myDad] As Object
+        Public Property [myDeptID] As Object
+    End Class
+    Public Class frmCustServJobs_gridJobs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServScheduler
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [LoadForm](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [gridJobs] As New DevExpress.XtraGrid.Views.Grid.frmCustServScheduler_gridJobs
+        Public Property [schedJobs] As New DevExpress.XtraGrid.Views.Grid.frmCustServScheduler_schedJobs
+        Public Property [myDad] As Object
+        Public Property [myDeptID] As Object
+        Public Property [myRibbon] As Object
+        Public Property [myTab] As Object
+        Public Property [myMain] As Object
+    End Class
+    Public Class frmCustServScheduler_gridJobs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServScheduler_schedJobs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraGrid.Views.Grid.s3GBCode
+    Public Class FixNullDbl
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraGrid.Views
+    Public Class frmCRView
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [crRPT] As New DevExpress.XtraGrid.Views.frmCRView_crRPT
+    End Class
+    Public Class frmCRView_crRPT
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ReportSource] As Object
+        Public Function [Zoom](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [SelectionFormula] As Object
+        Public Function [RefreshReport](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraPrinting
+    Public Class PrintableComponentLink
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Component] As Object
+        Public Property [CustomPaperSize] As Object
+        Public Property [ImageStream] As Object
+        Public Property [PaperKind] As Object
+        Public Property [PrintingSystem] As Object
+        Public Property [VerticalContentSplitting] As Object
+    End Class
+    Public Class PrintingSystem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Links] As New DevExpress.XtraPrinting.PrintingSystem_Links
+        Public Property [PreviewFormEx] As New DevExpress.XtraPrinting.PrintingSystem_PreviewFormEx
+    End Class
+    Public Class PrintingSystem_Links
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraPrinting.PrintingSystem_Links_Item
+            Get
+                Return New DevExpress.XtraPrinting.PrintingSystem_Links_Item
+            End Get
+        End Property
+    End Class
+    Public Class PrintingSystem_Links_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [CreateDocument](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class PrintingSystem_PreviewFormEx
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [ShowDialog](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Enum VerticalContentSplitting
+        [Smart]
+    End Enum
+    Public Class frmHRCalendar
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [myStaffTable] As New DevExpress.XtraPrinting.frmHRCalendar_myStaffTable
+    End Class
+    Public Class frmHRCalendar_myStaffTable
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [NewRow](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [Rows] As New DevExpress.XtraPrinting.frmHRCalendar_myStaffTable_Rows
+    End Class
+    Public Class frmHRCalendar_myStaffTable_Rows
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraPrintingLinks
+    Public Class CompositeLink
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BreakSpace] As Object
+        Public Property [CustomPaperSize] As Object
+        Public Property [ImageStream] As Object
+        Public Property [Landscape] As Object
+        Public Property [Links] As New DevExpress.XtraPrintingLinks.CompositeLink_Links
+        Public Property [Margins] As Object
+        Public Property [PaperKind] As Object
+        Public Property [PrintingSystem] As Object
+        Public Property [VerticalContentSplitting] As Object
+    End Class
+    Public Class CompositeLink_Links
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraReports.UI
+    Public Class XtraReport
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [BeforePrint](ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs)
+    End Class
+    Public Class frmReports2
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraScheduler
+    Public Class Appointment
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Start] As Object
+        Public Property [CustomFields](ByVal ParamArray args() As Object) As Object
+            Get
+                Return Nothing
+            End Get
+            Set(ByVal value As Object)
+            End Set
+        End Property
+        Public Property [LabelId] As Object
+        Public Property [End] As Object
+    End Class
+    Public Enum AppointmentType
+        [Normal]
+    End Enum
+    Public Class CustomDrawObjectEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ObjectInfo] As Object
+        Public Property [Bounds] As Object
+        Public Property [Cache] As New DevExpress.XtraScheduler.CustomDrawObjectEventArgs_Cache
+        Public Property [Handled] As Object
+    End Class
+    Public Class CustomDrawObjectEventArgs_Cache
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [FillRectangle](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [DrawString](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Partial Public Class SchedulerControl
+        Public Event [SelectionChanged](ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Event [CustomDrawDayHeader](ByVal sender As Object, ByVal e As DevExpress.XtraScheduler.CustomDrawObjectEventArgs)
+        Public Property [TimelineView] As New DevExpress.XtraScheduler.SchedulerControl_TimelineView
+        Public Property [SelectedAppointments] As New DevExpress.XtraScheduler.SchedulerControl_SelectedAppointments
+    End Class
+    Public Class SchedulerControl_SelectedAppointments
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Count] As Object
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraScheduler.SchedulerControl_SelectedAppointments_Item
+            Get
+                Return New DevExpress.XtraScheduler.SchedulerControl_SelectedAppointments_Item
+            End Get
+        End Property
+    End Class
+    Public Class SchedulerControl_SelectedAppointments_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [CustomFields](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class SchedulerControl_TimelineView
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [SelectAppointment](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class SchedulerStorage
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Appointments](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [CreateAppointment](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class frmCustServJobs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [blnNew] As Object
+        Public Property [blnUpdate] As Object
+        Public Function [frmCustServJobs_Load](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [btnUndoLastProb] As New DevExpress.XtraScheduler.frmCustServJobs_btnUndoLastProb
+        Public Property [lblDate] As New DevExpress.XtraScheduler.frmCustServJobs_lblDate
+        Public Property [lblTime] As New DevExpress.XtraScheduler.frmCustServJobs_lblTime
+        Public Property [gridJobs] As New DevExpress.XtraScheduler.frmCustServJobs_gridJobs
+        Public Property [comboboxStatus] As New DevExpress.XtraScheduler.frmCustServJobs_comboboxStatus
+        Public Property [XtraTabPage2] As New DevExpress.XtraScheduler.frmCustServJobs_XtraTabPage2
+        Public Property [TxtJobNumber] As New DevExpress.XtraScheduler.frmCustServJobs_TxtJobNumber
+        Public Property [radiogroupRequest] As New DevExpress.XtraScheduler.frmCustServJobs_radiogroupRequest
+        Public Property [lookupNo] As New DevExpress.XtraScheduler.frmCustServJobs_lookupNo
+        Public Property [InsertNewJob] As Object
+        Public Property [memoexAdd] As New DevExpress.XtraScheduler.frmCustServJobs_memoexAdd
+        Public Function [UpdateJob](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [gridviewJobs] As New DevExpress.XtraScheduler.frmCustServJobs_gridviewJobs
+        Public Property [memoNotes] As New DevExpress.XtraScheduler.frmCustServJobs_memoNotes
+    End Class
+    Public Class frmCustServJobs_TxtJobNumber
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_XtraTabPage2
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_btnUndoLastProb
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_comboboxStatus
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_gridJobs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_gridviewJobs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_lblDate
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_lblTime
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_lookupNo
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_memoNotes
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_memoexAdd
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class frmCustServJobs_radiogroupRequest
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraScheduler.Drawing
+    Public Class DayHeader
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Caption] As New DevExpress.XtraScheduler.Drawing.DayHeader_Caption
+        Public Property [Appearance] As New DevExpress.XtraScheduler.Drawing.DayHeader_Appearance
+    End Class
+    Public Class DayHeader_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [HeaderCaption] As New DevExpress.XtraScheduler.Drawing.DayHeader_Appearance_HeaderCaption
+    End Class
+    Public Class DayHeader_Appearance_HeaderCaption
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Font] As Object
+        Public Property [GetStringFormat] As Object
+    End Class
+    Public Class DayHeader_Caption
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraTab
+    Public Enum TabButtonShowMode
+        [WhenNeeded]
+    End Enum
+    Public Enum TabButtons
+        [Prev]
+        [Next]
+    End Enum
+    Public Enum TabHeaderLocation
+        [Top]
+    End Enum
+    Public Class TabPageChangedEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Page] As Object = New DevExpress.XtraTab.TabPageChangedEventArgs_Page
+    End Class
+    Public Class TabPageChangedEventArgs_Page
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Name] As Object
+        Public Property [Text] As Object
+    End Class
+    Public Class TabPageChangingEventArgs
+        Inherits System.EventArgs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Page] As Object
+    End Class
+    Public Class XtraTabControl
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [SelectedPageChanged](ByVal sender As Object, ByVal e As DevExpress.XtraTab.TabPageChangedEventArgs)
+        Public Event [SelectedPageChanging](ByVal sender As Object, ByVal e As DevExpress.XtraTab.TabPageChangingEventArgs)
+        Public Event [Click](ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Property [BorderStylePage] As Object
+        Public Property [SelectedTabPage] As Object = New DevExpress.XtraTab.XtraTabControl_SelectedTabPage
+        Public Property [TabPages] As New DevExpress.XtraTab.XtraTabControl_TabPages
+        Public Property [AppearancePage] As New DevExpress.XtraTab.XtraTabControl_AppearancePage
+        Public Property [HeaderButtons] As Object
+        Public Property [HeaderButtonsShowMode] As Object
+        Public Property [HeaderLocation] As Object
+        Public Property [MultiLine] As Object
+        Public Property [Appearance] As New DevExpress.XtraTab.XtraTabControl_Appearance
+        Public Property [LookAndFeel] As New DevExpress.XtraTab.XtraTabControl_LookAndFeel
+    End Class
+    Public Class XtraTabControl_Appearance
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [Options] As New DevExpress.XtraTab.XtraTabControl_Appearance_Options
+    End Class
+    Public Class XtraTabControl_AppearancePage
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Header] As New DevExpress.XtraTab.XtraTabControl_AppearancePage_Header
+        Public Property [HeaderActive] As New DevExpress.XtraTab.XtraTabControl_AppearancePage_HeaderActive
+    End Class
+    Public Class XtraTabControl_AppearancePage_Header
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Options] As New DevExpress.XtraTab.XtraTabControl_AppearancePage_Header_Options
+        Public Property [TextOptions] As New DevExpress.XtraTab.XtraTabControl_AppearancePage_Header_TextOptions
+    End Class
+    Public Class XtraTabControl_AppearancePage_HeaderActive
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Font] As Object
+        Public Property [Options] As New DevExpress.XtraTab.XtraTabControl_AppearancePage_HeaderActive_Options
+    End Class
+    Public Class XtraTabControl_AppearancePage_HeaderActive_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseFont] As Object
+    End Class
+    Public Class XtraTabControl_AppearancePage_Header_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseTextOptions] As Object
+    End Class
+    Public Class XtraTabControl_AppearancePage_Header_TextOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [WordWrap] As Object
+    End Class
+    Public Class XtraTabControl_Appearance_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseBackColor] As Object
+    End Class
+    Public Class XtraTabControl_LookAndFeel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [SkinName] As Object
+    End Class
+    Public Class XtraTabControl_SelectedTabPage
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Name] As Object
+        Public Function [Controls](ByVal ParamArray args() As Object) As DevExpress.XtraTab.XtraTabControl_SelectedTabPage_Controls
+            Return New DevExpress.XtraTab.XtraTabControl_SelectedTabPage_Controls
+        End Function
+    End Class
+    Public Class XtraTabControl_SelectedTabPage_Controls
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class XtraTabControl_TabPages
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraTab.XtraTabControl_TabPages_Item
+            Get
+                Return New DevExpress.XtraTab.XtraTabControl_TabPages_Item
+            End Get
+        End Property
+        Public Property [Count] As Object
+    End Class
+    Public Class XtraTabControl_TabPages_Item
+        Inherits DevExpress.XtraTab.XtraTabPage
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Controls](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class XtraTabPage
+        Inherits DevExpress.XtraTab.XtraTabControl_SelectedTabPage
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Event [Paint](ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+        Public Function [SuspendLayout](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [Controls] As New DevExpress.XtraTab.XtraTabPage_Controls
+        Public Property [Name] As Object
+        Public Property [Size] As Object
+        Public Property [Text] As Object
+        Public Function [ResumeLayout](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [PerformLayout](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [PageVisible] As Object
+        Public Property [PageEnabled] As Object
+    End Class
+    Public Class XtraTabPage_Controls
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Property [Count] As Object
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraTab.XtraTabPage_Controls_Item
+            Get
+                Return New DevExpress.XtraTab.XtraTabPage_Controls_Item
+            End Get
+        End Property
+    End Class
+    Public Class XtraTabPage_Controls_Item
+        Inherits DevExpress.XtraGrid.Views.Grid.frmCustServScheduler
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.Dundas.Maps.WinControl
+    Public Class CustomColor
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Color] As Object
+    End Class
+    Public Class Field
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Name] As Object
+        Public Property [Type] As Object
+        Public Property [UniqueIdentifier] As Object
+    End Class
+    Public Enum GradientType
+        [DiagonalLeft]
+    End Enum
+    Public Class Legend
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [BackShadowOffset] As Object
+        Public Property [BorderWidth] As Object
+        Public Property [HeaderSeparatorColor] As Object
+        Public Property [ItemColumnSeparatorColor] As Object
+        Public Property [Location] As New Dundas.Maps.WinControl.Legend_Location
+        Public Property [Name] As Object
+        Public Property [Size] As New Dundas.Maps.WinControl.Legend_Size
+        Public Property [TextColor] As Object
+        Public Property [TitleColor] As Object
+        Public Property [TitleSeparatorColor] As Object
+        Public Property [Title] As Object
+        Public Property [Items] As New Dundas.Maps.WinControl.Legend_Items
+    End Class
+    Public Class LegendItem
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Text] As Object
+        Public Property [Color] As Object
+    End Class
+    Public Class Legend_Items
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class Legend_Location
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [X] As Object
+    End Class
+    Public Class Legend_Size
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Height] As Object
+        Public Property [Width] As Object
+    End Class
+    Public Class MapControl
+        Inherits System.Windows.Forms.Panel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [ColorSwatchPanel] As New Dundas.Maps.WinControl.MapControl_ColorSwatchPanel
+        Public Property [DistanceScalePanel] As New Dundas.Maps.WinControl.MapControl_DistanceScalePanel
+        Public Property [GridUnderContent] As Object
+        Public Property [Legends] As New Dundas.Maps.WinControl.MapControl_Legends
+        Public Property [Meridians] As New Dundas.Maps.WinControl.MapControl_Meridians
+        Public Property [NavigationPanel] As New Dundas.Maps.WinControl.MapControl_NavigationPanel
+        Public Property [Parallels] As New Dundas.Maps.WinControl.MapControl_Parallels
+        Public Property [Projection] As Object
+        Public Property [ShapeFields] As New Dundas.Maps.WinControl.MapControl_ShapeFields
+        Public Property [ShapeRules] As New Dundas.Maps.WinControl.MapControl_ShapeRules
+        Public Property [Shapes] As New Dundas.Maps.WinControl.MapControl_Shapes
+        Public Property [Viewport] As New Dundas.Maps.WinControl.MapControl_Viewport
+        Public Property [ZoomPanel] As New Dundas.Maps.WinControl.MapControl_ZoomPanel
+        Public Property [Symbols] As New Dundas.Maps.WinControl.MapControl_Symbols
+        Public Function [CenterView](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class MapControl_ColorSwatchPanel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [BackShadowOffset] As Object
+        Public Property [BorderWidth] As Object
+        Public Property [LabelColor] As Object
+        Public Property [Location] As New Dundas.Maps.WinControl.MapControl_ColorSwatchPanel_Location
+        Public Property [Size] As New Dundas.Maps.WinControl.MapControl_ColorSwatchPanel_Size
+        Public Property [TitleColor] As Object
+    End Class
+    Public Class MapControl_ColorSwatchPanel_Location
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Y] As Object
+    End Class
+    Public Class MapControl_ColorSwatchPanel_Size
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Height] As Object
+        Public Property [Width] As Object
+    End Class
+    Public Class MapControl_DistanceScalePanel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [BackShadowOffset] As Object
+        Public Property [LabelColor] As Object
+        Public Property [Location] As New Dundas.Maps.WinControl.MapControl_DistanceScalePanel_Location
+        Public Property [Visible] As Object
+    End Class
+    Public Class MapControl_DistanceScalePanel_Location
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [X] As Object
+        Public Property [Y] As Object
+    End Class
+    Public Class MapControl_Legends
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [Clear](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class MapControl_Meridians
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [LabelColor] As Object
+        Public Property [LineColor] As Object
+    End Class
+    Public Class MapControl_NavigationPanel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [BackShadowOffset] As Object
+        Public Property [BorderWidth] As Object
+        Public Property [ButtonBorderColor] As Object
+        Public Property [Dock] As Object
+        Public Property [SymbolBorderColor] As Object
+        Public Property [SymbolColor] As Object
+        Public Property [Visible] As Object
+    End Class
+    Public Class MapControl_Parallels
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [LabelColor] As Object
+        Public Property [LineColor] As Object
+    End Class
+    Public Class MapControl_ShapeFields
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class MapControl_ShapeRules
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class MapControl_Shapes
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class MapControl_Symbols
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As Dundas.Maps.WinControl.MapControl_Symbols_Item
+            Get
+                Return New Dundas.Maps.WinControl.MapControl_Symbols_Item
+            End Get
+        End Property
+        Public Function [Clear](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class MapControl_Symbols_Item
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [MarkerStyle] As Object
+        Public Property [BorderColor] As Object
+        Public Property [BorderStyle] As Object
+        Public Property [BorderWidth] As Object
+        Public Property [Color] As Object
+        Public Property [Text] As Object
+        Public Property [TextAlignment] As Object
+        Public Property [X] As Object
+        Public Property [Y] As Object
+        Public Property [Width] As Object
+        Public Property [Height] As Object
+        Public Property [Offset] As New Dundas.Maps.WinControl.MapControl_Symbols_Item_Offset
+    End Class
+    Public Class MapControl_Symbols_Item_Offset
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [X] As Object
+        Public Property [Y] As Object
+    End Class
+    Public Class MapControl_Viewport
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [BackGradientType] As Object
+        Public Property [BackSecondaryColor] As Object
+        Public Property [EnablePanning] As Object
+        Public Property [Zoom] As Object
+    End Class
+    Public Class MapControl_ZoomPanel
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [BackColor] As Object
+        Public Property [BackShadowOffset] As Object
+        Public Property [BorderWidth] As Object
+        Public Property [Dock] As Object
+        Public Property [Location] As New Dundas.Maps.WinControl.MapControl_ZoomPanel_Location
+        Public Property [PanelStyle] As Object
+        Public Property [Size] As New Dundas.Maps.WinControl.MapControl_ZoomPanel_Size
+        Public Property [SymbolBorderColor] As Object
+        Public Property [SymbolColor] As Object
+        Public Property [ThumbBorderColor] As Object
+        Public Property [Visible] As Object
+    End Class
+    Public Class MapControl_ZoomPanel_Location
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Y] As Object
+    End Class
+    Public Class MapControl_ZoomPanel_Size
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Height] As Object
+        Public Property [Width] As Object
+    End Class
+    Public Enum MapDashStyle
+        [Solid]
+    End Enum
+    Public Class MapPoint
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [X] As Object
+        Public Property [Y] As Object
+    End Class
+    Public Class MarkerStyle
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Circle] As Object
+        Public Property [Diamond] As Object
+    End Class
+    Public Enum PanelDockStyle
+        [Top]
+        [Right]
+    End Enum
+    Public Class Projection
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Bonne] As Object
+    End Class
+    Public Enum SegmentType
+        [Polygon]
+    End Enum
+    Public Class Shape
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [EncodedShapeData] As Object
+        Public Property [FieldData] As Object
+        Public Property [Name] As Object
+        Public Function [AddSegments](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class ShapeRule
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [CustomColors] As New Dundas.Maps.WinControl.ShapeRule_CustomColors
+        Public Property [Name] As Object
+    End Class
+    Public Class ShapeRule_CustomColors
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+    Public Class ShapeSegment
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Type] As Object
+        Public Property [Length] As Object
+    End Class
+    Public Class TextAlignment
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Bottom] As Object
+    End Class
+    Public Enum ZoomPanelStyle
+        [CircularButtons]
+    End Enum
+End Namespace
+
+Namespace Global.IDAutomation.Windows.Forms.LinearBarCode
+    Public Class Barcode
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [DataToEncode] As Object
+        Public Property [Picture] As Object
+    End Class
+End Namespace
+
+Namespace Global.IDAutomation.Windows.Forms.LinearBarCode.s3GBCode
+    Public Class CheckString
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+    Public Class GetID
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Global.Microsoft.DirectX.Direct3DX
+    Public Class frmCustServJobs
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [blnLoading] As Object
+    End Class
+End Namespace
+

@@ -1,0 +1,122 @@
+Imports Npgsql
+
+''' <summary>Reads and writes the test database (S3MSTEST on the PostgreSQL stand-in) directly.</summary>
+Public Module Db
+    Public Const ConnectionString As String = "Host=127.0.0.1;Database=s3mstest;Username=s3ms;Password=s3ms;Pooling=false"
+    ''' <summary>The program's connection setting for the test database: the runner has no config of the program's.</summary>
+    Public Const ProgramConnectionString As String = "Data Source=127.0.0.1;Initial Catalog=S3MSTEST;Integrated Security=True;User ID=s3ms;Password=s3ms"
+
+    Private Function Command(ByVal myConn As NpgsqlConnection, ByVal sql As String, ByVal args() As Object) As NpgsqlCommand
+        Dim myCmd As New NpgsqlCommand(sql, myConn)
+        For i As Integer = 0 To args.Length - 1
+            myCmd.Parameters.AddWithValue("p" & i, args(i))
+        Next
+        Return myCmd
+    End Function
+
+    ''' <summary>Runs SQL with @p0, @p1, ... bound to args.</summary>
+    Public Function Exec(ByVal sql As String, ByVal ParamArray args() As Object) As Integer
+        Using myConn As New NpgsqlConnection(ConnectionString)
+            myConn.Open()
+            Return Command(myConn, sql, args).ExecuteNonQuery()
+        End Using
+    End Function
+
+    Public Function Scalar(ByVal sql As String, ByVal ParamArray args() As Object) As Object
+        Using myConn As New NpgsqlConnection(ConnectionString)
+            myConn.Open()
+            Return Command(myConn, sql, args).ExecuteScalar()
+        End Using
+    End Function
+
+    Public Function Rows(ByVal sql As String, ByVal ParamArray args() As Object) As DataTable
+        Using myConn As New NpgsqlConnection(ConnectionString)
+            myConn.Open()
+            Dim myTable As New DataTable
+            myTable.Load(Command(myConn, sql, args).ExecuteReader())
+            Return myTable
+        End Using
+    End Function
+
+    ''' <summary>Drops the test database, so the next start creates it from the resources.</summary>
+    Public Sub DropDatabase()
+        Using myConn As New NpgsqlConnection("Host=127.0.0.1;Database=postgres;Username=s3ms;Password=s3ms;Pooling=false")
+            myConn.Open()
+            Call New NpgsqlCommand("DROP DATABASE IF EXISTS s3mstest WITH (FORCE)", myConn).ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>Makes sure the database exists with the account of this run as an enabled user.</summary>
+    Public Sub EnsureUser()
+        Dim myMain As frmBellerophon = Nothing
+        If CInt(Scalar0("SELECT COUNT(*) FROM pg_database WHERE datname = 's3mstest'")) = 0 Then
+            UI.AnswerBox("OK")
+            myMain = UI.StartMain()
+            UI.CloseMain(myMain)
+        End If
+        If CInt(Scalar("SELECT COUNT(*) FROM s3user WHERE username = @p0", Environment.UserName)) = 0 Then
+            Exec("INSERT INTO s3user (sysid, username, enabled) VALUES (@p0, @p1, true)", 1, Environment.UserName)
+        End If
+    End Sub
+
+    Private Function Scalar0(ByVal sql As String) As Object
+        Using myConn As New NpgsqlConnection("Host=127.0.0.1;Database=postgres;Username=s3ms;Password=s3ms;Pooling=false")
+            myConn.Open()
+            Return New NpgsqlCommand(sql, myConn).ExecuteScalar()
+        End Using
+    End Function
+End Module
+
+''' <summary>Works the program's windows as a user does.</summary>
+Public Module UI
+    ''' <summary>The texts of the message boxes that AnswerBox pressed a button of.</summary>
+    Public Answered As New List(Of String)
+
+    Public Sub Pump(Optional ByVal iMilliseconds As Integer = 100)
+        Dim myEnd As Date = Now.AddMilliseconds(iMilliseconds)
+        Do
+            Application.DoEvents()
+            System.Threading.Thread.Sleep(10)
+        Loop While Now < myEnd
+    End Sub
+
+    Public Function StartMain() As frmBellerophon
+        GARTATEC.Settings.Default("S3MSConnectionString") = Db.ProgramConnectionString
+        Dim myMain As New frmBellerophon
+        myMain.Show()
+        Pump()
+        Return myMain
+    End Function
+
+    Public Sub CloseMain(ByVal myMain As frmBellerophon)
+        If Not myMain.IsDisposed Then myMain.Close()
+        Pump()
+    End Sub
+
+    ''' <summary>
+    ''' Presses the button with this text on the next modal box that opens, and keeps the box's
+    ''' message in Answered.
+    ''' </summary>
+    Public Sub AnswerBox(ByVal sButton As String)
+        Dim myTimer As New Timer
+        myTimer.Interval = 50
+        AddHandler myTimer.Tick, Sub()
+                                     For Each myForm As Form In Application.OpenForms
+                                         If Not myForm.Modal Then Continue For
+                                         For Each myControl As Control In myForm.Controls
+                                             If TypeOf myControl Is Button AndAlso myControl.Text = sButton Then
+                                                 myTimer.Stop()
+                                                 Dim sText As String = ""
+                                                 For Each myLabel As Control In myForm.Controls
+                                                     If TypeOf myLabel Is Label Then sText &= myLabel.Text
+                                                 Next
+                                                 Answered.Add(sText)
+                                                 CType(myControl, Button).PerformClick()
+                                                 Exit Sub
+                                             End If
+                                         Next
+                                     Next
+                                 End Sub
+        myTimer.Start()
+    End Sub
+End Module
