@@ -2,9 +2,11 @@ Imports Npgsql
 
 ''' <summary>Reads and writes the test database (S3MSTEST on the PostgreSQL stand-in) directly.</summary>
 Public Module Db
-    Public Const ConnectionString As String = "Host=127.0.0.1;Database=s3mstest;Username=s3ms;Password=s3ms;Pooling=false"
+    ''' <summary>The test database: S3MSTEST, or the one S3MS_TEST_DB names.</summary>
+    Public ReadOnly DbName As String = If(Environment.GetEnvironmentVariable("S3MS_TEST_DB"), "s3mstest").ToLower
+    Public ReadOnly ConnectionString As String = "Host=127.0.0.1;Database=" & DbName & ";Username=s3ms;Password=s3ms;Pooling=false"
     ''' <summary>The program's connection setting for the test database: the runner has no config of the program's.</summary>
-    Public Const ProgramConnectionString As String = "Data Source=127.0.0.1;Initial Catalog=S3MSTEST;Integrated Security=True;User ID=s3ms;Password=s3ms"
+    Public ReadOnly ProgramConnectionString As String = "Data Source=127.0.0.1;Initial Catalog=" & DbName & ";Integrated Security=True;User ID=s3ms;Password=s3ms"
 
     Private Function Command(ByVal myConn As NpgsqlConnection, ByVal sql As String, ByVal args() As Object) As NpgsqlCommand
         Dim myCmd As New NpgsqlCommand(sql, myConn)
@@ -42,14 +44,14 @@ Public Module Db
     Public Sub DropDatabase()
         Using myConn As New NpgsqlConnection("Host=127.0.0.1;Database=postgres;Username=s3ms;Password=s3ms;Pooling=false")
             myConn.Open()
-            Call New NpgsqlCommand("DROP DATABASE IF EXISTS s3mstest WITH (FORCE)", myConn).ExecuteNonQuery()
+            Call New NpgsqlCommand("DROP DATABASE IF EXISTS " & DbName & " WITH (FORCE)", myConn).ExecuteNonQuery()
         End Using
     End Sub
 
     ''' <summary>Makes sure the database exists with the account of this run as an enabled user.</summary>
     Public Sub EnsureUser()
         Dim myMain As frmBellerophon = Nothing
-        If CInt(Scalar0("SELECT COUNT(*) FROM pg_database WHERE datname = 's3mstest'")) = 0 Then
+        If CInt(Scalar0("SELECT COUNT(*) FROM pg_database WHERE datname = '" & DbName & "'")) = 0 Then
             UI.AnswerBox("OK")
             myMain = UI.StartMain()
             UI.CloseMain(myMain)
