@@ -81,4 +81,48 @@ Public Module s3GBCode
         If myValue Is Nothing OrElse IsDBNull(myValue) OrElse myValue.ToString = "" Then Return False
         Return CBool(myValue)
     End Function
+
+    Public Function FixNullInt(ByVal myValue As Object) As Integer
+        If myValue Is Nothing OrElse IsDBNull(myValue) OrElse myValue.ToString = "" Then Return 0
+        Return CInt(myValue)
+    End Function
+
+    Public Function FixNullDbl(ByVal myValue As Object) As Double
+        If myValue Is Nothing OrElse IsDBNull(myValue) OrElse myValue.ToString = "" Then Return 0
+        Return CDbl(myValue)
+    End Function
+
+    ''' <summary>The first value of sField in sTable for the caller's WHERE text; Nothing if no row.</summary>
+    Private Function GetValue(ByVal sField As String, ByVal sTable As String, ByVal sWhere As String, ByVal myDad As frmBellerophon) As Object
+        Return New OleDbCommand("SELECT " & sField & " FROM " & sTable & " WHERE " & sWhere, myDad.myOleConnection).ExecuteScalar()
+    End Function
+
+    Public Function GetID(ByVal sField As String, ByVal sTable As String, ByVal sWhere As String, ByVal myDad As frmBellerophon) As Integer
+        Return FixNullInt(GetValue(sField, sTable, sWhere, myDad))
+    End Function
+
+    Public Function GetText(ByVal sField As String, ByVal sTable As String, ByVal sWhere As String, ByVal myDad As frmBellerophon) As String
+        Return FixNull(GetValue(sField, sTable, sWhere, myDad))
+    End Function
+
+    Public Function GetBool(ByVal sField As String, ByVal sTable As String, ByVal sWhere As String, ByVal myDad As frmBellerophon) As Boolean
+        Return FixNullBool(GetValue(sField, sTable, sWhere, myDad))
+    End Function
+
+    ''' <summary>
+    ''' Whether the user may use a form's button: granted through a security group or directly,
+    ''' less the group buttons that have an agUSERSECEX row, as the shortcuts screen reads them.
+    ''' </summary>
+    Public Function CanUserAccess(ByVal myDad As frmBellerophon, ByVal sFormName As String, ByVal sButtonName As String, ByVal sUserID As String, ByVal bFlag As Boolean) As Boolean
+        Dim myExec As New OleDbCommand("SELECT COUNT(*) FROM s3SECURITYBUTTONS INNER JOIN s3SECURITYFORMS ON s3SECURITYBUTTONS.fFORMID = s3SECURITYFORMS.SYSID " & _
+            "WHERE s3SECURITYFORMS.sFORMNAME = ? AND s3SECURITYBUTTONS.bBUTTONSYSNAME = ? AND (" & _
+            "s3SECURITYBUTTONS.SYSID IN (SELECT oOPTIONID FROM s3SECURITYACCESS WHERE USERID = ?) OR " & _
+            "(s3SECURITYBUTTONS.SYSID IN (SELECT agUSERSECGROUPBTNS.iBTNID FROM agUSERSECGROUPBTNS INNER JOIN agUSERSECINGROUPS ON agUSERSECINGROUPS.SYSUSERSECGROUPS = agUSERSECGROUPBTNS.SYSUSERSECGROUPS WHERE agUSERSECINGROUPS.iUSERID = ?) " & _
+            "AND s3SECURITYBUTTONS.SYSID NOT IN (SELECT iBTNID FROM agUSERSECEX)))", myDad.myOleConnection)
+        myExec.Parameters.AddWithValue("@FORM", sFormName)
+        myExec.Parameters.AddWithValue("@BUTTON", sButtonName)
+        myExec.Parameters.AddWithValue("@USER1", sUserID)
+        myExec.Parameters.AddWithValue("@USER2", sUserID)
+        Return CInt(myExec.ExecuteScalar()) > 0
+    End Function
 End Module
