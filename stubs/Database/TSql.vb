@@ -127,6 +127,12 @@ Namespace Global.TSqlBridge
                         If rdr.RecordsAffected >= 0 Then affected = Math.Max(affected, 0) + rdr.RecordsAffected
                     End Using
                 End Using
+                If Regex.IsMatch(stmt, "^\s*CREATE\s+DATABASE\b", RegexOptions.IgnoreCase) Then
+                    ' a database made anew (perhaps after one of that name was dropped) needs tsql.sql again
+                    SyncLock Applied
+                        Applied.Clear()
+                    End SyncLock
+                End If
                 If Regex.IsMatch(stmt, "^\s*(CREATE|ALTER|DROP)\s+TABLE\b", RegexOptions.IgnoreCase) Then
                     SyncLock DateCols
                         DateCols.Remove(conn.Host & "/" & conn.Database)

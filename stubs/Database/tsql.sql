@@ -14,6 +14,8 @@ CREATE OR REPLACE FUNCTION isnull(citext, numeric) RETURNS citext
   LANGUAGE sql IMMUTABLE AS 'SELECT coalesce($1, $2::text::citext)';
 CREATE OR REPLACE FUNCTION isnull(text, numeric) RETURNS text
   LANGUAGE sql IMMUTABLE AS 'SELECT coalesce($1, $2::text)';
+CREATE OR REPLACE FUNCTION isnull(citext, citext) RETURNS citext
+  LANGUAGE sql IMMUTABLE AS 'SELECT coalesce($1, $2)';
 
 CREATE OR REPLACE FUNCTION len(text) RETURNS integer
   LANGUAGE sql IMMUTABLE AS $$SELECT length(rtrim($1, ' '))$$;
