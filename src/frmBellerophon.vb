@@ -78,6 +78,7 @@ Public Class frmBellerophon
 
     ''' <summary>One navigation item a screen; each opens its screen through OpenScreen.</summary>
     Private Sub AddScreens()
+        AddScreen("Time and Attendance", "frmHRTimeAndAttendance")
     End Sub
 
     Private Sub AddScreen(ByVal sCaption As String, ByVal sFormName As String)
@@ -99,6 +100,13 @@ Public Class frmBellerophon
     ''' </summary>
     Public Sub OpenScreen(ByVal sFormName As String)
         Select Case sFormName
+            Case "frmHRTimeAndAttendance"
+                For Each myOpen As Control In PanelControl1.Controls
+                    If myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub
+                Next
+                Dim myScreen As New frmHRTimeAndAttendance
+                myScreen.myDad = Me
+                HostScreen(myScreen)
         End Select
     End Sub
 

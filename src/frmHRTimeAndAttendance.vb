@@ -179,7 +179,7 @@ Public Class frmHRTimeAndAttendance
                     Dim rowAttend As DataRow
                     'Get most recent in out entry
                     recStaff.MoveFirst()
-                    If Format(recStaff.Fields("dTIME").Value, "HH:mm:ss") < Format(Now.AddHours(-20), "HH:mm:ss") And Format(recStaff.Fields("dDATE").Value, "dd/MM/yyyy") < Format(Now, "dd/MM/yyyy") Then
+                    If recStaff.Fields("bSTATUS").Value = "IN" And CDate(Format(recStaff.Fields("dDATE").Value, "dd/MM/yyyy") & " " & Format(recStaff.Fields("dTIME").Value, "HH:mm:ss")) < Now.AddHours(-20) Then
                         'Assume that if the most recent status was 20 or more hours ago, the user has forgotten to sign out and the system should sign out automatically
                         Dim dteOut As Date = recStaff.Fields("dDATE").Value
                         Dim strWkDay As String = ""
@@ -357,14 +357,14 @@ Public Class frmHRTimeAndAttendance
 
             Dim intNumOccurences As Integer
             ' Example for a two-week rota: 21 days from the start gives 21 / 7 + 1 = 4 weeks,
-            ' Round(4 / 2) = 2 occurrences, and -2 * 2 + 2 + 4 = 2, i.e. week 2. When dWEEKSTART
+            ' and (4 - 1) Mod 2 + 1 = 2, i.e. week 2. When dWEEKSTART
             ' is a Monday the day count is a multiple of 7, so the division is exact.
             Dim lngNumWeeks As Long = lngNumDays / 7 + 1
 
             intNumOccurences = Math.Round(lngNumWeeks / intNumWeeks, 0, MidpointRounding.AwayFromZero)
 
 
-            iVal = -intNumOccurences * intNumWeeks + intNumWeeks + lngNumWeeks
+            iVal = (lngNumWeeks - 1) Mod intNumWeeks + 1
         Else
             iVal = 0
         End If
@@ -516,11 +516,11 @@ Public Class frmHRTimeAndAttendance
                     End Select
 
                 Else
-                    mySQLString = "SELECT TOP 1 d" & myDay & "START FROM agHRSTAFFHOURS (sSTAFFID='" & SqlText(gridviewAttend.GetDataRow(e.RowHandle).Item("Staff ID")) & "' OR sSTAFFID='-1') " & _
+                    mySQLString = "SELECT TOP 1 d" & myDay & "START FROM agHRSTAFFHOURS WHERE (sSTAFFID='" & SqlText(gridviewAttend.GetDataRow(e.RowHandle).Item("Staff ID")) & "' OR sSTAFFID='-1') " & _
                 "AND dSTART <'" & Format(Now, "MM/dd/yyyy HH:mm:ss") & "' AND dEND >'" & Format(Now, "MM/dd/yyyy HH:mm:ss") & "' ORDER BY sSTAFFID"
                     myExec.CommandText = mySQLString
                     myExec.Connection = myDad.myOleConnection
-                    Dim strExpectedIN As String = FixNull(myExec.ExecuteScalar.ToString)
+                    Dim strExpectedIN As String = FixNull(myExec.ExecuteScalar).ToString
                     If strExpectedIN <> "" Then
                         ' Zero-padded 24-hour HH:mm:ss strings sort in time order, so this text
                         ' comparison works as a time comparison. An expected start more than an
@@ -675,7 +675,7 @@ Public Class frmHRTimeAndAttendance
             End If
             If comboDepts.EditValue <> "" Then
                 blnFilter = True
-                myFilter += "AND Department ='" & SqlText(comboDepts.EditValue) & "' "
+                myFilter += "AND s3STAFFDEPARTMENTS.DEPARTMENT ='" & SqlText(comboDepts.EditValue) & "' "
             End If
             If Not timeeditTo.EditValue Is Nothing And Not dateeditTo.EditValue Is Nothing Then
                 blnFilter = True

@@ -69,24 +69,6 @@ Namespace Global.CrystalDecisions.CrystalReports.Engine
     End Class
 End Namespace
 
-Namespace Global.CrystalDecisions.CrystalReports.Engine.s3GBCode
-    Public Class GetID
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-End Namespace
-
-Namespace Global.CrystalDecisions.Shared.s3GBCode
-    Public Class FixNullInt
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class GetID
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-End Namespace
-
 Namespace Global.DevExpress.Data
     Public Enum ColumnSortOrder
         [None]
@@ -103,33 +85,10 @@ Namespace Global.DevExpress.Utils
         [False]
         [True]
     End Enum
-    Public Class FormatType
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Numeric] As Object
-    End Class
     Public Enum HorzAlignment
         [Near]
         [Center]
     End Enum
-    Public Class ImageCollection
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [ImageSize] As Object
-        Public Property [ImageStream] As Object
-        Public Property [Images] As New DevExpress.Utils.ImageCollection_Images
-    End Class
-    Public Class ImageCollectionStreamer
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class ImageCollection_Images
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Item](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
     Public Enum VertAlignment
         [Top]
         [Bottom]
@@ -195,8 +154,8 @@ Namespace Global.DevExpress.XtraBars
         Public Property [RibbonStyle] As Object
         Public Property [Visibility] As Object
         Public Property [Down] As Object
-        Public Property [Enabled] As Object
         Public Property [DropDownControl] As Object
+        Public Property [Enabled] As Object
     End Class
     Public Enum BarButtonStyle
         [DropDown]
@@ -906,13 +865,6 @@ Namespace Global.DevExpress.XtraCharts.Printing
     End Class
 End Namespace
 
-Namespace Global.DevExpress.XtraCharts.s3GBCode
-    Public Class FixNullDbl
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-End Namespace
-
 Namespace Global.DevExpress.XtraEditors.BaseCheckedListBoxControl
     Public Class CheckedIndexCollection
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1027,126 +979,12 @@ Namespace Global.DevExpress.XtraEditors
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
     End Class
-    Public Class ComboBoxEdit
-        Inherits System.Windows.Forms.Panel
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [SelectedIndexChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Public Event [Click](ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Public Event [SelectedValueChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Partial Public Class ComboBoxEdit
         Public Event [ButtonClick](ByVal sender As System.Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs)
         Public Event [EditValueChanged](ByVal sender As Object, ByVal e As System.EventArgs)
-        Public Property [Properties] As New DevExpress.XtraEditors.ComboBoxEdit_Properties
-        Public Property [EditValue] As Object
-        Public Property [SelectedIndex] As Object
-        Public Property [SelectedItem] As New DevExpress.XtraEditors.ComboBoxEdit_SelectedItem
-        Public Property [SelectedText] As Object = New DevExpress.XtraEditors.ComboBoxEdit_SelectedText
-    End Class
-    Public Class ComboBoxEdit_Properties
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Buttons] As New DevExpress.XtraEditors.ComboBoxEdit_Properties_Buttons
-        Public Property [Items] As New DevExpress.XtraEditors.ComboBoxEdit_Properties_Items
-        Public Property [TextEditStyle] As Object
-        Public Property [Appearance] As New DevExpress.XtraEditors.ComboBoxEdit_Properties_Appearance
-    End Class
-    Public Class ComboBoxEdit_Properties_Appearance
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [BackColor] As Object
-        Public Property [Options] As New DevExpress.XtraEditors.ComboBoxEdit_Properties_Appearance_Options
-    End Class
-    Public Class ComboBoxEdit_Properties_Appearance_Options
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [UseBackColor] As Object
-    End Class
-    Public Class ComboBoxEdit_Properties_Buttons
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraEditors.ComboBoxEdit_Properties_Buttons_Item
-            Get
-                Return New DevExpress.XtraEditors.ComboBoxEdit_Properties_Buttons_Item
-            End Get
-        End Property
-    End Class
-    Public Class ComboBoxEdit_Properties_Buttons_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Kind] As Object
-    End Class
-    Public Class ComboBoxEdit_Properties_Items
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Clear](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [Count] As Object
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class ComboBoxEdit_SelectedItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class ComboBoxEdit_SelectedText
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
     End Class
     Partial Public Class DateEdit
-        Public Event [EditValueChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
         Public Event [DateTimeChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Public Property [EditValue] As Object
-        Public Property [DateTime] As Object = New DevExpress.XtraEditors.DateEdit_DateTime
-        Public Property [Text] As Object
-        Public Property [Location] As Object
-        Public Property [Name] As Object
-        Public Property [Tag] As Object
-        Public Property [Size] As Object
-        Public Event [Leave](ByVal Sender As Object, ByVal e As EventArgs)
-        Public Property [Properties] As New DevExpress.XtraEditors.DateEdit_Properties
-        Public Property [TabIndex] As Object
-    End Class
-    Public Class DateEdit_DateTime
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [DayOfWeek] As Object
-        Public Function [AddDays](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class DateEdit_Properties
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [ReadOnly] As Object
-        Public Property [VistaTimeProperties] As New DevExpress.XtraEditors.DateEdit_Properties_VistaTimeProperties
-        Public Property [Buttons] As New DevExpress.XtraEditors.DateEdit_Properties_Buttons
-    End Class
-    Public Class DateEdit_Properties_Buttons
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class DateEdit_Properties_VistaTimeProperties
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Buttons] As New DevExpress.XtraEditors.DateEdit_Properties_VistaTimeProperties_Buttons
-    End Class
-    Public Class DateEdit_Properties_VistaTimeProperties_Buttons
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
     Public Class GroupControl
         Inherits System.Windows.Forms.Panel
@@ -1478,67 +1316,9 @@ Namespace Global.DevExpress.XtraEditors
         [Panel2]
         [Both]
     End Enum
-    Public Class TextEdit
-        Inherits System.Windows.Forms.Panel
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class TextEdit
         Public Event [EditValueChanged](ByVal sender As Object, ByVal e As System.EventArgs)
-        Public Event [KeyDown](ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        Public Event [Click](ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Public Property [Properties] As New DevExpress.XtraEditors.TextEdit_Properties
-        Public Property [EditValue] As Object
         Public Property [ToolTip] As Object
-    End Class
-    Public Class TextEdit_Properties
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Appearance] As New DevExpress.XtraEditors.TextEdit_Properties_Appearance
-        Public Property [ReadOnly] As Object
-        Public Property [BorderStyle] As Object
-        Public Property [MaxLength] As Object
-    End Class
-    Public Class TextEdit_Properties_Appearance
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Font] As Object
-        Public Property [Options] As New DevExpress.XtraEditors.TextEdit_Properties_Appearance_Options
-        Public Property [TextOptions] As New DevExpress.XtraEditors.TextEdit_Properties_Appearance_TextOptions
-        Public Property [BackColor] As Object
-    End Class
-    Public Class TextEdit_Properties_Appearance_Options
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [UseFont] As Object
-        Public Property [UseTextOptions] As Object
-        Public Property [UseBackColor] As Object
-    End Class
-    Public Class TextEdit_Properties_Appearance_TextOptions
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [HAlignment] As Object
-    End Class
-    Partial Public Class TimeEdit
-        Public Event [EditValueChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Public Property [Time] As Object
-        Public Property [EditValue] As Object
-        Public Property [Enabled] As Object
-        Public Property [Properties] As New DevExpress.XtraEditors.TimeEdit_Properties
-        Public Property [Location] As Object
-        Public Property [Name] As Object
-        Public Property [Size] As Object
-        Public Property [TabIndex] As Object
-    End Class
-    Public Class TimeEdit_Properties
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Buttons] As New DevExpress.XtraEditors.TimeEdit_Properties_Buttons
-    End Class
-    Public Class TimeEdit_Properties_Buttons
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
     Public Class XtraScrollableControl
         Inherits System.Windows.Forms.Panel
@@ -1629,10 +1409,6 @@ Namespace Global.DevExpress.XtraEditors.Controls
 End Namespace
 
 Namespace Global.DevExpress.XtraEditors.Repository
-    Public Class RepositoryItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
     Public Class RepositoryItemButtonEdit
         Inherits DevExpress.XtraEditors.Repository.RepositoryItem
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1675,14 +1451,22 @@ Namespace Global.DevExpress.XtraEditors.Repository
         Public Property [UseBackColor] As Object
         Public Property [UseBorderColor] As Object
     End Class
-    Public Class RepositoryItemComboBox
-        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
+    Partial Public Class RepositoryItemComboBox
+        Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemComboBox_Buttons
+        Public Property [AutoHeight] As Object
+        Public Property [TextEditStyle] As Object
+        Public Property [Appearance] As New DevExpress.XtraEditors.Repository.RepositoryItemComboBox_Appearance
+    End Class
+    Public Class RepositoryItemComboBox_Appearance
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
-        Public Property [Items] As New DevExpress.XtraEditors.Repository.RepositoryItemComboBox_Items
-        Public Property [AutoHeight] As Object
-        Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemComboBox_Buttons
-        Public Property [Name] As Object
+        Public Property [BackColor] As Object
+        Public Property [Options] As New DevExpress.XtraEditors.Repository.RepositoryItemComboBox_Appearance_Options
+    End Class
+    Public Class RepositoryItemComboBox_Appearance_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseBackColor] As Object
     End Class
     Public Class RepositoryItemComboBox_Buttons
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1690,36 +1474,24 @@ Namespace Global.DevExpress.XtraEditors.Repository
         Public Function [AddRange](ByVal ParamArray args() As Object) As Object
             Return Nothing
         End Function
+        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraEditors.Repository.RepositoryItemComboBox_Buttons_Item
+            Get
+                Return New DevExpress.XtraEditors.Repository.RepositoryItemComboBox_Buttons_Item
+            End Get
+        End Property
     End Class
-    Public Class RepositoryItemComboBox_Items
+    Public Class RepositoryItemComboBox_Buttons_Item
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
-        Public Function [Contains](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [Count] As Object
-        Public Function [Clear](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [IndexOf](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
+        Public Property [Kind] As Object
     End Class
-    Public Class RepositoryItemDateEdit
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [VistaTimeProperties] As New DevExpress.XtraEditors.Repository.RepositoryItemDateEdit_VistaTimeProperties
+    Partial Public Class RepositoryItemDateEdit
         Public Property [AutoHeight] As Object
         Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemDateEdit_Buttons
-        Public Property [Name] As Object
         Public Property [AllowNullInput] As Object
         Public Property [NullDate] As Object
+        Public Property [ReadOnly] As Object
         Public Property [Mask] As New DevExpress.XtraEditors.Repository.RepositoryItemDateEdit_Mask
-        Public Property [DisplayFormat] As New DevExpress.XtraEditors.Repository.RepositoryItemDateEdit_DisplayFormat
-        Public Property [EditFormat] As New DevExpress.XtraEditors.Repository.RepositoryItemDateEdit_EditFormat
     End Class
     Public Class RepositoryItemDateEdit_Buttons
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1728,33 +1500,11 @@ Namespace Global.DevExpress.XtraEditors.Repository
             Return Nothing
         End Function
     End Class
-    Public Class RepositoryItemDateEdit_DisplayFormat
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [FormatString] As Object
-    End Class
-    Public Class RepositoryItemDateEdit_EditFormat
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [FormatString] As Object
-    End Class
     Public Class RepositoryItemDateEdit_Mask
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
         Public Property [EditMask] As Object
         Public Property [UseMaskAsDisplayFormat] As Object
-    End Class
-    Public Class RepositoryItemDateEdit_VistaTimeProperties
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemDateEdit_VistaTimeProperties_Buttons
-    End Class
-    Public Class RepositoryItemDateEdit_VistaTimeProperties_Buttons
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
     Public Class RepositoryItemFontEdit
         Inherits DevExpress.XtraEditors.Repository.RepositoryItem
@@ -1824,12 +1574,6 @@ Namespace Global.DevExpress.XtraEditors.Repository
             Return Nothing
         End Function
     End Class
-    Public Class RepositoryItemPictureEdit
-        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Name] As Object
-    End Class
     Public Class RepositoryItemPopupContainerEdit
         Inherits DevExpress.XtraEditors.Repository.RepositoryItem
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1861,42 +1605,44 @@ Namespace Global.DevExpress.XtraEditors.Repository
         End Sub
         Public Property [Name] As Object
     End Class
-    Public Class RepositoryItemTextEdit
-        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class RepositoryItemTextEdit
         Public Event [KeyDown](ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         Public Property [AutoHeight] As Object
-        Public Property [DisplayFormat] As New DevExpress.XtraEditors.Repository.RepositoryItemTextEdit_DisplayFormat
-        Public Property [EditFormat] As New DevExpress.XtraEditors.Repository.RepositoryItemTextEdit_EditFormat
-        Public Property [Name] As Object
+        Public Property [Appearance] As New DevExpress.XtraEditors.Repository.RepositoryItemTextEdit_Appearance
+        Public Property [ReadOnly] As Object
+        Public Property [BorderStyle] As Object
+        Public Property [MaxLength] As Object
     End Class
-    Public Class RepositoryItemTextEdit_DisplayFormat
+    Public Class RepositoryItemTextEdit_Appearance
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
-        Public Property [FormatType] As Object
+        Public Property [Font] As Object
+        Public Property [Options] As New DevExpress.XtraEditors.Repository.RepositoryItemTextEdit_Appearance_Options
+        Public Property [TextOptions] As New DevExpress.XtraEditors.Repository.RepositoryItemTextEdit_Appearance_TextOptions
+        Public Property [BackColor] As Object
     End Class
-    Public Class RepositoryItemTextEdit_EditFormat
+    Public Class RepositoryItemTextEdit_Appearance_Options
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
-        Public Property [FormatType] As Object
+        Public Property [UseFont] As Object
+        Public Property [UseTextOptions] As Object
+        Public Property [UseBackColor] As Object
     End Class
-    Public Class RepositoryItemTimeEdit
+    Public Class RepositoryItemTextEdit_Appearance_TextOptions
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
+        Public Property [HAlignment] As Object
+    End Class
+    Partial Public Class RepositoryItemTimeEdit
+        Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemTimeEdit_Buttons
         Public Property [Mask] As New DevExpress.XtraEditors.Repository.RepositoryItemTimeEdit_Mask
-        Public Property [DisplayFormat] As New DevExpress.XtraEditors.Repository.RepositoryItemTimeEdit_DisplayFormat
-        Public Property [EditFormat] As New DevExpress.XtraEditors.Repository.RepositoryItemTimeEdit_EditFormat
     End Class
-    Public Class RepositoryItemTimeEdit_DisplayFormat
+    Public Class RepositoryItemTimeEdit_Buttons
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
-        Public Property [FormatString] As Object
-    End Class
-    Public Class RepositoryItemTimeEdit_EditFormat
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [FormatString] As Object
+        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
     End Class
     Public Class RepositoryItemTimeEdit_Mask
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1907,10 +1653,6 @@ Namespace Global.DevExpress.XtraEditors.Repository
 End Namespace
 
 Namespace Global.DevExpress.XtraEditors.s3GBCode
-    Public Class FixNullDbl
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
     Public Class cnstINTERNAL
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
@@ -2276,193 +2018,52 @@ Namespace Global.DevExpress.XtraGauges.Win.Gauges.Linear
 End Namespace
 
 Namespace Global.DevExpress.XtraGrid.Columns
+    Partial Public Class GridColumn
+        Public Property [AppearanceCell] As New DevExpress.XtraGrid.Columns.GridColumn_AppearanceCell
+        Public Property [GroupIndex] As Object
+        Public Property [SortOrder] As Object
+        Public Property [ColumnHandle] As Object
+    End Class
     Public Class GridColumnSortInfo
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
         Public Property [SortOrder] As Object
     End Class
+    Public Class GridColumn_AppearanceCell
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [TextOptions] As New DevExpress.XtraGrid.Columns.GridColumn_AppearanceCell_TextOptions
+    End Class
+    Public Class GridColumn_AppearanceCell_TextOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [HAlignment] As Object
+    End Class
 End Namespace
 
 Namespace Global.DevExpress.XtraGrid
-    Public Class GridControl
-        Inherits System.Windows.Forms.Panel
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [Click](ByVal sender As Object, ByVal e As System.EventArgs)
-        Public Event [MouseClick](ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Partial Public Class GridControl
         Public Property [EmbeddedNavigator] As New DevExpress.XtraGrid.GridControl_EmbeddedNavigator
-        Public Property [MainView] As Object
-        Public Property [ViewCollection] As New DevExpress.XtraGrid.GridControl_ViewCollection
-        Public Property [DataSource] As Object
-        Public Event [ViewRegistered](ByVal sender As Object, ByVal e As System.EventArgs)
-        Public Function [RefreshDataSource](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [RepositoryItems] As New DevExpress.XtraGrid.GridControl_RepositoryItems
     End Class
     Public Class GridControl_EmbeddedNavigator
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
         Public Property [Name] As Object
     End Class
-    Public Class GridControl_RepositoryItems
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class GridControl_ViewCollection
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class ViewOperationEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [View] As Object
-    End Class
-    Public Delegate Sub ViewOperationEventHandler(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.ViewOperationEventArgs)
 End Namespace
 
 Namespace Global.DevExpress.XtraGrid.Views.Base
-    Public Class BaseView
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class ColumnViewOptionsBehavior
+        Public Property [FieldAutoHeight] As Object
     End Class
-    Public Class CellValueChangedEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [RowHandle] As Object
-    End Class
-    Public Class FocusedColumnChangedEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [FocusedColumn] As New DevExpress.XtraGrid.Views.Base.FocusedColumnChangedEventArgs_FocusedColumn
-    End Class
-    Public Class FocusedColumnChangedEventArgs_FocusedColumn
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [ColumnHandle] As Object
-        Public Property [Caption] As Object
-    End Class
-    Public Class FocusedRowChangedEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [FocusedRowHandle] As Object
-    End Class
-    Public Class RowCellCustomDrawEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Column] As New DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs_Column
-        Public Property [Appearance] As New DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs_Appearance
-    End Class
-    Public Class RowCellCustomDrawEventArgs_Appearance
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Font] As Object
-    End Class
-    Public Class RowCellCustomDrawEventArgs_Column
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Caption] As Object
-    End Class
-    Public Enum ScrollVisibility
-        [Auto]
-    End Enum
 End Namespace
 
 Namespace Global.DevExpress.XtraGrid.Views.Card
-    Public Class CardCaptionCustomDrawEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [RowHandle] As Object
-        Public Property [Cache] As New DevExpress.XtraGrid.Views.Card.CardCaptionCustomDrawEventArgs_Cache
-        Public Property [Bounds] As Object
-        Public Property [Graphics] As Object = New DevExpress.XtraGrid.Views.Card.CardCaptionCustomDrawEventArgs_Graphics
-        Public Property [Appearance] As New DevExpress.XtraGrid.Views.Card.CardCaptionCustomDrawEventArgs_Appearance
-        Public Property [Handled] As Object
-    End Class
-    Public Class CardCaptionCustomDrawEventArgs_Appearance
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [DrawString](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class CardCaptionCustomDrawEventArgs_Cache
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [GetGradientBrush](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class CardCaptionCustomDrawEventArgs_Graphics
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [FillRectangle](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class CardView
-        Inherits DevExpress.XtraGrid.Views.Base.BaseView
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [CustomDrawCardFieldValue](ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs)
-        Public Event [CustomDrawCardCaption](ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Card.CardCaptionCustomDrawEventArgs)
+    Partial Public Class CardView
         Public Property [FocusedCardTopFieldIndex] As Object
-        Public Property [GridControl] As Object
-        Public Property [Name] As Object
-        Public Property [OptionsBehavior] As New DevExpress.XtraGrid.Views.Card.CardView_OptionsBehavior
         Public Property [OptionsView] As New DevExpress.XtraGrid.Views.Card.CardView_OptionsView
         Public Property [VertScrollVisibility] As Object
         Public Property [ViewCaption] As Object
-        Public Property [Columns] As New DevExpress.XtraGrid.Views.Card.CardView_Columns
-        Public Function [GetDataRow](ByVal ParamArray args() As Object) As DevExpress.XtraGrid.Views.Card.CardView_GetDataRow
-            Return New DevExpress.XtraGrid.Views.Card.CardView_GetDataRow
-        End Function
-        Public Property [FocusedRowHandle] As Object
-    End Class
-    Public Class CardView_Columns
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Count] As Object
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraGrid.Views.Card.CardView_Columns_Item
-            Get
-                Return New DevExpress.XtraGrid.Views.Card.CardView_Columns_Item
-            End Get
-        End Property
-    End Class
-    Public Class CardView_Columns_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [ColumnEdit] As Object
-        Public Property [Visible] As Object
-    End Class
-    Public Class CardView_GetDataRow
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Item](ByVal ParamArray args() As Object) As DevExpress.XtraGrid.Views.Card.CardView_GetDataRow_Item
-            Return New DevExpress.XtraGrid.Views.Card.CardView_GetDataRow_Item
-        End Function
-    End Class
-    Public Class CardView_GetDataRow_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class CardView_OptionsBehavior
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Editable] As Object
-        Public Property [FieldAutoHeight] As Object
     End Class
     Public Class CardView_OptionsView
         Public Sub New(ByVal ParamArray args() As Object)
@@ -2476,46 +2077,19 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
     Public Enum DrawFocusRectStyle
         [RowFocus]
     End Enum
-    Public Class GridView
-        Inherits DevExpress.XtraGrid.Views.Base.BaseView
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [FocusedRowChanged](ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs)
-        Public Event [Click](ByVal sender As Object, ByVal e As System.EventArgs)
+    Partial Public Class GridView
         Public Event [EndSorting](ByVal sender As System.Object, ByVal e As System.EventArgs)
         Public Event [SelectionChanged](ByVal sender As Object, ByVal e As DevExpress.Data.SelectionChangedEventArgs)
         Public Event [StartSorting](ByVal sender As Object, ByVal e As System.EventArgs)
-        Public Event [DoubleClick](ByVal sender As Object, ByVal e As System.EventArgs)
-        Public Event [CellValueChanged](ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs)
-        Public Event [FocusedColumnChanged](ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedColumnChangedEventArgs)
         Public Event [RowCellStyle](ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.RowCellStyleEventArgs)
         Public Event [RowStyle](ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.RowStyleEventArgs)
         Public Property [FocusRectStyle] As Object
-        Public Property [GridControl] As Object
-        Public Property [Name] As Object
-        Public Property [OptionsBehavior] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsBehavior
         Public Property [OptionsSelection] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsSelection
         Public Property [OptionsView] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsView
         Public Property [SelectedRowsCount] As Object
         Public Property [GetSelectedRows] As Object
-        Public Function [GetDataRow](ByVal ParamArray args() As Object) As Object
-            Return New DevExpress.XtraGrid.Views.Grid.GridView_GetDataRow
-        End Function
-        Public Property [FocusedRowHandle] As Object
-        Public Property [Columns] As New DevExpress.XtraGrid.Views.Grid.GridView_Columns
         Public Property [OptionsCustomization] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsCustomization
-        Public Event [DataSourceChanged](ByVal sender As Object, ByVal e As System.EventArgs)
         Public Function [ClearSelection](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [RowCount] As Object
-        Public Function [RefreshData](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [GetRow](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [PopulateColumns](ByVal ParamArray args() As Object) As Object
             Return Nothing
         End Function
         Public Function [SelectAll](ByVal ParamArray args() As Object) As Object
@@ -2523,10 +2097,6 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
         End Function
         Public Function [CopyToClipboard](ByVal ParamArray args() As Object) As Object
             Return Nothing
-        End Function
-        Public Property [FocusedColumn] As New DevExpress.XtraGrid.Views.Grid.GridView_FocusedColumn
-        Public Function [GetRowCellValue](ByVal ParamArray args() As Object) As Object
-            Return New DevExpress.XtraGrid.Views.Grid.GridView_GetRowCellValue
         End Function
         Public Function [IsRowSelected](ByVal ParamArray args() As Object) As Object
             Return Nothing
@@ -2573,84 +2143,6 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
         Public Property [HAlignment] As Object
-    End Class
-    Public Class GridView_Columns
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Clear](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [Count] As Object
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraGrid.Views.Grid.GridView_Columns_Item
-            Get
-                Return New DevExpress.XtraGrid.Views.Grid.GridView_Columns_Item
-            End Get
-        End Property
-    End Class
-    Public Class GridView_Columns_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Visible] As Object
-        Public Property [Caption] As Object = New DevExpress.XtraGrid.Views.Grid.GridView_Columns_Item_Caption
-        Public Property [VisibleIndex] As Object
-        Public Property [AbsoluteIndex] As Object
-        Public Property [AppearanceCell] As New DevExpress.XtraGrid.Views.Grid.GridView_Columns_Item_AppearanceCell
-        Public Property [DisplayFormat] As New DevExpress.XtraGrid.Views.Grid.GridView_Columns_Item_DisplayFormat
-        Public Property [SortOrder] As Object
-        Public Property [GroupIndex] As Object
-        Public Property [Name] As Object = New DevExpress.XtraGrid.Views.Grid.GridView_Columns_Item_Name
-        Public Property [ColumnEdit] As Object
-        Public Property [Width] As Object
-    End Class
-    Public Class GridView_Columns_Item_AppearanceCell
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [TextOptions] As New DevExpress.XtraGrid.Views.Grid.GridView_Columns_Item_AppearanceCell_TextOptions
-    End Class
-    Public Class GridView_Columns_Item_AppearanceCell_TextOptions
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [HAlignment] As Object
-    End Class
-    Public Class GridView_Columns_Item_Caption
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class GridView_Columns_Item_DisplayFormat
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [FormatString] As Object
-    End Class
-    Public Class GridView_Columns_Item_Name
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class GridView_FocusedColumn
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [VisibleIndex] As Object
-        Public Property [ColumnHandle] As Object
-        Public Property [Caption] As Object
-    End Class
-    Public Class GridView_GetDataRow
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Item](ByVal ParamArray args() As Object) As DevExpress.XtraGrid.Views.Grid.GridView_GetDataRow_Item
-            Return New DevExpress.XtraGrid.Views.Grid.GridView_GetDataRow_Item
-        End Function
-    End Class
-    Public Class GridView_GetDataRow_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class GridView_GetRowCellValue
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class GridView_OptionsBehavior
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Editable] As Object
     End Class
     Public Class GridView_OptionsCustomization
         Public Sub New(ByVal ParamArray args() As Object)
@@ -2755,13 +2247,6 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
         End Sub
     End Class
     Public Class frmCustServScheduler_schedJobs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-End Namespace
-
-Namespace Global.DevExpress.XtraGrid.Views.Grid.s3GBCode
-    Public Class FixNullDbl
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
     End Class
@@ -3077,47 +2562,14 @@ Namespace Global.DevExpress.XtraTab
     Public Enum TabHeaderLocation
         [Top]
     End Enum
-    Public Class TabPageChangedEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Page] As Object = New DevExpress.XtraTab.TabPageChangedEventArgs_Page
-    End Class
-    Public Class TabPageChangedEventArgs_Page
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Name] As Object
-        Public Property [Text] As Object
-    End Class
-    Public Class TabPageChangingEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Page] As Object
-    End Class
-    Public Class XtraTabControl
-        Inherits System.Windows.Forms.Panel
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [SelectedPageChanged](ByVal sender As Object, ByVal e As DevExpress.XtraTab.TabPageChangedEventArgs)
-        Public Event [SelectedPageChanging](ByVal sender As Object, ByVal e As DevExpress.XtraTab.TabPageChangingEventArgs)
-        Public Event [Click](ByVal sender As Object, ByVal e As System.EventArgs)
+    Partial Public Class XtraTabControl
+        Public Property [BorderStyle] As Object
         Public Property [BorderStylePage] As Object
-        Public Property [SelectedTabPage] As Object = New DevExpress.XtraTab.XtraTabControl_SelectedTabPage
-        Public Property [TabPages] As New DevExpress.XtraTab.XtraTabControl_TabPages
         Public Property [AppearancePage] As New DevExpress.XtraTab.XtraTabControl_AppearancePage
         Public Property [HeaderButtons] As Object
         Public Property [HeaderButtonsShowMode] As Object
         Public Property [HeaderLocation] As Object
-        Public Property [MultiLine] As Object
-        Public Property [Appearance] As New DevExpress.XtraTab.XtraTabControl_Appearance
         Public Property [LookAndFeel] As New DevExpress.XtraTab.XtraTabControl_LookAndFeel
-    End Class
-    Public Class XtraTabControl_Appearance
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [BackColor] As Object
-        Public Property [Options] As New DevExpress.XtraTab.XtraTabControl_Appearance_Options
     End Class
     Public Class XtraTabControl_AppearancePage
         Public Sub New(ByVal ParamArray args() As Object)
@@ -3152,87 +2604,10 @@ Namespace Global.DevExpress.XtraTab
         End Sub
         Public Property [WordWrap] As Object
     End Class
-    Public Class XtraTabControl_Appearance_Options
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [UseBackColor] As Object
-    End Class
     Public Class XtraTabControl_LookAndFeel
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
         Public Property [SkinName] As Object
-    End Class
-    Public Class XtraTabControl_SelectedTabPage
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Name] As Object
-        Public Function [Controls](ByVal ParamArray args() As Object) As DevExpress.XtraTab.XtraTabControl_SelectedTabPage_Controls
-            Return New DevExpress.XtraTab.XtraTabControl_SelectedTabPage_Controls
-        End Function
-    End Class
-    Public Class XtraTabControl_SelectedTabPage_Controls
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class XtraTabControl_TabPages
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraTab.XtraTabControl_TabPages_Item
-            Get
-                Return New DevExpress.XtraTab.XtraTabControl_TabPages_Item
-            End Get
-        End Property
-        Public Property [Count] As Object
-    End Class
-    Public Class XtraTabControl_TabPages_Item
-        Inherits DevExpress.XtraTab.XtraTabPage
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Controls](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class XtraTabPage
-        Inherits DevExpress.XtraTab.XtraTabControl_SelectedTabPage
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [Paint](ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
-        Public Function [SuspendLayout](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [Controls] As New DevExpress.XtraTab.XtraTabPage_Controls
-        Public Property [Name] As Object
-        Public Property [Size] As Object
-        Public Property [Text] As Object
-        Public Function [ResumeLayout](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [PerformLayout](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [PageVisible] As Object
-        Public Property [PageEnabled] As Object
-    End Class
-    Public Class XtraTabPage_Controls
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [Count] As Object
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraTab.XtraTabPage_Controls_Item
-            Get
-                Return New DevExpress.XtraTab.XtraTabPage_Controls_Item
-            End Get
-        End Property
-    End Class
-    Public Class XtraTabPage_Controls_Item
-        Inherits DevExpress.XtraGrid.Views.Grid.frmCustServScheduler
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
     End Class
 End Namespace
 
@@ -3556,10 +2931,6 @@ End Namespace
 
 Namespace Global.IDAutomation.Windows.Forms.LinearBarCode.s3GBCode
     Public Class CheckString
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class GetID
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
     End Class
