@@ -20,6 +20,7 @@ Public Module Db
     Public Function Exec(ByVal sql As String, ByVal ParamArray args() As Object) As Integer
         Using myConn As New NpgsqlConnection(ConnectionString)
             myConn.Open()
+            If bReload Then myConn.ReloadTypes() : bReload = False
             Return Command(myConn, sql, args).ExecuteNonQuery()
         End Using
     End Function
@@ -27,6 +28,7 @@ Public Module Db
     Public Function Scalar(ByVal sql As String, ByVal ParamArray args() As Object) As Object
         Using myConn As New NpgsqlConnection(ConnectionString)
             myConn.Open()
+            If bReload Then myConn.ReloadTypes() : bReload = False
             Return Command(myConn, sql, args).ExecuteScalar()
         End Using
     End Function
@@ -34,14 +36,19 @@ Public Module Db
     Public Function Rows(ByVal sql As String, ByVal ParamArray args() As Object) As DataTable
         Using myConn As New NpgsqlConnection(ConnectionString)
             myConn.Open()
+            If bReload Then myConn.ReloadTypes() : bReload = False
             Dim myTable As New DataTable
             myTable.Load(Command(myConn, sql, args).ExecuteReader())
             Return myTable
         End Using
     End Function
 
+    ' After a drop, the types of the database made anew (citext) have new ids: read them again.
+    Private bReload As Boolean
+
     ''' <summary>Drops the test database, so the next start creates it from the resources.</summary>
     Public Sub DropDatabase()
+        bReload = True
         Using myConn As New NpgsqlConnection("Host=127.0.0.1;Database=postgres;Username=s3ms;Password=s3ms;Pooling=false")
             myConn.Open()
             Call New NpgsqlCommand("DROP DATABASE IF EXISTS " & DbName & " WITH (FORCE)", myConn).ExecuteNonQuery()
