@@ -79,6 +79,7 @@ Public Class frmBellerophon
     ''' <summary>One navigation item a screen; each opens its screen through OpenScreen.</summary>
     Private Sub AddScreens()
         AddScreen("Time and Attendance", "frmHRTimeAndAttendance")
+        AddScreen("Sales Map", "frmMapAnal")
     End Sub
 
     Private Sub AddScreen(ByVal sCaption As String, ByVal sFormName As String)
@@ -107,6 +108,16 @@ Public Class frmBellerophon
                 Dim myScreen As New frmHRTimeAndAttendance
                 myScreen.myDad = Me
                 HostScreen(myScreen)
+            Case "frmMapAnal"
+                For Each myOpen As Control In PanelControl1.Controls
+                    If myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub
+                Next
+                Dim f As New frmMapAnal
+                f.myDad = Me
+                f.myMum = Me
+                bGeograph = True
+                HostScreen(f)
+                f.FrmStart()
         End Select
     End Sub
 

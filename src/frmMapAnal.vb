@@ -730,8 +730,8 @@ Public Class frmMapAnal
         Try
             myRs.ActiveConnection = myDad.myConnection
             myRs.Open(SQL)
-            myRs.MoveFirst()
             tvPostCode.Nodes.Clear()
+            myRs.MoveFirst()
             Dim myPCode As String = ""
             Dim myArea As String = ""
             Dim myColour As System.Drawing.Color = Color.White
@@ -756,7 +756,7 @@ Public Class frmMapAnal
                         Log = tvPostCode.Nodes(myPCode).Text & " : " & GetTOWN(myPCode) & " : " & myTotOrders.ToString
                         ' This pads the line to 50 characters so the counts line up in the
                         ' fixed-width Courier New font of tvPostCode.
-                        Log = Log & Mid("                                                        ", 1, 50 - Log.Length)
+                        Log = Log & Mid("                                                        ", 1, Math.Max(0, 50 - Log.Length))
                         tvPostCode.Nodes(myPCode).Text = Log
                         myTotOrders = 0
                     End If
@@ -773,6 +773,7 @@ Public Class frmMapAnal
                 End If
                 myRs.MoveNext()
             End While
+            If Not (myPCode = "") Then tvPostCode.Nodes(myPCode).Text &= " : " & GetTOWN(myPCode) & " : " & myTotOrders.ToString
 
         Catch ex As Exception
 

@@ -125,4 +125,14 @@ Public Module s3GBCode
         myExec.Parameters.AddWithValue("@USER2", sUserID)
         Return CInt(myExec.ExecuteScalar()) > 0
     End Function
+
+    ''' <summary>The application's standard colour (the screens' gradients and splitters).</summary>
+    Public stdCRed As Integer = 150
+    Public stdCGreen As Integer = 161
+    Public stdCBlue As Integer = 207
+
+    ''' <summary>Gives a screen the application's look: its back colour is the standard colour.</summary>
+    Public Sub Skin(ByVal myForm As Form)
+        myForm.BackColor = Color.FromArgb(stdCRed, stdCGreen, stdCBlue)
+    End Sub
 End Module

@@ -2627,35 +2627,17 @@ Namespace Global.Dundas.Maps.WinControl
     Public Enum GradientType
         [DiagonalLeft]
     End Enum
-    Public Class Legend
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class Legend
         Public Property [BackColor] As Object
         Public Property [BackShadowOffset] As Object
         Public Property [BorderWidth] As Object
         Public Property [HeaderSeparatorColor] As Object
         Public Property [ItemColumnSeparatorColor] As Object
         Public Property [Location] As New Dundas.Maps.WinControl.Legend_Location
-        Public Property [Name] As Object
         Public Property [Size] As New Dundas.Maps.WinControl.Legend_Size
         Public Property [TextColor] As Object
         Public Property [TitleColor] As Object
         Public Property [TitleSeparatorColor] As Object
-        Public Property [Title] As Object
-        Public Property [Items] As New Dundas.Maps.WinControl.Legend_Items
-    End Class
-    Public Class LegendItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Text] As Object
-        Public Property [Color] As Object
-    End Class
-    Public Class Legend_Items
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
     Public Class Legend_Location
         Public Sub New(ByVal ParamArray args() As Object)
@@ -2668,27 +2650,17 @@ Namespace Global.Dundas.Maps.WinControl
         Public Property [Height] As Object
         Public Property [Width] As Object
     End Class
-    Public Class MapControl
-        Inherits System.Windows.Forms.Panel
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class MapControl
         Public Property [ColorSwatchPanel] As New Dundas.Maps.WinControl.MapControl_ColorSwatchPanel
         Public Property [DistanceScalePanel] As New Dundas.Maps.WinControl.MapControl_DistanceScalePanel
         Public Property [GridUnderContent] As Object
-        Public Property [Legends] As New Dundas.Maps.WinControl.MapControl_Legends
         Public Property [Meridians] As New Dundas.Maps.WinControl.MapControl_Meridians
         Public Property [NavigationPanel] As New Dundas.Maps.WinControl.MapControl_NavigationPanel
         Public Property [Parallels] As New Dundas.Maps.WinControl.MapControl_Parallels
         Public Property [Projection] As Object
         Public Property [ShapeFields] As New Dundas.Maps.WinControl.MapControl_ShapeFields
         Public Property [ShapeRules] As New Dundas.Maps.WinControl.MapControl_ShapeRules
-        Public Property [Shapes] As New Dundas.Maps.WinControl.MapControl_Shapes
-        Public Property [Viewport] As New Dundas.Maps.WinControl.MapControl_Viewport
         Public Property [ZoomPanel] As New Dundas.Maps.WinControl.MapControl_ZoomPanel
-        Public Property [Symbols] As New Dundas.Maps.WinControl.MapControl_Symbols
-        Public Function [CenterView](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
     Public Class MapControl_ColorSwatchPanel
         Public Sub New(ByVal ParamArray args() As Object)
@@ -2726,16 +2698,6 @@ Namespace Global.Dundas.Maps.WinControl
         End Sub
         Public Property [X] As Object
         Public Property [Y] As Object
-    End Class
-    Public Class MapControl_Legends
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [Clear](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
     Public Class MapControl_Meridians
         Public Sub New(ByVal ParamArray args() As Object)
@@ -2775,59 +2737,6 @@ Namespace Global.Dundas.Maps.WinControl
             Return Nothing
         End Function
     End Class
-    Public Class MapControl_Shapes
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class MapControl_Symbols
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As Dundas.Maps.WinControl.MapControl_Symbols_Item
-            Get
-                Return New Dundas.Maps.WinControl.MapControl_Symbols_Item
-            End Get
-        End Property
-        Public Function [Clear](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class MapControl_Symbols_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [MarkerStyle] As Object
-        Public Property [BorderColor] As Object
-        Public Property [BorderStyle] As Object
-        Public Property [BorderWidth] As Object
-        Public Property [Color] As Object
-        Public Property [Text] As Object
-        Public Property [TextAlignment] As Object
-        Public Property [X] As Object
-        Public Property [Y] As Object
-        Public Property [Width] As Object
-        Public Property [Height] As Object
-        Public Property [Offset] As New Dundas.Maps.WinControl.MapControl_Symbols_Item_Offset
-    End Class
-    Public Class MapControl_Symbols_Item_Offset
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [X] As Object
-        Public Property [Y] As Object
-    End Class
-    Public Class MapControl_Viewport
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [BackColor] As Object
-        Public Property [BackGradientType] As Object
-        Public Property [BackSecondaryColor] As Object
-        Public Property [EnablePanning] As Object
-        Public Property [Zoom] As Object
-    End Class
     Public Class MapControl_ZoomPanel
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
@@ -2854,42 +2763,19 @@ Namespace Global.Dundas.Maps.WinControl
         Public Property [Height] As Object
         Public Property [Width] As Object
     End Class
-    Public Enum MapDashStyle
-        [Solid]
-    End Enum
-    Public Class MapPoint
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [X] As Object
-        Public Property [Y] As Object
-    End Class
-    Public Class MarkerStyle
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Circle] As Object
-        Public Property [Diamond] As Object
+    Partial Public Class MapViewport
+        Public Property [BackColor] As Object
+        Public Property [BackGradientType] As Object
+        Public Property [BackSecondaryColor] As Object
+        Public Property [EnablePanning] As Object
     End Class
     Public Enum PanelDockStyle
         [Top]
         [Right]
     End Enum
-    Public Class Projection
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Bonne] As Object
-    End Class
-    Public Enum SegmentType
-        [Polygon]
-    End Enum
-    Public Class Shape
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class Shape
         Public Property [EncodedShapeData] As Object
         Public Property [FieldData] As Object
-        Public Property [Name] As Object
-        Public Function [AddSegments](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
     Public Class ShapeRule
         Public Sub New(ByVal ParamArray args() As Object)
@@ -2903,17 +2789,6 @@ Namespace Global.Dundas.Maps.WinControl
         Public Function [Add](ByVal ParamArray args() As Object) As Object
             Return Nothing
         End Function
-    End Class
-    Public Class ShapeSegment
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Type] As Object
-        Public Property [Length] As Object
-    End Class
-    Public Class TextAlignment
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Bottom] As Object
     End Class
     Public Enum ZoomPanelStyle
         [CircularButtons]
