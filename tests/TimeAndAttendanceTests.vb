@@ -95,4 +95,118 @@ Public Class TimeAndAttendanceTests
         UI.CloseMain(myMain)
     End Sub
 
+    <Fact>
+    Public Sub StaleInIsSignedOutOnceAtThatDaysRotaFinish()
+        NewData()
+        AddStaff("TA4", 94, "Dan", "Stale", 1, 1)
+        Dim dLast As Date = Today.AddDays(-3).AddHours(9)
+        Db.Exec("UPDATE aghrstaffhours SET d" & dLast.DayOfWeek.ToString.Substring(0, 3) & "fin = '1900-01-01 17:30:00' WHERE sstaffid = 'TA4'")
+        AddMove(1, "TA4", "IN", dLast)
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myScreen As frmHRTimeAndAttendance = OpenScreen(myMain)
+        Dim myRows As DataTable = Db.Rows("SELECT * FROM aghrinout WHERE sstaffid = 'TA4' ORDER BY syshrinout")
+        Assert.Equal(2, myRows.Rows.Count)
+        Assert.Equal("OUT", myRows.Rows(1)("bstatus"))
+        Assert.Equal(New Date(1900, 1, 1, 17, 30, 0), myRows.Rows(1)("dtime"))
+        Assert.Equal(dLast.Date, myRows.Rows(1)("ddate"))
+        Assert.True(CLng(myRows.Rows(1)("syshrinout")) > 1000)
+        Assert.Equal("17:30:00", myScreen.gridviewAttend.GetRowCellValue(RowOf(myScreen.gridviewAttend, "TA4"), "Time"))
+        ' Back on the tab later: an OUT already there is not signed out again
+        myScreen.tabAttend.SelectedTabPage = myScreen.tabpageMovements
+        myScreen.tabAttend.SelectedTabPage = myScreen.tabpageCurrent
+        Assert.Equal(2L, Db.Scalar("SELECT COUNT(*) FROM aghrinout WHERE sstaffid = 'TA4'"))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub MovementsListFilterByDepartmentAndStatusThenClear()
+        NewData()
+        AddStaff("TA1", 91, "Ann", "In", 1, 0)
+        AddStaff("TA2", 92, "Bob", "Out", 2, 0)
+        AddMove(1, "TA1", "IN", Today.AddHours(8))
+        AddMove(2, "TA1", "OUT", Today.AddHours(12))
+        AddMove(3, "TA2", "OUT", Today.AddDays(-1).AddHours(9))
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myScreen As frmHRTimeAndAttendance = OpenScreen(myMain)
+        myScreen.tabAttend.SelectedTabPage = myScreen.tabpageMovements
+        Dim myView As DevExpress.XtraGrid.Views.Grid.GridView = myScreen.gridviewMovement
+        Assert.Equal(3, myView.RowCount)
+        Assert.Equal(2, myScreen.comboDepts.Properties.Items.Count)
+        myScreen.comboDepts.EditValue = "Sales"
+        myScreen.dateeditFrom.EditValue = Format(Today.AddDays(-1), "dd/MM/yyyy")
+        myScreen.timeeditFrom.EditValue = "00:00:00"
+        myScreen.dateeditTo.EditValue = Format(Today, "dd/MM/yyyy")
+        myScreen.timeeditTo.EditValue = "23:59:59"
+        myScreen.bttnFilter.PerformClick()
+        Assert.Equal(2, myView.RowCount)
+        Assert.Equal("Sales", myView.GetRowCellValue(0, "Department"))
+        myScreen.comboDepts.EditValue = ""
+        myScreen.comboStatus.EditValue = "OUT"
+        myScreen.bttnFilter.PerformClick()
+        Assert.Equal(2, myView.RowCount)
+        myScreen.timeeditFrom.EditValue = "10:00:00"
+        myScreen.bttnFilter.PerformClick()
+        Assert.Equal(1, myView.RowCount)
+        Assert.Equal("TA1", myView.GetRowCellValue(0, "Staff ID"))
+        myScreen.bttnClear.PerformClick()
+        Assert.Equal(3, myView.RowCount)
+        Assert.Equal("", myScreen.comboStatus.Text)
+        UI.CloseMain(myMain)
+    End Sub
+
+    ''' <summary>Types a time into the movement's Time cell, as a user does.</summary>
+    Private Shared Sub TypeTime(ByVal myScreen As frmHRTimeAndAttendance, ByVal iRow As Integer, ByVal sTime As String)
+        Dim myGrid As DataGridView = myScreen.gridMovement.Controls(0)
+        Dim iCol As Integer = myScreen.gridviewMovement.Columns.IndexOf(myScreen.gridviewMovement.Columns("Time"))
+        myGrid.CurrentCell = myGrid.Rows(iRow).Cells(iCol)
+        Assert.True(myGrid.BeginEdit(True))
+        myGrid.EditingControl.Text = sTime
+        myGrid.EndEdit()
+        UI.Pump()
+    End Sub
+
+    <Fact>
+    Public Sub CorrectedTimeIsSavedWithWhoChangedItAndOutOfRangeTimeIsRefused()
+        NewData()
+        AddStaff("TA1", 91, "Ann", "In", 1, 0)
+        AddMove(1, "TA1", "IN", Today.AddHours(8))
+        AddMove(2, "TA1", "OUT", Today.AddHours(12))
+        AddMove(3, "TA1", "IN", Today.AddHours(13))
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myScreen As frmHRTimeAndAttendance = OpenScreen(myMain)
+        myScreen.tabAttend.SelectedTabPage = myScreen.tabpageMovements
+        Dim myView As DevExpress.XtraGrid.Views.Grid.GridView = myScreen.gridviewMovement
+        Assert.Equal(2, CInt(myView.GetRowCellValue(1, "SYSHRINOUT")))
+        TypeTime(myScreen, 1, "12:30:00")
+        Assert.Equal(New Date(1900, 1, 1, 12, 30, 0), Db.Scalar("SELECT dtime FROM aghrinout WHERE syshrinout = 2"))
+        Assert.Equal("Una User", Db.Scalar("SELECT smodifiedby FROM aghrinout WHERE syshrinout = 2"))
+        Assert.Equal("Una User", myView.GetRowCellValue(1, "Modified By"))
+        UI.Answered.Clear()
+        UI.AnswerBox("OK")
+        TypeTime(myScreen, 1, "14:00:00")
+        Assert.Contains("Cannot Modify To A Time After A Later Sign In/Out", String.Join("|", UI.Answered))
+        Assert.Equal(New Date(1900, 1, 1, 12, 30, 0), Db.Scalar("SELECT dtime FROM aghrinout WHERE syshrinout = 2"))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub HoverShowsAControlsHelpInTheMainWindow()
+        NewData()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myScreen As frmHRTimeAndAttendance = OpenScreen(myMain)
+        GetType(Control).GetMethod("OnMouseHover", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(myScreen.bttnFilter, {EventArgs.Empty})
+        Assert.Equal("Filter", myMain.MyTopMenu1.pMessages.Controls(0).Text)
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub RotaWeekCountsFromWeekStartInRotasOfThreeWeeks()
+        NewData()
+        AddStaff("TA5", 95, "Eve", "Rota", 1, 3)
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myScreen As frmHRTimeAndAttendance = OpenScreen(myMain)
+        Assert.Equal(0, RowOf(myScreen.gridviewAttend, "TA5"))
+        UI.CloseMain(myMain)
+    End Sub
+
 End Class

@@ -114,7 +114,7 @@ Namespace Global.TSqlBridge
                             If rdr.FieldCount > 0 AndAlso Not result.HasRows Then
                                 result.HasRows = True
                                 For f As Integer = 0 To rdr.FieldCount - 1
-                                    result.Names.Add(rdr.GetName(f))
+                                    result.Names.Add(AsWritten(rdr.GetName(f), sql))
                                     result.Types.Add(rdr.GetFieldType(f))
                                 Next
                                 While rdr.Read()
@@ -141,6 +141,17 @@ Namespace Global.TSqlBridge
             Next
             result.RecordsAffected = affected
             Return result
+        End Function
+
+        ''' <summary>A result column's name as the SQL text spells it (SQL Server keeps the case of names
+        ''' and aliases; PostgreSQL folds plain ones to lower case): after AS first, else anywhere.</summary>
+        Private Shared Function AsWritten(ByVal name As String, ByVal sql As String) As String
+            If name <> name.ToLowerInvariant() OrElse sql Is Nothing Then Return name
+            Dim word As String = "(?<![\w@#$])" & Regex.Escape(name) & "(?![\w@#$])"
+            Dim m As Match = Regex.Match(sql, "\bAS\s+\[?(" & word & ")", RegexOptions.IgnoreCase)
+            If m.Success Then Return m.Groups(1).Value
+            m = Regex.Match(sql, word, RegexOptions.IgnoreCase)
+            Return If(m.Success, m.Value, name)
         End Function
 
         ''' <summary>Values go as text of unknown type, so PostgreSQL reads them as SQL Server would a

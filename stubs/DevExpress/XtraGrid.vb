@@ -491,6 +491,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Inherits Base.ColumnView
         Private ReadOnly _grid As New DataGridView
         Private _showing As Boolean
+        Private _changed As DataGridViewCellEventArgs
 
         Public Sub New()
             _grid.AutoGenerateColumns = False
@@ -500,6 +501,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             _grid.SelectionMode = DataGridViewSelectionMode.CellSelect
             AddHandler _grid.CurrentCellChanged, AddressOf GridCurrentCellChanged
             AddHandler _grid.CellValueChanged, AddressOf GridCellValueChanged
+            AddHandler _grid.CellEndEdit, AddressOf GridCellEndEdit
             AddHandler _grid.Click, Sub() RaiseClick()
             AddHandler _grid.DoubleClick, Sub() RaiseDoubleClick()
             AddHandler _grid.DataError, Sub(s, e) e.ThrowException = False
@@ -590,8 +592,16 @@ Namespace DevExpress.XtraGrid.Views.Grid
             End Try
         End Sub
 
+        ' A value typed into a cell is reported once the cell has left edit mode (the handler may reload the rows).
         Private Sub GridCellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
             If _showing OrElse e.RowIndex < 0 Then Exit Sub
+            _changed = e
+            If Not _grid.IsCurrentCellInEditMode Then GridCellEndEdit(sender, e)
+        End Sub
+
+        Private Sub GridCellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+            If _changed Is Nothing Then Exit Sub
+            e = _changed : _changed = Nothing
             RaiseCellValueChanged(e.RowIndex, CType(_grid.Columns(e.ColumnIndex).Tag, Columns.GridColumn), _grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
         End Sub
     End Class
