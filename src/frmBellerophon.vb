@@ -80,6 +80,7 @@ Public Class frmBellerophon
     Private Sub AddScreens()
         AddScreen("Time and Attendance", "frmHRTimeAndAttendance")
         AddScreen("Sales Map", "frmMapAnal")
+        AddScreen("Help Desk", "frmCustServ")
     End Sub
 
     Private Sub AddScreen(ByVal sCaption As String, ByVal sFormName As String)
@@ -118,6 +119,15 @@ Public Class frmBellerophon
                 bGeograph = True
                 HostScreen(f)
                 f.FrmStart()
+            Case "frmCustServ"
+                For Each myOpen As Control In PanelControl1.Controls
+                    If TypeOf myOpen Is frmCustServ Then myOpen.BringToFront() : Exit Sub
+                Next
+                Dim f As New frmCustServ
+                f.myDad = Me
+                f.myMum = Me
+                bHelpDeskMain = True
+                HostScreen(f)
         End Select
     End Sub
 

@@ -93,84 +93,13 @@ Namespace Global.DevExpress.Utils
         [Top]
         [Bottom]
     End Enum
-    Public Class WordWrap
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [NoWrap] As Object
-        Public Property [Wrap] As Object
-    End Class
-    Public Class frmCustServJobs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [gridviewJobs] As New DevExpress.Utils.frmCustServJobs_gridviewJobs
-        Public Property [sInfoSearch] As Object
-        Public Function [frmCustServJobs_Load](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [gridJobs] As New DevExpress.Utils.frmCustServJobs_gridJobs
-        Public Property [myJobsFilter] As Object
-        Public Property [memoNotes] As New DevExpress.Utils.frmCustServJobs_memoNotes
-        Public Property [myDad] As Object
-        Public Property [myMum] As Object
-        Public Property [myDeptID] As Object
-    End Class
-    Public Class frmCustServJobs_gridJobs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_gridviewJobs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_memoNotes
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
 End Namespace
 
 Namespace Global.DevExpress.XtraBars
-    Public Class BarButtonGroup
-        Inherits DevExpress.XtraBars.BarItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Caption] As Object
-        Public Property [Id] As Object
-        Public Property [Name] As Object
-    End Class
-    Public Class BarButtonItem
-        Inherits DevExpress.XtraBars.BarItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [ItemClick](ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Public Event [DownChanged](ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Partial Public Class BarButtonItem
         Public Property [ActAsDropDown] As Object
-        Public Property [ButtonStyle] As Object
-        Public Property [Caption] As Object
-        Public Property [Id] As Object
         Public Property [ImageIndex] As Object
-        Public Property [LargeImageIndex] As Object
-        Public Property [LargeWidth] As Object
-        Public Property [Name] As Object
         Public Property [RibbonStyle] As Object
-        Public Property [Visibility] As Object
-        Public Property [Down] As Object
-        Public Property [DropDownControl] As Object
-        Public Property [Enabled] As Object
-    End Class
-    Public Enum BarButtonStyle
-        [DropDown]
-        [Check]
-    End Enum
-    Public Class BarCheckItem
-        Inherits DevExpress.XtraBars.BarItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [CheckedChanged](ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Public Property [Caption] As Object
-        Public Property [Id] As Object
-        Public Property [Name] As Object
-        Public Property [Visibility] As Object
-        Public Property [Checked] As Object
     End Class
     Public Class BarDockControl
         Inherits System.Windows.Forms.Panel
@@ -178,118 +107,19 @@ Namespace Global.DevExpress.XtraBars
         End Sub
     End Class
     Partial Public Class BarEditItem
-        Public Event [ShowingEditor](ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemCancelEventArgs)
-        Public Event [EditValueChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Public Event [ItemClick](ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Public Property [Caption] As Object
-        Public Property [Edit] As Object
-        Public Property [Id] As Object
-        Public Property [Name] As Object
-        Public Property [Width] As Object
         Public Property [RibbonStyle] As Object
-        Public Property [EditValue] As Object
         Public Property [Alignment] As Object
-    End Class
-    Public Class BarEditItemLink
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Edit] As Object = New DevExpress.XtraBars.BarEditItemLink_Edit
-        Public Property [Item] As New DevExpress.XtraBars.BarEditItemLink_Item
-        Public Property [Caption] As Object
-        Public Property [EditValue] As Object
-    End Class
-    Public Class BarEditItemLink_Edit
-        Inherits DevExpress.XtraEditors.Repository.RepositoryItemPopupContainerEdit
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Name] As New DevExpress.XtraBars.BarEditItemLink_Edit_Name
-    End Class
-    Public Class BarEditItemLink_Edit_Name
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class BarEditItemLink_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Name] As New DevExpress.XtraBars.BarEditItemLink_Item_Name
-    End Class
-    Public Class BarEditItemLink_Item_Name
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [StartsWith](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class BarItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class BarItemLink
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Caption] As Object
-        Public Property [Visible] As Object
     End Class
     Public Enum BarItemLinkAlignment
         [Right]
     End Enum
-    Public Enum BarItemVisibility
-        [Never]
-    End Enum
-    Public Class BarListItem
-        Inherits DevExpress.XtraBars.BarItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [ListItemClick](ByVal sender As Object, ByVal e As DevExpress.XtraBars.ListItemClickEventArgs)
-        Public Property [Caption] As Object
-        Public Property [Id] As Object
+    Partial Public Class BarListItem
         Public Property [LargeImageIndex] As Object
-        Public Property [Name] As Object
         Public Property [RibbonStyle] As Object
         Public Property [ImageIndex] As Object
-        Public Property [Strings] As New DevExpress.XtraBars.BarListItem_Strings
-        Public Function [ItemLinks](ByVal ParamArray args() As Object) As DevExpress.XtraBars.BarListItem_ItemLinks
-            Return New DevExpress.XtraBars.BarListItem_ItemLinks
-        End Function
-        Public Property [ItemIndex] As Object
     End Class
-    Public Class BarListItem_ItemLinks
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Caption] As Object
-        Public Property [Count] As Object
-        Public Function [Item](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class BarListItem_Strings
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [Clear](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraBars.BarListItem_Strings_Item
-            Get
-                Return New DevExpress.XtraBars.BarListItem_Strings_Item
-            End Get
-        End Property
-    End Class
-    Public Class BarListItem_Strings_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class BarManager
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class BarManager
         Public Property [DockControls] As New DevExpress.XtraBars.BarManager_DockControls
-        Public Property [Form] As Object
-        Public Property [Items] As New DevExpress.XtraBars.BarManager_Items
         Public Property [MaxItemId] As Object
     End Class
     Public Class BarManager_DockControls
@@ -299,163 +129,20 @@ Namespace Global.DevExpress.XtraBars
             Return Nothing
         End Function
     End Class
-    Public Class BarManager_Items
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class ItemCancelEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class ItemClickEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Item] As New DevExpress.XtraBars.ItemClickEventArgs_Item
-    End Class
-    Public Class ItemClickEventArgs_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Name] As Object
-    End Class
-    Public Class LinkPersistInfo
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class ListItemClickEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Index] As Object
-    End Class
-    Partial Public Class PopupMenu
-        Public Event [BeforePopup](ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
-        Public Function [ShowPopup](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [LinksPersistInfo] As New DevExpress.XtraBars.PopupMenu_LinksPersistInfo
-        Public Property [Manager] As Object
-        Public Property [Name] As Object
-    End Class
-    Public Class PopupMenu_LinksPersistInfo
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class frmCustServJobs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [myDad] As Object
-        Public Property [myMum] As Object
-        Public Property [myDeptID] As Object
-        Public Property [comboboxAssigned] As New DevExpress.XtraBars.frmCustServJobs_comboboxAssigned
-        Public Property [comboboxRequest] As New DevExpress.XtraBars.frmCustServJobs_comboboxRequest
-        Public Property [comboboxPriority] As New DevExpress.XtraBars.frmCustServJobs_comboboxPriority
-        Public Property [comboboxStatus] As New DevExpress.XtraBars.frmCustServJobs_comboboxStatus
-        Public Property [memoexAdd] As New DevExpress.XtraBars.frmCustServJobs_memoexAdd
-        Public Function [arrRequestFrom](ByVal ParamArray args() As Object) As DevExpress.XtraBars.frmCustServJobs_arrRequestFrom
-            Return New DevExpress.XtraBars.frmCustServJobs_arrRequestFrom
-        End Function
-        Public Function [arrStatus](ByVal ParamArray args() As Object) As DevExpress.XtraBars.frmCustServJobs_arrStatus
-            Return New DevExpress.XtraBars.frmCustServJobs_arrStatus
-        End Function
-        Public Function [arrPriority](ByVal ParamArray args() As Object) As DevExpress.XtraBars.frmCustServJobs_arrPriority
-            Return New DevExpress.XtraBars.frmCustServJobs_arrPriority
-        End Function
-    End Class
-    Public Class frmCustServJobs_arrPriority
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_arrRequestFrom
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_arrStatus
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_comboboxAssigned
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_comboboxPriority
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_comboboxRequest
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_comboboxStatus
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_memoexAdd
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
 End Namespace
 
 Namespace Global.DevExpress.XtraBars.Ribbon
     Partial Public Class RibbonControl
-        Public Event [ItemClick](ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Public Event [SelectedPageChanged](ByVal sender As Object, ByVal e As EventArgs)
-        Public Event [SelectedPageChanging](ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.Ribbon.RibbonPageChangingEventArgs)
         Public Property [ApplicationButtonKeyTip] As Object
         Public Property [ApplicationIcon] As Object
         Public Property [Images] As Object
-        Public Property [Items] As New DevExpress.XtraBars.Ribbon.RibbonControl_Items
         Public Property [ItemsVertAlign] As Object
         Public Property [LargeImages] As Object
         Public Property [MaxItemId] As Object
-        Public Property [Pages] As New DevExpress.XtraBars.Ribbon.RibbonControl_Pages
         Public Property [RepositoryItems] As New DevExpress.XtraBars.Ribbon.RibbonControl_RepositoryItems
-        Public Property [SelectedPage] As Object
         Public Property [ShowToolbarCustomizeItem] As Object
         Public Property [Toolbar] As New DevExpress.XtraBars.Ribbon.RibbonControl_Toolbar
         Public Property [ToolbarLocation] As Object
-    End Class
-    Public Class RibbonControl_Items
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [Count] As Object
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraBars.Ribbon.RibbonControl_Items_Item
-            Get
-                Return New DevExpress.XtraBars.Ribbon.RibbonControl_Items_Item
-            End Get
-        End Property
-    End Class
-    Public Class RibbonControl_Items_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Name] As Object
-        Public Property [Enabled] As Object
-    End Class
-    Public Class RibbonControl_Pages
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraBars.Ribbon.RibbonControl_Pages_Item
-            Get
-                Return New DevExpress.XtraBars.Ribbon.RibbonControl_Pages_Item
-            End Get
-        End Property
-    End Class
-    Public Class RibbonControl_Pages_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
     End Class
     Public Class RibbonControl_RepositoryItems
         Public Sub New(ByVal ParamArray args() As Object)
@@ -473,71 +160,13 @@ Namespace Global.DevExpress.XtraBars.Ribbon
         [Large]
         [SmallWithText]
     End Enum
-    Public Class RibbonPage
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Groups] As New DevExpress.XtraBars.Ribbon.RibbonPage_Groups
+    Partial Public Class RibbonPage
         Public Property [KeyTip] As Object
-        Public Property [Name] As Object
-        Public Property [Text] As Object
-        Public Property [Visible] As Object
     End Class
-    Public Class RibbonPageChangingEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Page] As New DevExpress.XtraBars.Ribbon.RibbonPageChangingEventArgs_Page
-    End Class
-    Public Class RibbonPageChangingEventArgs_Page
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Text] As New DevExpress.XtraBars.Ribbon.RibbonPageChangingEventArgs_Page_Text
-    End Class
-    Public Class RibbonPageChangingEventArgs_Page_Text
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Contains](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class RibbonPageGroup
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class RibbonPageGroup
         Public Property [KeyTip] As Object
-        Public Property [Name] As Object
-        Public Property [Text] As Object
-        Public Property [ItemLinks] As New DevExpress.XtraBars.Ribbon.RibbonPageGroup_ItemLinks
         Public Property [AllowMinimize] As Object
         Public Property [ShowCaptionButton] As Object
-        Public Property [Visible] As Object
-    End Class
-    Public Class RibbonPageGroup_ItemLinks
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [Count] As Object
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraBars.Ribbon.RibbonPageGroup_ItemLinks_Item
-            Get
-                Return New DevExpress.XtraBars.Ribbon.RibbonPageGroup_ItemLinks_Item
-            End Get
-        End Property
-        Public Function [RemoveAt](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class RibbonPageGroup_ItemLinks_Item
-        Inherits DevExpress.XtraBars.BarEditItemLink
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class RibbonPage_Groups
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
     Public Enum RibbonQuickAccessToolbarLocation
         [Hidden]
@@ -654,11 +283,6 @@ Namespace Global.DevExpress.XtraCharts
         Public Property [Thickness] As Object
         Public Property [DashStyle] As Object
     End Class
-    Public Class DashStyle
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Dash] As Object
-    End Class
     Public Class LineSeriesView
         Inherits DevExpress.XtraCharts.Series_View
         Public Sub New(ByVal ParamArray args() As Object)
@@ -744,50 +368,6 @@ Namespace Global.DevExpress.XtraCharts
         End Sub
         Public Property [Color] As Object
     End Class
-    Public Class ViewType
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Line] As Object
-        Public Property [SplineArea] As Object
-        Public Property [Area] As Object
-        Public Property [Doughnut] As Object
-        Public Property [FullStackedArea] As Object
-        Public Property [FullStackedBar] As Object
-        Public Property [FullStackedSplineArea] As Object
-        Public Property [ManhattanBar] As Object
-        Public Property [Pie] As Object
-        Public Property [SideBySideGantt] As Object
-        Public Property [Spline] As Object
-        Public Property [StackedArea] As Object
-        Public Property [StackedBar] As Object
-        Public Property [StackedSplineArea] As Object
-        Public Property [StepLine] As Object
-        Public Property [CandleStick] As Object
-        Public Property [Gantt] As Object
-        Public Property [Point] As Object
-        Public Property [PolarArea] As Object
-        Public Property [PolarLine] As Object
-        Public Property [PolarPoint] As Object
-        Public Property [RadarArea] As Object
-        Public Property [RadarLine] As Object
-        Public Property [RadarPoint] As Object
-        Public Property [RangeBar] As Object
-        Public Property [SideBySideRangeBar] As Object
-        Public Property [Stock] As Object
-        Public Property [Area3D] As Object
-        Public Property [Doughnut3D] As Object
-        Public Property [FullStackedArea3D] As Object
-        Public Property [FullStackedBar3D] As Object
-        Public Property [FullStackedSplineArea3D] As Object
-        Public Property [Line3D] As Object
-        Public Property [Pie3D] As Object
-        Public Property [SplineArea3D] As Object
-        Public Property [Spline3D] As Object
-        Public Property [StackedArea3D] As Object
-        Public Property [StackedBar3D] As Object
-        Public Property [StackedSplineArea3D] As Object
-        Public Property [StepLine3D] As Object
-    End Class
     Public Class XYDiagram
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
@@ -857,14 +437,6 @@ Namespace Global.DevExpress.XtraCharts
     End Class
 End Namespace
 
-Namespace Global.DevExpress.XtraCharts.Printing
-    Public Class PrintSizeMode
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Zoom] As Object
-    End Class
-End Namespace
-
 Namespace Global.DevExpress.XtraEditors.BaseCheckedListBoxControl
     Public Class CheckedIndexCollection
         Public Sub New(ByVal ParamArray args() As Object)
@@ -874,46 +446,6 @@ Namespace Global.DevExpress.XtraEditors.BaseCheckedListBoxControl
 End Namespace
 
 Namespace Global.DevExpress.XtraEditors
-    Public Class BaseEdit
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [EditValue] As Object
-    End Class
-    Partial Public Class CheckEdit
-        Public Event [CheckedChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Public Event [Click](ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Public Property [Checked] As Object = New DevExpress.XtraEditors.CheckEdit_Checked
-        Public Property [Properties] As New DevExpress.XtraEditors.CheckEdit_Properties
-        Public Property [Location] As Object
-        Public Property [Name] As Object
-        Public Property [Size] As Object
-        Public Property [TabIndex] As Object
-        Public Property [EditValue] As Object
-        Public Property [Enabled] As Object
-    End Class
-    Public Class CheckEdit_Checked
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class CheckEdit_Properties
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Appearance] As New DevExpress.XtraEditors.CheckEdit_Properties_Appearance
-        Public Property [Caption] As Object
-    End Class
-    Public Class CheckEdit_Properties_Appearance
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Font] As Object
-        Public Property [Options] As New DevExpress.XtraEditors.CheckEdit_Properties_Appearance_Options
-        Public Property [ForeColor] As Object
-    End Class
-    Public Class CheckEdit_Properties_Appearance_Options
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [UseFont] As Object
-        Public Property [UseForeColor] As Object
-    End Class
     Public Class CheckedListBoxControl
         Inherits System.Windows.Forms.Panel
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1128,18 +660,6 @@ Namespace Global.DevExpress.XtraEditors
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
     End Class
-    Public Class MemoEdit
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Text] As Object = New DevExpress.XtraEditors.MemoEdit_Text
-    End Class
-    Public Class MemoEdit_Text
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Replace](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
     Partial Public Class PanelControl
         Public Property [Appearance] As New DevExpress.XtraEditors.PanelControl_Appearance
         Public Property [LookAndFeel] As New DevExpress.XtraEditors.PanelControl_LookAndFeel
@@ -1176,18 +696,6 @@ Namespace Global.DevExpress.XtraEditors
         End Function
         Public Property [Size] As Object
     End Class
-    Public Class PopupContainerControl
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Controls] As New DevExpress.XtraEditors.PopupContainerControl_Controls
-    End Class
-    Public Class PopupContainerControl_Controls
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
     Public Class ProgressBarControl
         Inherits System.Windows.Forms.Panel
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1205,54 +713,7 @@ Namespace Global.DevExpress.XtraEditors
         End Sub
         Public Property [Maximum] As Object
     End Class
-    Partial Public Class RadioGroup
-        Public Event [SelectedIndexChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Public Property [SelectedIndex] As Object
-        Public Property [Properties] As New DevExpress.XtraEditors.RadioGroup_Properties
-        Public Property [Location] As Object
-        Public Property [Name] As Object
-        Public Property [Size] As Object
-        Public Property [TabIndex] As Object
-        Public Property [Dock] As Object
-        Public Property [EditValue] As Object
-        Public Property [Visible] As Object
-    End Class
-    Public Class RadioGroup_Properties
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Appearance] As New DevExpress.XtraEditors.RadioGroup_Properties_Appearance
-        Public Property [Items] As New DevExpress.XtraEditors.RadioGroup_Properties_Items
-        Public Property [BorderStyle] As Object
-    End Class
-    Public Class RadioGroup_Properties_Appearance
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [BackColor] As Object
-        Public Property [Font] As Object
-        Public Property [Options] As New DevExpress.XtraEditors.RadioGroup_Properties_Appearance_Options
-        Public Property [TextOptions] As New DevExpress.XtraEditors.RadioGroup_Properties_Appearance_TextOptions
-    End Class
-    Public Class RadioGroup_Properties_Appearance_Options
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [UseBackColor] As Object
-        Public Property [UseFont] As Object
-        Public Property [UseTextOptions] As Object
-    End Class
-    Public Class RadioGroup_Properties_Appearance_TextOptions
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [WordWrap] As Object
-    End Class
-    Public Class RadioGroup_Properties_Items
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
     Partial Public Class SimpleButton
-        Public Event [ItemClick](ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
         Public Property [Appearance] As New DevExpress.XtraEditors.SimpleButton_Appearance
         Public Property [ToolTip] As Object
     End Class
@@ -1327,28 +788,6 @@ Namespace Global.DevExpress.XtraEditors
         Public Event [VisibleChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
         Public Event [Click](ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Class
-    Public Class frmDocumentStore
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [myDad] As Object
-        Public Property [myMumHelpDesk] As Object
-        Public Property [docCategory] As Object
-        Public Property [btnSearchCust] As New DevExpress.XtraEditors.frmDocumentStore_btnSearchCust
-        Public Property [TopLevel] As Object
-        Public Property [Visible] As Object
-        Public Property [Dock] As Object
-        Public Function [BringToFront](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [popDocGrid](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class frmDocumentStore_btnSearchCust
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Text] As Object
-    End Class
 End Namespace
 
 Namespace Global.DevExpress.XtraEditors.Controls
@@ -1359,33 +798,12 @@ Namespace Global.DevExpress.XtraEditors.Controls
         [Simple]
         [HotFlat]
     End Enum
-    Public Enum ButtonPredefines
-        [Ellipsis]
-        [Down]
-        [Glyph]
-        [Combo]
-    End Enum
-    Public Class ButtonPressedEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Button] As New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs_Button
-    End Class
-    Public Class ButtonPressedEventArgs_Button
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Kind] As Object
-    End Class
     Public Class CheckedListBoxItem
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
     End Class
     Public Class CloseUpEventArgs
         Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class EditorButton
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
     End Class
@@ -1399,28 +817,16 @@ Namespace Global.DevExpress.XtraEditors.Controls
         End Sub
         Public Property [Index] As Object
     End Class
-    Public Class RadioGroupItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
     Public Enum TextEditStyles
         [HideTextEditor]
     End Enum
 End Namespace
 
 Namespace Global.DevExpress.XtraEditors.Repository
-    Public Class RepositoryItemButtonEdit
-        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [ButtonPressed](ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs)
-        Public Event [KeyDown](ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        Public Event [KeyPress](ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        Public Event [KeyUp](ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Partial Public Class RepositoryItemButtonEdit
         Public Property [AllowNullInput] As Object
         Public Property [AutoHeight] As Object
         Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit_Buttons
-        Public Property [Name] As Object
     End Class
     Public Class RepositoryItemButtonEdit_Buttons
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1429,13 +835,10 @@ Namespace Global.DevExpress.XtraEditors.Repository
             Return Nothing
         End Function
     End Class
-    Public Class RepositoryItemCheckEdit
-        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class RepositoryItemCheckEdit
         Public Property [Appearance] As New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit_Appearance
         Public Property [AutoHeight] As Object
-        Public Property [Name] As Object
+        Public Property [Caption] As Object
     End Class
     Public Class RepositoryItemCheckEdit_Appearance
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1444,12 +847,16 @@ Namespace Global.DevExpress.XtraEditors.Repository
         Public Property [BackColor2] As Object
         Public Property [BorderColor] As Object
         Public Property [Options] As New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit_Appearance_Options
+        Public Property [Font] As Object
+        Public Property [ForeColor] As Object
     End Class
     Public Class RepositoryItemCheckEdit_Appearance_Options
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
         Public Property [UseBackColor] As Object
         Public Property [UseBorderColor] As Object
+        Public Property [UseFont] As Object
+        Public Property [UseForeColor] As Object
     End Class
     Partial Public Class RepositoryItemComboBox
         Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemComboBox_Buttons
@@ -1506,13 +913,9 @@ Namespace Global.DevExpress.XtraEditors.Repository
         Public Property [EditMask] As Object
         Public Property [UseMaskAsDisplayFormat] As Object
     End Class
-    Public Class RepositoryItemFontEdit
-        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class RepositoryItemFontEdit
         Public Property [AutoHeight] As Object
         Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemFontEdit_Buttons
-        Public Property [Name] As Object
     End Class
     Public Class RepositoryItemFontEdit_Buttons
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1521,15 +924,10 @@ Namespace Global.DevExpress.XtraEditors.Repository
             Return Nothing
         End Function
     End Class
-    Public Class RepositoryItemGridLookUpEdit
-        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class RepositoryItemGridLookUpEdit
         Public Property [AutoHeight] As Object
         Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemGridLookUpEdit_Buttons
-        Public Property [Name] As Object
         Public Property [ValidateOnEnterKey] As Object
-        Public Property [View] As Object = New DevExpress.XtraEditors.Repository.RepositoryItemGridLookUpEdit_View
     End Class
     Public Class RepositoryItemGridLookUpEdit_Buttons
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1538,19 +936,9 @@ Namespace Global.DevExpress.XtraEditors.Repository
             Return Nothing
         End Function
     End Class
-    Public Class RepositoryItemGridLookUpEdit_View
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [SelectedRowsCount] As Object
-        Public Property [GetSelectedRows] As Object
-    End Class
-    Public Class RepositoryItemLookUpEdit
-        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class RepositoryItemLookUpEdit
         Public Property [AutoHeight] As Object
         Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit_Buttons
-        Public Property [Name] As Object
     End Class
     Public Class RepositoryItemLookUpEdit_Buttons
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1559,13 +947,9 @@ Namespace Global.DevExpress.XtraEditors.Repository
             Return Nothing
         End Function
     End Class
-    Public Class RepositoryItemMRUEdit
-        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class RepositoryItemMRUEdit
         Public Property [AutoHeight] As Object
         Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemMRUEdit_Buttons
-        Public Property [Name] As Object
     End Class
     Public Class RepositoryItemMRUEdit_Buttons
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1574,14 +958,9 @@ Namespace Global.DevExpress.XtraEditors.Repository
             Return Nothing
         End Function
     End Class
-    Public Class RepositoryItemPopupContainerEdit
-        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class RepositoryItemPopupContainerEdit
         Public Property [AutoHeight] As Object
         Public Property [Buttons] As New DevExpress.XtraEditors.Repository.RepositoryItemPopupContainerEdit_Buttons
-        Public Property [Name] As Object
-        Public Property [PopupControl] As Object = New DevExpress.XtraEditors.Repository.RepositoryItemPopupContainerEdit_PopupControl
     End Class
     Public Class RepositoryItemPopupContainerEdit_Buttons
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1590,20 +969,29 @@ Namespace Global.DevExpress.XtraEditors.Repository
             Return Nothing
         End Function
     End Class
-    Public Class RepositoryItemPopupContainerEdit_PopupControl
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Controls] As New DevExpress.XtraEditors.Repository.RepositoryItemPopupContainerEdit_PopupControl_Controls
+    Partial Public Class RepositoryItemRadioGroup
+        Public Property [Appearance] As New DevExpress.XtraEditors.Repository.RepositoryItemRadioGroup_Appearance
+        Public Property [BorderStyle] As Object
     End Class
-    Public Class RepositoryItemPopupContainerEdit_PopupControl_Controls
+    Public Class RepositoryItemRadioGroup_Appearance
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
+        Public Property [BackColor] As Object
+        Public Property [Font] As Object
+        Public Property [Options] As New DevExpress.XtraEditors.Repository.RepositoryItemRadioGroup_Appearance_Options
+        Public Property [TextOptions] As New DevExpress.XtraEditors.Repository.RepositoryItemRadioGroup_Appearance_TextOptions
     End Class
-    Public Class RepositoryItemRadioGroup
-        Inherits DevExpress.XtraEditors.Repository.RepositoryItem
+    Public Class RepositoryItemRadioGroup_Appearance_Options
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
-        Public Property [Name] As Object
+        Public Property [UseBackColor] As Object
+        Public Property [UseFont] As Object
+        Public Property [UseTextOptions] As Object
+    End Class
+    Public Class RepositoryItemRadioGroup_Appearance_TextOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [WordWrap] As Object
     End Class
     Partial Public Class RepositoryItemTextEdit
         Public Event [KeyDown](ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
@@ -1686,103 +1074,28 @@ Namespace Global.DevExpress.XtraGauges.Core.Drawing
     End Class
 End Namespace
 
-Namespace Global.DevExpress.XtraGauges.Core.Model
-    Public Class BackgroundLayerShapeType
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [CircularScale1] As Object
-        Public Property [LinearScale1] As Object
-    End Class
-    Public Class DigitalBackgroundShapeSetType
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Style10] As Object
-    End Class
-    Public Class EffectLayerShapeType
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [CircularScaleEffect2] As Object
-    End Class
-    Public Class LabelOrientation
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Opposite] As Object
-    End Class
-    Public Class NeedleShapeType
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Style9] As Object
-    End Class
-    Public Class SpindleCapShapeType
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Style7] As Object
-    End Class
-    Public Class TickmarkShapeType
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Circular3] As Object
-        Public Property [Circular2] As Object
-        Public Property [Linear8] As Object
-        Public Property [Linear6] As Object
-        Public Property [Linear7] As Object
-    End Class
-End Namespace
-
-Namespace Global.DevExpress.XtraGauges.Win.Base
-    Public Class GaugeBase
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-End Namespace
-
 Namespace Global.DevExpress.XtraGauges.Win
-    Public Class GaugeControl
-        Inherits System.Windows.Forms.Panel
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [BackColor] As Object
-        Public Property [BorderStyle] As Object
-        Public Property [Dock] As Object
-        Public Property [Gauges] As New DevExpress.XtraGauges.Win.GaugeControl_Gauges
-        Public Property [Location] As Object
-        Public Property [Name] As Object
-        Public Property [Size] As Object
-        Public Property [TabIndex] As Object
+    Partial Public Class GaugeControl
         Public Property [AutoLayout] As Object
-    End Class
-    Public Class GaugeControl_Gauges
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
 End Namespace
 
 Namespace Global.DevExpress.XtraGauges.Win.Gauges.Circular
-    Public Class ArcScaleBackgroundLayerComponent
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class ArcScaleBackgroundLayerComponent
         Public Property [ArcScale] As Object
-        Public Property [Name] As Object
         Public Property [ScaleCenterPos] As Object
         Public Property [ShapeType] As Object
         Public Property [Size] As Object
         Public Property [ZOrder] As Object
     End Class
-    Public Class ArcScaleComponent
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class ArcScaleComponent
         Public Property [AppearanceScale] As New DevExpress.XtraGauges.Win.Gauges.Circular.ArcScaleComponent_AppearanceScale
         Public Property [AppearanceTickmarkText] As New DevExpress.XtraGauges.Win.Gauges.Circular.ArcScaleComponent_AppearanceTickmarkText
         Public Property [Center] As Object
         Public Property [EndAngle] As Object
         Public Property [MajorTickmark] As New DevExpress.XtraGauges.Win.Gauges.Circular.ArcScaleComponent_MajorTickmark
-        Public Property [MaxValue] As Object
         Public Property [MinorTickCount] As Object
         Public Property [MinorTickmark] As New DevExpress.XtraGauges.Win.Gauges.Circular.ArcScaleComponent_MinorTickmark
-        Public Property [Name] As Object
         Public Property [RadiusX] As Object
         Public Property [RadiusY] As Object
         Public Property [StartAngle] As Object
@@ -1811,41 +1124,25 @@ Namespace Global.DevExpress.XtraGauges.Win.Gauges.Circular
         End Sub
         Public Property [ShapeType] As Object
     End Class
-    Public Class ArcScaleEffectLayerComponent
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class ArcScaleEffectLayerComponent
         Public Property [ArcScale] As Object
-        Public Property [Name] As Object
         Public Property [ShapeType] As Object
         Public Property [Size] As Object
         Public Property [ZOrder] As Object
     End Class
-    Public Class ArcScaleNeedleComponent
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class ArcScaleNeedleComponent
         Public Property [ArcScale] As Object
-        Public Property [Name] As Object
         Public Property [ShapeType] As Object
         Public Property [ZOrder] As Object
     End Class
-    Public Class ArcScaleSpindleCapComponent
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class ArcScaleSpindleCapComponent
         Public Property [ArcScale] As Object
-        Public Property [Name] As Object
         Public Property [ShapeType] As Object
         Public Property [Size] As Object
         Public Property [ZOrder] As Object
     End Class
-    Public Class CircularGauge
-        Inherits DevExpress.XtraGauges.Win.Base.GaugeBase
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Scales](ByVal ParamArray args() As Object) As DevExpress.XtraGauges.Win.Gauges.Circular.CircularGauge_Scales
-            Return New DevExpress.XtraGauges.Win.Gauges.Circular.CircularGauge_Scales
-        End Function
+    Partial Public Class CircularGauge
         Public Property [BackgroundLayers] As New DevExpress.XtraGauges.Win.Gauges.Circular.CircularGauge_BackgroundLayers
-        Public Property [Bounds] As Object
         Public Property [EffectLayers] As New DevExpress.XtraGauges.Win.Gauges.Circular.CircularGauge_EffectLayers
         Public Property [Needles] As New DevExpress.XtraGauges.Win.Gauges.Circular.CircularGauge_Needles
         Public Property [SpindleCaps] As New DevExpress.XtraGauges.Win.Gauges.Circular.CircularGauge_SpindleCaps
@@ -1871,14 +1168,6 @@ Namespace Global.DevExpress.XtraGauges.Win.Gauges.Circular
             Return Nothing
         End Function
     End Class
-    Public Class CircularGauge_Scales
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Value] As Object
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
     Public Class CircularGauge_SpindleCaps
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
@@ -1889,24 +1178,16 @@ Namespace Global.DevExpress.XtraGauges.Win.Gauges.Circular
 End Namespace
 
 Namespace Global.DevExpress.XtraGauges.Win.Gauges.Digital
-    Public Class DigitalBackgroundLayerComponent
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class DigitalBackgroundLayerComponent
         Public Property [BottomRight] As Object
-        Public Property [Name] As Object
         Public Property [ShapeType] As Object
         Public Property [TopLeft] As Object
         Public Property [ZOrder] As Object
     End Class
-    Public Class DigitalGauge
-        Inherits DevExpress.XtraGauges.Win.Base.GaugeBase
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Text] As Object
+    Partial Public Class DigitalGauge
         Public Property [AppearanceOff] As New DevExpress.XtraGauges.Win.Gauges.Digital.DigitalGauge_AppearanceOff
         Public Property [AppearanceOn] As New DevExpress.XtraGauges.Win.Gauges.Digital.DigitalGauge_AppearanceOn
         Public Property [BackgroundLayers] As New DevExpress.XtraGauges.Win.Gauges.Digital.DigitalGauge_BackgroundLayers
-        Public Property [Bounds] As Object
         Public Property [DigitCount] As Object
     End Class
     Public Class DigitalGauge_AppearanceOff
@@ -1929,15 +1210,8 @@ Namespace Global.DevExpress.XtraGauges.Win.Gauges.Digital
 End Namespace
 
 Namespace Global.DevExpress.XtraGauges.Win.Gauges.Linear
-    Public Class LinearGauge
-        Inherits DevExpress.XtraGauges.Win.Base.GaugeBase
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Scales](ByVal ParamArray args() As Object) As DevExpress.XtraGauges.Win.Gauges.Linear.LinearGauge_Scales
-            Return New DevExpress.XtraGauges.Win.Gauges.Linear.LinearGauge_Scales
-        End Function
+    Partial Public Class LinearGauge
         Public Property [BackgroundLayers] As New DevExpress.XtraGauges.Win.Gauges.Linear.LinearGauge_BackgroundLayers
-        Public Property [Bounds] As Object
         Public Property [Levels] As New DevExpress.XtraGauges.Win.Gauges.Linear.LinearGauge_Levels
     End Class
     Public Class LinearGauge_BackgroundLayers
@@ -1954,38 +1228,21 @@ Namespace Global.DevExpress.XtraGauges.Win.Gauges.Linear
             Return Nothing
         End Function
     End Class
-    Public Class LinearGauge_Scales
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [MaxValue] As Object
-        Public Property [Value] As Object
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class LinearScaleBackgroundLayerComponent
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class LinearScaleBackgroundLayerComponent
         Public Property [LinearScale] As Object
-        Public Property [Name] As Object
         Public Property [ScaleEndPos] As Object
         Public Property [ScaleStartPos] As Object
         Public Property [ShapeType] As Object
         Public Property [ZOrder] As Object
     End Class
-    Public Class LinearScaleComponent
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class LinearScaleComponent
         Public Property [AppearanceTickmarkText] As New DevExpress.XtraGauges.Win.Gauges.Linear.LinearScaleComponent_AppearanceTickmarkText
         Public Property [EndPoint] As Object
         Public Property [MajorTickCount] As Object
         Public Property [MajorTickmark] As New DevExpress.XtraGauges.Win.Gauges.Linear.LinearScaleComponent_MajorTickmark
-        Public Property [MaxValue] As Object
         Public Property [MinorTickCount] As Object
         Public Property [MinorTickmark] As New DevExpress.XtraGauges.Win.Gauges.Linear.LinearScaleComponent_MinorTickmark
-        Public Property [Name] As Object
         Public Property [StartPoint] As Object
-        Public Property [Value] As Object
     End Class
     Public Class LinearScaleComponent_AppearanceTickmarkText
         Public Sub New(ByVal ParamArray args() As Object)
@@ -2008,11 +1265,8 @@ Namespace Global.DevExpress.XtraGauges.Win.Gauges.Linear
         Public Property [ShapeOffset] As Object
         Public Property [ShapeType] As Object
     End Class
-    Public Class LinearScaleLevelComponent
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class LinearScaleLevelComponent
         Public Property [LinearScale] As Object
-        Public Property [Name] As Object
         Public Property [ZOrder] As Object
     End Class
 End Namespace
@@ -2086,12 +1340,7 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
         Public Property [FocusRectStyle] As Object
         Public Property [OptionsSelection] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsSelection
         Public Property [OptionsView] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsView
-        Public Property [SelectedRowsCount] As Object
-        Public Property [GetSelectedRows] As Object
         Public Property [OptionsCustomization] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsCustomization
-        Public Function [ClearSelection](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
         Public Function [SelectAll](ByVal ParamArray args() As Object) As Object
             Return Nothing
         End Function
@@ -2099,12 +1348,6 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
             Return Nothing
         End Function
         Public Function [IsRowSelected](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [UnselectRow](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [SelectRow](ByVal ParamArray args() As Object) As Object
             Return Nothing
         End Function
         Public Property [Appearance] As New DevExpress.XtraGrid.Views.Grid.GridView_Appearance
@@ -2212,43 +1455,6 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
         Public Property [BackColor] As Object
-    End Class
-    Public Class frmCustServJobs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [frmCustServJobs_Load](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [gridJobs] As New DevExpress.XtraGrid.Views.Grid.frmCustServJobs_gridJobs
-        Public Property [sJobNo] As Object
-        Public Property [myDad] As Object
-        Public Property [myDeptID] As Object
-    End Class
-    Public Class frmCustServJobs_gridJobs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServScheduler
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [LoadForm](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [gridJobs] As New DevExpress.XtraGrid.Views.Grid.frmCustServScheduler_gridJobs
-        Public Property [schedJobs] As New DevExpress.XtraGrid.Views.Grid.frmCustServScheduler_schedJobs
-        Public Property [myDad] As Object
-        Public Property [myDeptID] As Object
-        Public Property [myRibbon] As Object
-        Public Property [myTab] As Object
-        Public Property [myMain] As Object
-    End Class
-    Public Class frmCustServScheduler_gridJobs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServScheduler_schedJobs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
     End Class
 End Namespace
 
@@ -2376,23 +1582,6 @@ Namespace Global.DevExpress.XtraReports.UI
 End Namespace
 
 Namespace Global.DevExpress.XtraScheduler
-    Public Class Appointment
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Start] As Object
-        Public Property [CustomFields](ByVal ParamArray args() As Object) As Object
-            Get
-                Return Nothing
-            End Get
-            Set(ByVal value As Object)
-            End Set
-        End Property
-        Public Property [LabelId] As Object
-        Public Property [End] As Object
-    End Class
-    Public Enum AppointmentType
-        [Normal]
-    End Enum
     Public Class CustomDrawObjectEventArgs
         Inherits System.EventArgs
         Public Sub New(ByVal ParamArray args() As Object)
@@ -2441,89 +1630,6 @@ Namespace Global.DevExpress.XtraScheduler
         Public Function [SelectAppointment](ByVal ParamArray args() As Object) As Object
             Return Nothing
         End Function
-    End Class
-    Public Class SchedulerStorage
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Appointments](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [CreateAppointment](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class frmCustServJobs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [blnNew] As Object
-        Public Property [blnUpdate] As Object
-        Public Function [frmCustServJobs_Load](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [btnUndoLastProb] As New DevExpress.XtraScheduler.frmCustServJobs_btnUndoLastProb
-        Public Property [lblDate] As New DevExpress.XtraScheduler.frmCustServJobs_lblDate
-        Public Property [lblTime] As New DevExpress.XtraScheduler.frmCustServJobs_lblTime
-        Public Property [gridJobs] As New DevExpress.XtraScheduler.frmCustServJobs_gridJobs
-        Public Property [comboboxStatus] As New DevExpress.XtraScheduler.frmCustServJobs_comboboxStatus
-        Public Property [XtraTabPage2] As New DevExpress.XtraScheduler.frmCustServJobs_XtraTabPage2
-        Public Property [TxtJobNumber] As New DevExpress.XtraScheduler.frmCustServJobs_TxtJobNumber
-        Public Property [radiogroupRequest] As New DevExpress.XtraScheduler.frmCustServJobs_radiogroupRequest
-        Public Property [lookupNo] As New DevExpress.XtraScheduler.frmCustServJobs_lookupNo
-        Public Property [InsertNewJob] As Object
-        Public Property [memoexAdd] As New DevExpress.XtraScheduler.frmCustServJobs_memoexAdd
-        Public Function [UpdateJob](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [gridviewJobs] As New DevExpress.XtraScheduler.frmCustServJobs_gridviewJobs
-        Public Property [memoNotes] As New DevExpress.XtraScheduler.frmCustServJobs_memoNotes
-    End Class
-    Public Class frmCustServJobs_TxtJobNumber
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_XtraTabPage2
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_btnUndoLastProb
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_comboboxStatus
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_gridJobs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_gridviewJobs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_lblDate
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_lblTime
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_lookupNo
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_memoNotes
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_memoexAdd
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class frmCustServJobs_radiogroupRequest
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
     End Class
 End Namespace
 
@@ -2808,14 +1914,6 @@ Namespace Global.IDAutomation.Windows.Forms.LinearBarCode.s3GBCode
     Public Class CheckString
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
-    End Class
-End Namespace
-
-Namespace Global.Microsoft.DirectX.Direct3DX
-    Public Class frmCustServJobs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [blnLoading] As Object
     End Class
 End Namespace
 

@@ -92,3 +92,14 @@ Namespace DevExpress.Utils.Drawing
     End Class
 
 End Namespace
+
+' ---- Help desk
+Namespace DevExpress.Utils
+
+    Public Enum WordWrap
+        [Default]
+        Wrap
+        NoWrap
+    End Enum
+
+End Namespace

@@ -158,9 +158,9 @@ Namespace DevExpress.XtraEditors.Repository
         Public Sub New(ByVal owner As System.Windows.Forms.ComboBox)
             _owner = owner
         End Sub
-        Public ReadOnly Property Items As System.Windows.Forms.ComboBox.ObjectCollection
+        Public ReadOnly Property Items As Controls.ComboBoxItemCollection
             Get
-                Return _owner.Items
+                Return New Controls.ComboBoxItemCollection(_owner.Items)
             End Get
         End Property
     End Class
@@ -172,4 +172,329 @@ Namespace DevExpress.LookAndFeel
         Public Property SkinName As String = ""
         Public Property UseDefaultLookAndFeel As Boolean = True
     End Class
+End Namespace
+
+' ---- Help desk: the editors of its ribbon and forms, the repository items that make them.
+Namespace DevExpress.XtraEditors
+
+    ''' <summary>An editor read through its EditValue (the sender of a button edit's ButtonPressed).</summary>
+    Public Class BaseEdit
+        Inherits TextEdit
+    End Class
+
+    ''' <summary>A text box with a button at its right; the button raises Properties.ButtonPressed.</summary>
+    Public Class ButtonEdit
+        Inherits BaseEdit
+        Public Shadows ReadOnly Property Properties As Repository.RepositoryItemButtonEdit
+        Private ReadOnly myButton As New System.Windows.Forms.Button
+
+        Public Sub New()
+            Me.New(New Repository.RepositoryItemButtonEdit)
+        End Sub
+
+        Public Sub New(ByVal myProperties As Repository.RepositoryItemButtonEdit)
+            Properties = myProperties
+            myButton.Text = "…"
+            myButton.Dock = System.Windows.Forms.DockStyle.Right
+            myButton.Width = 20
+            myButton.Cursor = System.Windows.Forms.Cursors.Default
+            Controls.Add(myButton)
+            AddHandler myButton.Click, Sub() PerformButtonClick()
+        End Sub
+
+        ''' <summary>Presses the editor's button as the user does.</summary>
+        Public Sub PerformButtonClick()
+            Properties.RaiseButtonPressed(Me, New Controls.ButtonPressedEventArgs(New Controls.EditorButton))
+        End Sub
+
+        Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
+            MyBase.OnKeyDown(e)
+            Properties.RaiseKeyDown(Me, e)
+        End Sub
+
+        Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)
+            MyBase.OnKeyPress(e)
+            Properties.RaiseKeyPress(Me, e)
+        End Sub
+
+        Protected Overrides Sub OnKeyUp(ByVal e As System.Windows.Forms.KeyEventArgs)
+            MyBase.OnKeyUp(e)
+            Properties.RaiseKeyUp(Me, e)
+        End Sub
+    End Class
+
+    ''' <summary>A multi-line text box.</summary>
+    Public Class MemoEdit
+        Inherits TextEdit
+        Public Sub New()
+            Multiline = True
+            ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        End Sub
+    End Class
+
+    Public Class MemoExEdit
+        Inherits MemoEdit
+    End Class
+
+    ''' <summary>A check box whose EditValue is Checked.</summary>
+    Public Class CheckEdit
+        Inherits System.Windows.Forms.CheckBox
+        Public ReadOnly Property Properties As New Repository.RepositoryItemCheckEdit
+        Public Property EditValue As Object
+            Get
+                Return Checked
+            End Get
+            Set(ByVal value As Object)
+                Checked = Not (value Is Nothing OrElse IsDBNull(value)) AndAlso CBool(value)
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>A combo box whose list drops down; ClosePopup closes it.</summary>
+    Public Class LookUpEdit
+        Inherits ComboBoxEdit
+        Public Sub ClosePopup()
+            DroppedDown = False
+        End Sub
+    End Class
+
+    ''' <summary>Radio buttons, one per Properties.Items entry; SelectedIndex is the checked one.</summary>
+    Public Class RadioGroup
+        Inherits System.Windows.Forms.Panel
+        Private iSelected As Integer = -1
+        Public ReadOnly Property Properties As New Repository.RepositoryItemRadioGroup
+        Public Event SelectedIndexChanged As System.EventHandler
+        Public Event EditValueChanged As System.EventHandler
+
+        Public Sub New()
+            AddHandler Properties.Items.ListChanged, Sub() ShowItems()
+        End Sub
+
+        Private Sub ShowItems()
+            Controls.Clear()
+            For i As Integer = 0 To Properties.Items.Count - 1
+                Dim myRadio As New System.Windows.Forms.RadioButton
+                Dim iIndex As Integer = i
+                myRadio.Text = Properties.Items(i).Description
+                myRadio.SetBounds(4, 4 + 22 * i, 150, 20)
+                myRadio.Checked = (i = iSelected)
+                AddHandler myRadio.CheckedChanged, Sub() If myRadio.Checked Then SelectedIndex = iIndex
+                Controls.Add(myRadio)
+            Next
+        End Sub
+
+        Public Property SelectedIndex As Integer
+            Get
+                Return iSelected
+            End Get
+            Set(ByVal value As Integer)
+                If value = iSelected Then Exit Property
+                iSelected = value
+                For i As Integer = 0 To Controls.Count - 1
+                    CType(Controls(i), System.Windows.Forms.RadioButton).Checked = (i = value)
+                Next
+                RaiseEvent SelectedIndexChanged(Me, System.EventArgs.Empty)
+                RaiseEvent EditValueChanged(Me, System.EventArgs.Empty)
+            End Set
+        End Property
+
+        Public Property EditValue As Object
+            Get
+                Return If(iSelected >= 0 AndAlso iSelected < Properties.Items.Count, Properties.Items(iSelected).Value, Nothing)
+            End Get
+            Set(ByVal value As Object)
+                For i As Integer = 0 To Properties.Items.Count - 1
+                    If Object.Equals(Properties.Items(i).Value, value) Then SelectedIndex = i
+                Next
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>The panel a popup container edit drops down.</summary>
+    Public Class PopupContainerControl
+        Inherits System.Windows.Forms.Panel
+    End Class
+
+    ''' <summary>A button that drops down its Properties.PopupControl.</summary>
+    Public Class PopupContainerEdit
+        Inherits System.Windows.Forms.Button
+        Public ReadOnly Property Properties As Repository.RepositoryItemPopupContainerEdit
+        Public Property EditValue As Object
+
+        Public Sub New(ByVal myProperties As Repository.RepositoryItemPopupContainerEdit)
+            Properties = myProperties
+            Text = "▾"
+            Width = 70
+            AddHandler Click, Sub()
+                                  Dim myPopup As PopupContainerControl = Properties.PopupControl
+                                  If myPopup Is Nothing Then Exit Sub
+                                  Dim myForm As New System.Windows.Forms.Form
+                                  myForm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.SizableToolWindow
+                                  myForm.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+                                  myForm.Location = PointToScreen(New System.Drawing.Point(0, Height))
+                                  myForm.ClientSize = New System.Drawing.Size(220, 180)
+                                  myPopup.Dock = System.Windows.Forms.DockStyle.Fill
+                                  myForm.Controls.Add(myPopup)
+                                  AddHandler myForm.FormClosing, Sub() myForm.Controls.Remove(myPopup)
+                                  myForm.Show(FindForm())
+                              End Sub
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraEditors.Controls
+
+    Public Enum ButtonPredefines
+        Ellipsis
+        Down
+        Combo
+        Glyph
+        Close
+        OK
+        Search
+    End Enum
+
+    Public Class EditorButton
+        Public Property Kind As ButtonPredefines = ButtonPredefines.Ellipsis
+        Public Sub New()
+        End Sub
+        Public Sub New(ByVal myKind As ButtonPredefines)
+            Kind = myKind
+        End Sub
+    End Class
+
+    Public Class ButtonPressedEventArgs
+        Inherits System.EventArgs
+        Public ReadOnly Property Button As EditorButton
+        Public Sub New(ByVal myButton As EditorButton)
+            Button = myButton
+        End Sub
+    End Class
+    Public Delegate Sub ButtonPressedEventHandler(ByVal sender As Object, ByVal e As ButtonPressedEventArgs)
+
+    ''' <summary>A combo's items: Nothing is in no list (Contains False, IndexOf -1).</summary>
+    Public Class ComboBoxItemCollection
+        Implements IEnumerable
+        Private ReadOnly myItems As System.Windows.Forms.ComboBox.ObjectCollection
+        Public Sub New(ByVal myList As System.Windows.Forms.ComboBox.ObjectCollection)
+            myItems = myList
+        End Sub
+        Default Public Property Item(ByVal index As Integer) As Object
+            Get
+                Return myItems(index)
+            End Get
+            Set(ByVal value As Object)
+                myItems(index) = value
+            End Set
+        End Property
+        Public ReadOnly Property Count As Integer
+            Get
+                Return myItems.Count
+            End Get
+        End Property
+        Public Function Add(ByVal myItem As Object) As Integer
+            Return myItems.Add(myItem)
+        End Function
+        Public Sub AddRange(ByVal myList() As Object)
+            myItems.AddRange(myList)
+        End Sub
+        Public Sub Insert(ByVal index As Integer, ByVal myItem As Object)
+            myItems.Insert(index, myItem)
+        End Sub
+        Public Sub Remove(ByVal myItem As Object)
+            myItems.Remove(myItem)
+        End Sub
+        Public Sub RemoveAt(ByVal index As Integer)
+            myItems.RemoveAt(index)
+        End Sub
+        Public Sub Clear()
+            myItems.Clear()
+        End Sub
+        Public Function Contains(ByVal myItem As Object) As Boolean
+            Return myItem IsNot Nothing AndAlso myItems.Contains(myItem)
+        End Function
+        Public Function IndexOf(ByVal myItem As Object) As Integer
+            Return If(myItem Is Nothing, -1, myItems.IndexOf(myItem))
+        End Function
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return myItems.GetEnumerator()
+        End Function
+    End Class
+
+    Public Class RadioGroupItem
+        Public Property Value As Object
+        Public Property Description As String
+        Public Sub New()
+        End Sub
+        Public Sub New(ByVal myValue As Object, ByVal sDescription As String)
+            Value = myValue
+            Description = sDescription
+        End Sub
+    End Class
+
+    Public Class RadioGroupItemCollection
+        Inherits System.ComponentModel.BindingList(Of RadioGroupItem)
+        Public Sub AddRange(ByVal myItems() As RadioGroupItem)
+            For Each myItem As RadioGroupItem In myItems
+                Add(myItem)
+            Next
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraEditors.Repository
+
+    Public Class RepositoryItemButtonEdit
+        Inherits RepositoryItemTextEdit
+        Public Event ButtonPressed As Controls.ButtonPressedEventHandler
+        Public Event KeyDown As System.Windows.Forms.KeyEventHandler
+        Public Event KeyPress As System.Windows.Forms.KeyPressEventHandler
+        Public Event KeyUp As System.Windows.Forms.KeyEventHandler
+        Friend Sub RaiseButtonPressed(ByVal sender As Object, ByVal e As Controls.ButtonPressedEventArgs)
+            RaiseEvent ButtonPressed(sender, e)
+        End Sub
+        Friend Sub RaiseKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+            RaiseEvent KeyDown(sender, e)
+        End Sub
+        Friend Sub RaiseKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+            RaiseEvent KeyPress(sender, e)
+        End Sub
+        Friend Sub RaiseKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+            RaiseEvent KeyUp(sender, e)
+        End Sub
+    End Class
+
+    Public Class RepositoryItemCheckEdit
+        Inherits RepositoryItem
+    End Class
+
+    Public Class RepositoryItemRadioGroup
+        Inherits RepositoryItem
+        Public ReadOnly Property Items As New Controls.RadioGroupItemCollection
+    End Class
+
+    Public Class RepositoryItemPopupContainerEdit
+        Inherits RepositoryItemButtonEdit
+        Public Property PopupControl As DevExpress.XtraEditors.PopupContainerControl
+    End Class
+
+    Public Class RepositoryItemMRUEdit
+        Inherits RepositoryItemComboBox
+    End Class
+
+    Public Class RepositoryItemFontEdit
+        Inherits RepositoryItemComboBox
+    End Class
+
+    Public Class RepositoryItemLookUpEdit
+        Inherits RepositoryItemButtonEdit
+    End Class
+
+    Public Class RepositoryItemGridLookUpEdit
+        Inherits RepositoryItemButtonEdit
+        Public Property View As DevExpress.XtraGrid.Views.Grid.GridView
+    End Class
+
 End Namespace

@@ -139,10 +139,12 @@ Namespace DevExpress.XtraGrid.Columns
                 _width = value : Changed()
             End Set
         End Property
-        Public ReadOnly Property AbsoluteIndex As Integer
+        Public Property AbsoluteIndex As Integer
             Get
                 Return If(View Is Nothing, -1, View.Columns.IndexOf(Me))
             End Get
+            Set(ByVal value As Integer)
+            End Set
         End Property
         Private Sub Changed()
             If View IsNot Nothing Then View.ColumnsChanged()
@@ -505,6 +507,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             AddHandler _grid.Click, Sub() RaiseClick()
             AddHandler _grid.DoubleClick, Sub() RaiseDoubleClick()
             AddHandler _grid.DataError, Sub(s, e) e.ThrowException = False
+            AddHandler _grid.CellMouseUp, AddressOf GridCellMouseUp
         End Sub
 
         Friend Overrides ReadOnly Property Display As Control
@@ -736,5 +739,46 @@ Namespace DevExpress.XtraGrid.Views.Card
         End Sub
     End Class
     Public Delegate Sub CardCaptionCustomDrawEventHandler(ByVal sender As Object, ByVal e As CardCaptionCustomDrawEventArgs)
+
+End Namespace
+
+' ---- Help desk: row selection of a grid view (the category filters read the selected rows).
+Namespace DevExpress.XtraGrid.Views.Grid
+
+    Partial Public Class GridView
+        Private ReadOnly mySelected As New SortedSet(Of Integer)
+
+        ''' <summary>The rows the user or the code selected (none until then).</summary>
+        Public Function GetSelectedRows() As Integer()
+            Return mySelected.Where(Function(h) IsValidRowHandle(h)).ToArray()
+        End Function
+
+        Public ReadOnly Property SelectedRowsCount As Integer
+            Get
+                Return GetSelectedRows().Length
+            End Get
+        End Property
+
+        Public Sub SelectRow(ByVal rowHandle As Integer)
+            mySelected.Add(rowHandle)
+        End Sub
+
+        Public Sub UnselectRow(ByVal rowHandle As Integer)
+            mySelected.Remove(rowHandle)
+        End Sub
+
+        Public Sub ClearSelection()
+            mySelected.Clear()
+            _grid.ClearSelection()
+        End Sub
+
+        ''' <summary>A click in the grid makes its selected cells' rows the selected rows.</summary>
+        Private Sub GridCellMouseUp(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs)
+            mySelected.Clear()
+            For Each myCell As DataGridViewCell In _grid.SelectedCells
+                mySelected.Add(myCell.RowIndex)
+            Next
+        End Sub
+    End Class
 
 End Namespace
