@@ -9,8 +9,7 @@ Public Class HelpDeskTests
     Private Sub MakeDesk()
         Db.EnsureUser()
         Db.Exec("DELETE FROM agHELPDESKJOBS; DELETE FROM agHELPDESKJOBINFO; DELETE FROM agHELPDESKUSERS; DELETE FROM agHELPDESKMAIN; DELETE FROM agHELPDESKSUB; " &
-                "DELETE FROM agHELPDESKMAINTENANCE; DELETE FROM s3STAFFDEPARTMENTS WHERE sysid IN (10, 11); DELETE FROM s3STAFF WHERE sysid IN (20, 21) OR staffid IN ('HD20', 'HD21'); DELETE FROM s3CUSTOMER WHERE sysid IN (40, 41); DELETE FROM s3DOCUMENTS; DELETE FROM s3USER WHERE sysid = 2; " &
-                "INSERT INTO s3USER (sysid, username, enabled) VALUES (2, 'other', true); " &
+                "DELETE FROM agHELPDESKMAINTENANCE; DELETE FROM s3STAFFDEPARTMENTS WHERE sysid IN (10, 11); DELETE FROM s3STAFF WHERE sysid IN (20, 21) OR staffid IN ('HD20', 'HD21'); DELETE FROM s3CUSTOMER WHERE sysid IN (40, 41); DELETE FROM s3DOCUMENTS;" &
                 "INSERT INTO s3STAFFDEPARTMENTS VALUES (10, 'Support', true), (11, 'Closed', false); " &
                 "INSERT INTO s3STAFF (staffid, sysid, forename, surname, enabled, userid, department) VALUES ('HD20', 20, 'Ann', 'Able', true, 1, 10), ('HD21', 21, 'Bob', 'Baker', true, 2, 10); " &
                 "INSERT INTO agHELPDESKUSERS (syshelpdeskusers, ideptid, iuserid, benabled) VALUES (30, 10, 1, true), (31, 10, 2, true); " &
