@@ -13,6 +13,7 @@ Public Class frmBellerophon
     Public bHelpDeskMain As Boolean
     Public bGeograph As Boolean
     Public bMyMachineProclist As Boolean
+    Public bHRCalendar As Boolean
 
     Private Sub frmBellerophon_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         OpenDatabase()
@@ -78,6 +79,7 @@ Public Class frmBellerophon
 
     ''' <summary>One navigation item a screen; each opens its screen through OpenScreen.</summary>
     Private Sub AddScreens()
+        AddScreen("HR Staff", "frmHRCalendar")
         AddScreen("Time and Attendance", "frmHRTimeAndAttendance")
         AddScreen("Sales Map", "frmMapAnal")
         AddScreen("Help Desk", "frmCustServ")
@@ -102,6 +104,16 @@ Public Class frmBellerophon
     ''' </summary>
     Public Sub OpenScreen(ByVal sFormName As String)
         Select Case sFormName
+            Case "frmHRCalendar"
+                For Each myOpen As Control In PanelControl1.Controls
+                    If myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub
+                Next
+                Dim myStaff As New frmHRCalendar
+                myStaff.myDad = Me
+                myStaff.myMum = Me
+                bHRCalendar = True
+                HostScreen(myStaff)
+                myStaff.FormStart()
             Case "frmHRTimeAndAttendance"
                 For Each myOpen As Control In PanelControl1.Controls
                     If myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub

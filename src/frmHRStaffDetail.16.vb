@@ -8,8 +8,6 @@ Imports System.IO
 Partial Public Class frmHRStaffDetail
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private Declare Function GetDC Lib "user32" (ByVal hwnd As Integer) As Integer
-    Private Declare Function ReleaseDC Lib "user32" (ByVal hwnd As Integer, ByVal hdc As Integer) As Integer
 
     Private Sub bttnInsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnInsert.Click
         ' The button caption is the state flag, so these strings must match the captions set here

@@ -12,13 +12,15 @@ Partial Public Class frmHRStaffDetail
 
         myAuditSQL = "UPDATE agHRSTAFFDETAIL SET sLOGGEDBY = ?, dLASTUPDATE='" & Format(Now(), "MM/dd/yyyy HH:mm:ss") & "' WHERE sSTAFFID=?"
 
+        ' The name is looked up first: the lookup itself runs through myExec.
+        Dim myLoggedBy As String = If(GetDataField("s3STAFF", "FORENAME + ' ' + SURNAME AS [Name]", "USERID=" & myDad.UserId.ToString), "")
         myExec.CommandText = myAuditSQL
         myExec.Connection = myDad.myOleConnection
         ' OLE DB binds parameters by position to each ?, not by name. The add order must match the
         ' placeholder order: logged-by first, then staff ID.
         myExec.Parameters.Clear()
         ' If the name lookup returns Nothing, an empty string is stored instead.
-        myExec.Parameters.AddWithValue("@sLOGGEDBY", If(GetDataField("s3STAFF", "FORENAME + ' ' + SURNAME AS [Name]", "USERID=" & myDad.UserId.ToString), ""))
+        myExec.Parameters.AddWithValue("@sLOGGEDBY", myLoggedBy)
         myExec.Parameters.AddWithValue("@sSTAFFID", myStaffID.ToString)
         myExec.ExecuteNonQuery()
         myExec.Parameters.Clear()

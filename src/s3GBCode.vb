@@ -135,4 +135,21 @@ Public Module s3GBCode
     Public Sub Skin(ByVal myForm As Form)
         myForm.BackColor = Color.FromArgb(stdCRed, stdCGreen, stdCBlue)
     End Sub
+
+    ''' <summary>A writable folder, ending in a separator, for the program's temporary files.</summary>
+    Public ReadOnly cnstFILEPATH As String = IO.Path.GetTempPath()
+    ''' <summary>The printer for documents; empty means the default printer.</summary>
+    Public Const cnstDOCPRINTER As String = ""
+
+    ''' <summary>Writes the bytes of a file into sField of the sTable row that sWhere picks.</summary>
+    Public Sub PutFileIntoDB(ByVal sField As String, ByVal sTable As String, ByVal sWhere As String, ByVal sFileName As String, ByVal myDad As frmBellerophon)
+        Dim myExec As New OleDbCommand("UPDATE " & sTable & " SET " & sField & " = ? WHERE " & sWhere, myDad.myOleConnection)
+        myExec.Parameters.AddWithValue("@FILE", IO.File.ReadAllBytes(sFileName))
+        myExec.ExecuteNonQuery()
+    End Sub
+
+    ''' <summary>A copy of the image drawn at the given size.</summary>
+    Public Function ScaleImage(ByVal myImage As Image, ByVal iWidth As Integer, ByVal iHeight As Integer) As Image
+        Return New Bitmap(myImage, Math.Max(1, iWidth), Math.Max(1, iHeight))
+    End Function
 End Module

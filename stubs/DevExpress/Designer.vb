@@ -3,70 +3,20 @@
 ' a value, methods that do nothing).  The behaviour that jobs rest on is in the other files.
 Option Strict Off
 
-Namespace Global.AxGrFingerXLib
-    Partial Public Class AxGrFingerXCtrl
-        Public Event [ImageAcquired](ByVal sender As System.Object, ByVal e As AxGrFingerXLib._IGrFingerXCtrlEvents_ImageAcquiredEvent)
-        Public Event [SensorPlug](ByVal sender As System.Object, ByVal e As AxGrFingerXLib._IGrFingerXCtrlEvents_SensorPlugEvent)
-        Public Event [SensorUnplug](ByVal sender As System.Object, ByVal e As AxGrFingerXLib._IGrFingerXCtrlEvents_SensorUnplugEvent)
-        Public Function [Initialize](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [CapInitialize](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [CapFinalize](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [CapRawImageToHandle](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [Extract](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [CapStartCapture](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [CapStopCapture](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class _IGrFingerXCtrlEvents_ImageAcquiredEvent
+Namespace Global.CrystalDecisions.Windows.Forms.Control
+    Public Class MousePosition
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
-        Public Property [rawImage] As Object
-        Public Property [width] As Object
-        Public Property [height] As Object
-        Public Property [res] As Object
-    End Class
-    Public Class _IGrFingerXCtrlEvents_SensorPlugEvent
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [idSensor] As Object
-    End Class
-    Public Class _IGrFingerXCtrlEvents_SensorUnplugEvent
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [idSensor] As Object
+        Public Property [Y] As Object
+        Public Property [X] As Object
     End Class
 End Namespace
 
-Namespace Global.CrystalDecisions.CrystalReports.Engine
-    Public Class ReportDocument
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Load](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [PrintOptions] As New CrystalDecisions.CrystalReports.Engine.ReportDocument_PrintOptions
-        Public Function [PrintToPrinter](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class ReportDocument_PrintOptions
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [PrinterName] As Object
-    End Class
+Namespace Global.CrystalDecisions.Windows.Forms
+    Public Enum MouseButtons
+        [Left]
+        [Right]
+    End Enum
 End Namespace
 
 Namespace Global.DevExpress.Data
@@ -81,6 +31,9 @@ Namespace Global.DevExpress.Data
 End Namespace
 
 Namespace Global.DevExpress.Utils
+    Partial Public Class AppearanceObject
+        Public Property [GetStringFormat] As Object
+    End Class
     Public Enum DefaultBoolean
         [False]
         [True]
@@ -93,6 +46,17 @@ Namespace Global.DevExpress.Utils
         [Top]
         [Bottom]
     End Enum
+End Namespace
+
+Namespace Global.DevExpress.Utils.Drawing
+    Partial Public Class GraphicsCache
+        Public Function [FillRectangle](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Function [DrawString](ByVal ParamArray args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
 End Namespace
 
 Namespace Global.DevExpress.XtraBars
@@ -518,27 +482,8 @@ Namespace Global.DevExpress.XtraEditors
     Partial Public Class DateEdit
         Public Event [DateTimeChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Class
-    Public Class GroupControl
-        Inherits System.Windows.Forms.Panel
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [SuspendLayout](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
+    Partial Public Class GroupControl
         Public Property [Appearance] As New DevExpress.XtraEditors.GroupControl_Appearance
-        Public Property [Controls] As New DevExpress.XtraEditors.GroupControl_Controls
-        Public Property [Dock] As Object
-        Public Property [Location] As Object
-        Public Property [Name] As Object
-        Public Property [Size] As Object
-        Public Property [TabIndex] As Object
-        Public Property [Text] As Object
-        Public Function [ResumeLayout](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [PerformLayout](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
     Public Class GroupControl_Appearance
         Public Sub New(ByVal ParamArray args() As Object)
@@ -550,13 +495,6 @@ Namespace Global.DevExpress.XtraEditors
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
         Public Property [UseBackColor] As Object
-    End Class
-    Public Class GroupControl_Controls
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
     Public Class ImageAlignToText
         Public Sub New(ByVal ParamArray args() As Object)
@@ -685,17 +623,6 @@ Namespace Global.DevExpress.XtraEditors
         Public Property [UseDefaultLookAndFeel] As Object
         Public Property [UseWindowsXPTheme] As Object
     End Class
-    Public Class PictureEdit
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Width] As Object
-        Public Property [Height] As Object
-        Public Property [Image] As Object
-        Public Function [Update](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [Size] As Object
-    End Class
     Public Class ProgressBarControl
         Inherits System.Windows.Forms.Panel
         Public Sub New(ByVal ParamArray args() As Object)
@@ -733,44 +660,8 @@ Namespace Global.DevExpress.XtraEditors
         End Sub
         Public Property [WordWrap] As Object
     End Class
-    Public Class SplitContainerControl
-        Inherits System.Windows.Forms.Panel
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [SizeChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Public Property [Panel1] As New DevExpress.XtraEditors.SplitContainerControl_Panel1
-        Public Property [Panel2] As New DevExpress.XtraEditors.SplitContainerControl_Panel2
-        Public Property [SplitterPosition] As Object
-        Public Property [Horizontal] As Object
+    Partial Public Class SplitContainerControl
         Public Property [PanelVisibility] As Object
-    End Class
-    Public Class SplitContainerControl_Panel1
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [BorderStyle] As Object
-        Public Property [Controls] As New DevExpress.XtraEditors.SplitContainerControl_Panel1_Controls
-        Public Property [Text] As Object
-    End Class
-    Public Class SplitContainerControl_Panel1_Controls
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class SplitContainerControl_Panel2
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [BorderStyle] As Object
-        Public Property [Controls] As New DevExpress.XtraEditors.SplitContainerControl_Panel2_Controls
-        Public Property [Text] As Object
-    End Class
-    Public Class SplitContainerControl_Panel2_Controls
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
     Public Enum SplitPanelVisibility
         [Panel1]
@@ -780,13 +671,6 @@ Namespace Global.DevExpress.XtraEditors
     Partial Public Class TextEdit
         Public Event [EditValueChanged](ByVal sender As Object, ByVal e As System.EventArgs)
         Public Property [ToolTip] As Object
-    End Class
-    Public Class XtraScrollableControl
-        Inherits System.Windows.Forms.Panel
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [VisibleChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Public Event [Click](ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Class
 End Namespace
 
@@ -1458,26 +1342,6 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
     End Class
 End Namespace
 
-Namespace Global.DevExpress.XtraGrid.Views
-    Public Class frmCRView
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [crRPT] As New DevExpress.XtraGrid.Views.frmCRView_crRPT
-    End Class
-    Public Class frmCRView_crRPT
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [ReportSource] As Object
-        Public Function [Zoom](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [SelectionFormula] As Object
-        Public Function [RefreshReport](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-End Namespace
-
 Namespace Global.DevExpress.XtraPrinting
     Public Class PrintableComponentLink
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1524,26 +1388,6 @@ Namespace Global.DevExpress.XtraPrinting
     Public Enum VerticalContentSplitting
         [Smart]
     End Enum
-    Public Class frmHRCalendar
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [myStaffTable] As New DevExpress.XtraPrinting.frmHRCalendar_myStaffTable
-    End Class
-    Public Class frmHRCalendar_myStaffTable
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [NewRow](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [Rows] As New DevExpress.XtraPrinting.frmHRCalendar_myStaffTable_Rows
-    End Class
-    Public Class frmHRCalendar_myStaffTable_Rows
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
 End Namespace
 
 Namespace Global.DevExpress.XtraPrintingLinks
@@ -1582,76 +1426,17 @@ Namespace Global.DevExpress.XtraReports.UI
 End Namespace
 
 Namespace Global.DevExpress.XtraScheduler
-    Public Class CustomDrawObjectEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [ObjectInfo] As Object
-        Public Property [Bounds] As Object
-        Public Property [Cache] As New DevExpress.XtraScheduler.CustomDrawObjectEventArgs_Cache
-        Public Property [Handled] As Object
+    Partial Public Class AppointmentCollection
+        Public Property [CustomFieldMappings] As New DevExpress.XtraScheduler.AppointmentCollection_CustomFieldMappings
     End Class
-    Public Class CustomDrawObjectEventArgs_Cache
+    Public Class AppointmentCollection_CustomFieldMappings
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
-        Public Function [FillRectangle](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [DrawString](ByVal ParamArray args() As Object) As Object
+        Public Function [Add](ByVal ParamArray args() As Object) As Object
             Return Nothing
         End Function
     End Class
-    Partial Public Class SchedulerControl
-        Public Event [SelectionChanged](ByVal sender As Object, ByVal e As System.EventArgs)
-        Public Event [CustomDrawDayHeader](ByVal sender As Object, ByVal e As DevExpress.XtraScheduler.CustomDrawObjectEventArgs)
-        Public Property [TimelineView] As New DevExpress.XtraScheduler.SchedulerControl_TimelineView
-        Public Property [SelectedAppointments] As New DevExpress.XtraScheduler.SchedulerControl_SelectedAppointments
-    End Class
-    Public Class SchedulerControl_SelectedAppointments
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Count] As Object
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraScheduler.SchedulerControl_SelectedAppointments_Item
-            Get
-                Return New DevExpress.XtraScheduler.SchedulerControl_SelectedAppointments_Item
-            End Get
-        End Property
-    End Class
-    Public Class SchedulerControl_SelectedAppointments_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [CustomFields](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class SchedulerControl_TimelineView
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [SelectAppointment](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-End Namespace
-
-Namespace Global.DevExpress.XtraScheduler.Drawing
-    Public Class DayHeader
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Caption] As New DevExpress.XtraScheduler.Drawing.DayHeader_Caption
-        Public Property [Appearance] As New DevExpress.XtraScheduler.Drawing.DayHeader_Appearance
-    End Class
-    Public Class DayHeader_Appearance
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [HeaderCaption] As New DevExpress.XtraScheduler.Drawing.DayHeader_Appearance_HeaderCaption
-    End Class
-    Public Class DayHeader_Appearance_HeaderCaption
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Font] As Object
-        Public Property [GetStringFormat] As Object
-    End Class
-    Public Class DayHeader_Caption
+    Public Class AppointmentCustomFieldMapping
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
     End Class

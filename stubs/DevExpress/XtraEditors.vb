@@ -498,3 +498,67 @@ Namespace DevExpress.XtraEditors.Repository
     End Class
 
 End Namespace
+
+Namespace DevExpress.XtraEditors
+
+    ''' <summary>A panel that scrolls its controls.</summary>
+    Public Class XtraScrollableControl
+        Inherits System.Windows.Forms.Panel
+        Public Sub New()
+            AutoScroll = True
+        End Sub
+    End Class
+
+    ''' <summary>A group box with a caption.</summary>
+    Public Class GroupControl
+        Inherits System.Windows.Forms.GroupBox
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
+    End Class
+
+    ''' <summary>Two panels with a splitter: side by side when Horizontal, else one above the other.</summary>
+    Public Class SplitContainerControl
+        Inherits System.Windows.Forms.SplitContainer
+        Private _position As Integer
+        Public Property Horizontal As Boolean
+            Get
+                Return Orientation = System.Windows.Forms.Orientation.Vertical
+            End Get
+            Set(ByVal value As Boolean)
+                Orientation = If(value, System.Windows.Forms.Orientation.Vertical, System.Windows.Forms.Orientation.Horizontal)
+                ShowPosition()
+            End Set
+        End Property
+        ''' <summary>The size of Panel1, kept until the control is large enough to show it.</summary>
+        Public Property SplitterPosition As Integer
+            Get
+                Return SplitterDistance
+            End Get
+            Set(ByVal value As Integer)
+                _position = value
+                ShowPosition()
+            End Set
+        End Property
+        Private Sub ShowPosition()
+            Dim iSize As Integer = If(Horizontal, Width, Height)
+            If _position > Panel1MinSize AndAlso _position < iSize - Panel2MinSize - SplitterWidth Then SplitterDistance = _position
+        End Sub
+        Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
+            MyBase.OnSizeChanged(e)
+            ShowPosition()
+        End Sub
+    End Class
+
+    ''' <summary>A picture box showing its Image stretched.</summary>
+    Public Class PictureEdit
+        Inherits System.Windows.Forms.PictureBox
+        Public ReadOnly Property Properties As New Repository.RepositoryItemPictureEdit
+        Public Sub New()
+            SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        End Sub
+    End Class
+
+End Namespace

@@ -89,7 +89,7 @@ Namespace DevExpress.XtraScheduler
         Private myStorage As SchedulerStorage
         Private myView As SchedulerViewType = SchedulerViewType.Week
         Private myStart As Date = Today
-        Private ReadOnly myList As New System.Windows.Forms.ListView
+        Private WithEvents myList As New System.Windows.Forms.ListView
 
         Public Sub New()
             myList.Dock = System.Windows.Forms.DockStyle.Fill
@@ -183,10 +183,65 @@ Namespace DevExpress.XtraScheduler
             Next
         End Sub
 
+        ' ---- HR staff record: selection shared with a grid, and day headers drawn by the form.
+        Public Event SelectionChanged As EventHandler
+        Public Event CustomDrawDayHeader As CustomDrawObjectEventHandler
+        Public ReadOnly Property SelectedAppointments As New List(Of Appointment)
+        Public ReadOnly Property TimelineView As New TimelineView(Me)
+
+        ''' <summary>Selects one appointment (shown in the list when it falls in the period).</summary>
+        Friend Sub SelectAppointment(ByVal myItem As Appointment)
+            SelectedAppointments.Clear()
+            If myItem IsNot Nothing Then SelectedAppointments.Add(myItem)
+            Dim i As Integer = VisibleAppointments.IndexOf(myItem)
+            If i >= 0 AndAlso i < myList.Items.Count Then myList.Items(i).Selected = True
+            RaiseEvent SelectionChanged(Me, EventArgs.Empty)
+        End Sub
+
+        Private Sub myList_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles myList.SelectedIndexChanged
+            If myList.SelectedIndices.Count <> 1 Then Exit Sub
+            Dim myItem As Appointment = VisibleAppointments(myList.SelectedIndices(0))
+            If SelectedAppointments.Count = 1 AndAlso SelectedAppointments(0) Is myItem Then Exit Sub
+            SelectAppointment(myItem)
+        End Sub
+
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
         Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
+    End Class
+
+    Public Class TimelineView
+        Private ReadOnly myControl As SchedulerControl
+        Public Sub New(ByVal myOwner As SchedulerControl)
+            myControl = myOwner
+        End Sub
+        Public Sub SelectAppointment(ByVal myItem As Appointment)
+            myControl.SelectAppointment(myItem)
+        End Sub
+    End Class
+
+    ''' <summary>A part of the scheduler to draw (the stand-in's list draws no headers).</summary>
+    Public Class CustomDrawObjectEventArgs
+        Inherits EventArgs
+        Public Property ObjectInfo As Object
+        Public Property Bounds As Rectangle
+        Public Property Cache As DevExpress.Utils.Drawing.GraphicsCache
+        Public Property Handled As Boolean
+    End Class
+    Public Delegate Sub CustomDrawObjectEventHandler(ByVal sender As Object, ByVal e As CustomDrawObjectEventArgs)
+
+End Namespace
+
+Namespace DevExpress.XtraScheduler.Drawing
+
+    Public Class DayHeader
+        Public Property Caption As String = ""
+        Public ReadOnly Property Appearance As New HeaderAppearance
+    End Class
+
+    Public Class HeaderAppearance
+        Public ReadOnly Property HeaderCaption As New DevExpress.Utils.AppearanceObject
     End Class
 
 End Namespace
