@@ -83,6 +83,7 @@ Public Class frmBellerophon
         AddScreen("Time and Attendance", "frmHRTimeAndAttendance")
         AddScreen("Sales Map", "frmMapAnal")
         AddScreen("Help Desk", "frmCustServ")
+        AddScreen("Machine Processing Lists", "frmMachineProcessList")
     End Sub
 
     Private Sub AddScreen(ByVal sCaption As String, ByVal sFormName As String)
@@ -140,6 +141,16 @@ Public Class frmBellerophon
                 f.myMum = Me
                 bHelpDeskMain = True
                 HostScreen(f)
+            Case "frmMachineProcessList"
+                For Each myOpen As Control In PanelControl1.Controls
+                    If myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub
+                Next
+                Dim f As New frmMachineProcessList
+                f.myDad = Me
+                f.myMum = Me
+                bMyMachineProclist = True
+                HostScreen(f)
+                f.formstart()
         End Select
     End Sub
 

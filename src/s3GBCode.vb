@@ -152,4 +152,38 @@ Public Module s3GBCode
     Public Function ScaleImage(ByVal myImage As Image, ByVal iWidth As Integer, ByVal iHeight As Integer) As Image
         Return New Bitmap(myImage, Math.Max(1, iWidth), Math.Max(1, iHeight))
     End Function
+    ''' <summary>The s3ORDERTYPE.sLEVEL3 ids of the order types (the default s3ORDERTYPELEVEL3 rows).</summary>
+    Public Const cnstNORMAL As Integer = 1
+    Public Const cnstSERVICE As Integer = 2
+    Public Const cnstINTERNAL As Integer = 3
+    ''' <summary>s3ORDERS.ORDSTATUS of a live order.</summary>
+    Public Const cnstLIVEORDER As Integer = 1
+    ''' <summary>s3ORDERS.ORDPROGRESS levels: amendments over (ready to batch), then in batch.</summary>
+    Public Const cnstAMENDOVER As Integer = 50
+    Public Const cnstBATCH As Integer = 60
+
+    ''' <summary>Hands out the next batch number from the database.</summary>
+    Public Function GetNewBatchSeed(ByVal myDad As frmBellerophon) As Long
+        Call New OleDbCommand("UPDATE s3SEEDS SET NEXTBATCH = NEXTBATCH + 1", myDad.myOleConnection).ExecuteNonQuery()
+        Return CLng(New OleDbCommand("SELECT NEXTBATCH FROM s3SEEDS", myDad.myOleConnection).ExecuteScalar())
+    End Function
+
+    ''' <summary>The stock ids of an item's parts: its s3BILLOFMATERIALS children and theirs, each once.</summary>
+    Public Function GetMyParts(ByVal myItem As Object, ByVal myDad As frmBellerophon) As ListBox
+        Dim myParts As New ListBox
+        AddParts(myItem, myParts, myDad)
+        Return myParts
+    End Function
+
+    Private Sub AddParts(ByVal myItem As Object, ByVal myParts As ListBox, ByVal myDad As frmBellerophon)
+        Dim myChildren As New DataTable
+        Dim myAdapter As New OleDbDataAdapter("SELECT bCHILD FROM s3BILLOFMATERIALS WHERE bSTOCKID = ?", myDad.myOleConnection)
+        myAdapter.SelectCommand.Parameters.AddWithValue("@STOCKID", myItem)
+        myAdapter.Fill(myChildren)
+        For Each myRow As DataRow In myChildren.Rows
+            If myParts.Items.Contains(myRow("bCHILD").ToString) Then Continue For
+            myParts.Items.Add(myRow("bCHILD").ToString)
+            AddParts(myRow("bCHILD"), myParts, myDad)
+        Next
+    End Sub
 End Module

@@ -33,6 +33,12 @@ End Namespace
 Namespace Global.DevExpress.Utils
     Partial Public Class AppearanceObject
         Public Property [GetStringFormat] As Object
+        Public Property [Options] As New DevExpress.Utils.AppearanceObject_Options
+    End Class
+    Public Class AppearanceObject_Options
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [UseBackColor] As Object
     End Class
     Public Enum DefaultBoolean
         [False]
@@ -477,7 +483,6 @@ Namespace Global.DevExpress.XtraEditors
     End Class
     Partial Public Class ComboBoxEdit
         Public Event [ButtonClick](ByVal sender As System.Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs)
-        Public Event [EditValueChanged](ByVal sender As Object, ByVal e As System.EventArgs)
     End Class
     Partial Public Class DateEdit
         Public Event [DateTimeChanged](ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -558,45 +563,8 @@ Namespace Global.DevExpress.XtraEditors
         End Sub
         Public Property [SkinName] As Object
     End Class
-    Public Class ListBoxControl
-        Inherits System.Windows.Forms.Panel
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [Click](ByVal sender As Object, ByVal e As System.EventArgs)
-        Public Event [SelectedIndexChanged](ByVal sender As Object, ByVal e As System.EventArgs)
-        Public Property [Items] As New DevExpress.XtraEditors.ListBoxControl_Items
-        Public Property [SelectedIndex] As Object
-        Public Property [SelectedItem] As Object = New DevExpress.XtraEditors.ListBoxControl_SelectedItem
-        Public Property [SelectedValue] As Object
+    Partial Public Class ListBoxControl
         Public Property [ItemCount] As Object
-        Public Property [DataSource] As Object
-        Public Property [DisplayMember] As Object
-    End Class
-    Public Class ListBoxControl_Items
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Clear](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraEditors.ListBoxControl_Items_Item
-            Get
-                Return New DevExpress.XtraEditors.ListBoxControl_Items_Item
-            End Get
-        End Property
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class ListBoxControl_Items_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class ListBoxControl_SelectedItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
     End Class
     Partial Public Class PanelControl
         Public Property [Appearance] As New DevExpress.XtraEditors.PanelControl_Appearance
@@ -622,23 +590,6 @@ Namespace Global.DevExpress.XtraEditors
         End Sub
         Public Property [UseDefaultLookAndFeel] As Object
         Public Property [UseWindowsXPTheme] As Object
-    End Class
-    Public Class ProgressBarControl
-        Inherits System.Windows.Forms.Panel
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [EditValue] As Object
-        Public Property [Properties] As New DevExpress.XtraEditors.ProgressBarControl_Properties
-        Public Property [Dock] As Object
-        Public Property [Location] As Object
-        Public Property [Name] As Object
-        Public Property [Size] As Object
-        Public Property [TabIndex] As Object
-    End Class
-    Public Class ProgressBarControl_Properties
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Maximum] As Object
     End Class
     Partial Public Class SimpleButton
         Public Property [Appearance] As New DevExpress.XtraEditors.SimpleButton_Appearance
@@ -675,13 +626,6 @@ Namespace Global.DevExpress.XtraEditors
 End Namespace
 
 Namespace Global.DevExpress.XtraEditors.Controls
-    Public Enum BorderStyles
-        [NoBorder]
-        [Default]
-        [UltraFlat]
-        [Simple]
-        [HotFlat]
-    End Enum
     Public Class CheckedListBoxItem
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
@@ -924,21 +868,6 @@ Namespace Global.DevExpress.XtraEditors.Repository
     End Class
 End Namespace
 
-Namespace Global.DevExpress.XtraEditors.s3GBCode
-    Public Class cnstINTERNAL
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class cnstNORMAL
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class cnstSERVICE
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-End Namespace
-
 Namespace Global.DevExpress.XtraGauges.Core.Base
     Public Class FactorF2D
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1160,7 +1089,6 @@ Namespace Global.DevExpress.XtraGrid.Columns
         Public Property [AppearanceCell] As New DevExpress.XtraGrid.Columns.GridColumn_AppearanceCell
         Public Property [GroupIndex] As Object
         Public Property [SortOrder] As Object
-        Public Property [ColumnHandle] As Object
     End Class
     Public Class GridColumnSortInfo
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1219,19 +1147,11 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
         Public Event [EndSorting](ByVal sender As System.Object, ByVal e As System.EventArgs)
         Public Event [SelectionChanged](ByVal sender As Object, ByVal e As DevExpress.Data.SelectionChangedEventArgs)
         Public Event [StartSorting](ByVal sender As Object, ByVal e As System.EventArgs)
-        Public Event [RowCellStyle](ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.RowCellStyleEventArgs)
-        Public Event [RowStyle](ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.RowStyleEventArgs)
         Public Property [FocusRectStyle] As Object
         Public Property [OptionsSelection] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsSelection
         Public Property [OptionsView] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsView
         Public Property [OptionsCustomization] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsCustomization
-        Public Function [SelectAll](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
         Public Function [CopyToClipboard](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [IsRowSelected](ByVal ParamArray args() As Object) As Object
             Return Nothing
         End Function
         Public Property [Appearance] As New DevExpress.XtraGrid.Views.Grid.GridView_Appearance
@@ -1306,39 +1226,6 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
         Public Property [ShowGroupPanel] As Object
         Public Property [ShowIndicator] As Object
         Public Property [ColumnAutoWidth] As Object
-    End Class
-    Public Class RowCellStyleEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Column] As New DevExpress.XtraGrid.Views.Grid.RowCellStyleEventArgs_Column
-        Public Property [Appearance] As New DevExpress.XtraGrid.Views.Grid.RowCellStyleEventArgs_Appearance
-        Public Property [RowHandle] As Object
-    End Class
-    Public Class RowCellStyleEventArgs_Appearance
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [BackColor] As Object
-        Public Property [ForeColor] As Object
-        Public Property [BackColor2] As Object
-        Public Property [GradientMode] As Object
-    End Class
-    Public Class RowCellStyleEventArgs_Column
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [FieldName] As Object
-    End Class
-    Public Class RowStyleEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [RowHandle] As Object
-        Public Property [Appearance] As New DevExpress.XtraGrid.Views.Grid.RowStyleEventArgs_Appearance
-    End Class
-    Public Class RowStyleEventArgs_Appearance
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [BackColor] As Object
     End Class
 End Namespace
 

@@ -103,3 +103,12 @@ Namespace DevExpress.Utils
     End Enum
 
 End Namespace
+
+' ---- Machine processing lists
+Namespace DevExpress.Utils
+
+    Partial Public Class AppearanceObject
+        Public Property GradientMode As System.Drawing.Drawing2D.LinearGradientMode
+    End Class
+
+End Namespace

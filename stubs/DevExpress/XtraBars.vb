@@ -669,3 +669,24 @@ Namespace DevExpress.XtraBars.Ribbon
     End Class
 
 End Namespace
+
+' ---- Machine processing lists
+Namespace DevExpress.XtraBars
+
+    Partial Public Class BarManager
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
+    End Class
+
+    Partial Public Class PopupMenu
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
+    End Class
+
+End Namespace

@@ -562,3 +562,97 @@ Namespace DevExpress.XtraEditors
     End Class
 
 End Namespace
+
+' ---- Machine processing lists
+Namespace DevExpress.XtraEditors
+
+    ''' <summary>A list box: bound lists on one DataSource share the form's CurrencyManager.</summary>
+    Public Class ListBoxControl
+        Inherits System.Windows.Forms.ListBox
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
+    End Class
+
+    ''' <summary>A progress bar whose EditValue is its value, up to Properties.Maximum.</summary>
+    Public Class ProgressBarControl
+        Inherits System.Windows.Forms.ProgressBar
+        Public ReadOnly Property Properties As New Repository.RepositoryItemProgressBar(Me)
+        Public Property EditValue As Object
+            Get
+                Return Value
+            End Get
+            Set(ByVal value As Object)
+                Me.Value = CInt(value)
+            End Set
+        End Property
+    End Class
+
+    Partial Public Class LabelControl
+        ''' <summary>DevExpress border styles: NoBorder draws none, the others a single line.</summary>
+        Public Shadows Property BorderStyle As DevExpress.XtraEditors.Controls.BorderStyles
+            Get
+                Return If(MyBase.BorderStyle = System.Windows.Forms.BorderStyle.None, DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, DevExpress.XtraEditors.Controls.BorderStyles.Default)
+            End Get
+            Set(ByVal value As DevExpress.XtraEditors.Controls.BorderStyles)
+                MyBase.BorderStyle = If(value = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
+            End Set
+        End Property
+    End Class
+
+    Partial Public Class PanelControl
+        ''' <summary>DevExpress border styles: NoBorder draws none, the others a single line.</summary>
+        Public Shadows Property BorderStyle As DevExpress.XtraEditors.Controls.BorderStyles
+            Get
+                Return If(MyBase.BorderStyle = System.Windows.Forms.BorderStyle.None, DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, DevExpress.XtraEditors.Controls.BorderStyles.Default)
+            End Get
+            Set(ByVal value As DevExpress.XtraEditors.Controls.BorderStyles)
+                MyBase.BorderStyle = If(value = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>A combo box raises EditValueChanged when its selection changes.</summary>
+    Partial Public Class ComboBoxEdit
+        Public Event EditValueChanged As EventHandler
+        Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
+            MyBase.OnSelectedIndexChanged(e)
+            RaiseEvent EditValueChanged(Me, e)
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraEditors.Repository
+
+    Public Class RepositoryItemProgressBar
+        Inherits RepositoryItem
+        Private ReadOnly _owner As System.Windows.Forms.ProgressBar
+        Public Sub New(ByVal owner As System.Windows.Forms.ProgressBar)
+            _owner = owner
+        End Sub
+        Public Property Maximum As Integer
+            Get
+                Return _owner.Maximum
+            End Get
+            Set(ByVal value As Integer)
+                _owner.Maximum = value
+            End Set
+        End Property
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraEditors.Controls
+
+    Public Enum BorderStyles
+        NoBorder
+        [Default]
+        UltraFlat
+        Simple
+        HotFlat
+    End Enum
+
+End Namespace

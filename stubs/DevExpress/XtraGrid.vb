@@ -504,6 +504,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             AddHandler _grid.CurrentCellChanged, AddressOf GridCurrentCellChanged
             AddHandler _grid.CellValueChanged, AddressOf GridCellValueChanged
             AddHandler _grid.CellEndEdit, AddressOf GridCellEndEdit
+            AddHandler _grid.CellFormatting, AddressOf GridCellFormatting
             AddHandler _grid.Click, Sub() RaiseClick()
             AddHandler _grid.DoubleClick, Sub() RaiseDoubleClick()
             AddHandler _grid.DataError, Sub(s, e) e.ThrowException = False
@@ -586,6 +587,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
 
         Private Sub GridCurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs)
             If _showing OrElse _grid.CurrentCell Is Nothing Then Exit Sub
+            ' A click on a row selects it before the focus moves, as the click's MouseUp will.
+            If Control.MouseButtons <> MouseButtons.None AndAlso Control.ModifierKeys = Keys.None Then mySelected.Clear() : mySelected.Add(_grid.CurrentCell.RowIndex)
             _showing = True
             Try
                 FocusedRowHandle = _grid.CurrentCell.RowIndex
@@ -780,5 +783,68 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Next
         End Sub
     End Class
+
+End Namespace
+
+' ---- Machine processing lists: cell and row styles, column handles.
+Namespace DevExpress.XtraGrid.Columns
+
+    Partial Public Class GridColumn
+        Public ReadOnly Property ColumnHandle As Integer
+            Get
+                Return AbsoluteIndex
+            End Get
+        End Property
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraGrid.Views.Grid
+
+    Partial Public Class GridView
+        Public Event RowStyle As RowStyleEventHandler
+        Public Event RowCellStyle As RowCellStyleEventHandler
+
+        ''' <summary>Each cell shown takes the row's style, then the cell's (back and fore colour).</summary>
+        Private Sub GridCellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs)
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
+            Dim myLook As New DevExpress.Utils.AppearanceObject
+            RaiseEvent RowStyle(Me, New RowStyleEventArgs(e.RowIndex, myLook))
+            RaiseEvent RowCellStyle(Me, New RowCellStyleEventArgs(e.RowIndex, CType(_grid.Columns(e.ColumnIndex).Tag, Columns.GridColumn), myLook))
+            If myLook.BackColor <> Color.Empty Then e.CellStyle.BackColor = myLook.BackColor
+            e.CellStyle.ForeColor = myLook.ForeColor
+        End Sub
+
+        Public Function IsRowSelected(ByVal rowHandle As Integer) As Boolean
+            Return mySelected.Contains(rowHandle)
+        End Function
+
+        Public Sub SelectAll()
+            For i As Integer = 0 To RowCount - 1
+                mySelected.Add(i)
+            Next
+            _grid.SelectAll()
+        End Sub
+    End Class
+
+    Public Class RowStyleEventArgs
+        Inherits EventArgs
+        Public ReadOnly Property RowHandle As Integer
+        Public ReadOnly Property Appearance As DevExpress.Utils.AppearanceObject
+        Public Sub New(ByVal rowHandle As Integer, ByVal appearance As DevExpress.Utils.AppearanceObject)
+            Me.RowHandle = rowHandle : Me.Appearance = appearance
+        End Sub
+    End Class
+    Public Delegate Sub RowStyleEventHandler(ByVal sender As Object, ByVal e As RowStyleEventArgs)
+
+    Public Class RowCellStyleEventArgs
+        Inherits RowStyleEventArgs
+        Public ReadOnly Property Column As Columns.GridColumn
+        Public Sub New(ByVal rowHandle As Integer, ByVal column As Columns.GridColumn, ByVal appearance As DevExpress.Utils.AppearanceObject)
+            MyBase.New(rowHandle, appearance)
+            Me.Column = column
+        End Sub
+    End Class
+    Public Delegate Sub RowCellStyleEventHandler(ByVal sender As Object, ByVal e As RowCellStyleEventArgs)
 
 End Namespace

@@ -150,3 +150,12 @@ Namespace DevExpress.XtraTab
     Public Delegate Sub TabPageChangingEventHandler(ByVal sender As Object, ByVal e As TabPageChangingEventArgs)
 
 End Namespace
+
+' ---- Machine processing lists
+Namespace DevExpress.XtraTab
+
+    Partial Public Class XtraTabControl
+        Public Shadows ReadOnly Property Appearance As New DevExpress.Utils.AppearanceObject
+    End Class
+
+End Namespace
