@@ -152,6 +152,7 @@ Public Module s3GBCode
     Public Function ScaleImage(ByVal myImage As Image, ByVal iWidth As Integer, ByVal iHeight As Integer) As Image
         Return New Bitmap(myImage, Math.Max(1, iWidth), Math.Max(1, iHeight))
     End Function
+
     ''' <summary>The s3ORDERTYPE.sLEVEL3 ids of the order types (the default s3ORDERTYPELEVEL3 rows).</summary>
     Public Const cnstNORMAL As Integer = 1
     Public Const cnstSERVICE As Integer = 2
