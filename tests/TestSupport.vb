@@ -56,8 +56,12 @@ Public Module Db
     End Sub
 
     ''' <summary>Makes sure the database exists with the account of this run as an enabled user.</summary>
+    Private bMadeAnew As Boolean
+
     Public Sub EnsureUser()
         Dim myMain As frmBellerophon = Nothing
+        ' The first call of a run makes the database anew, so it has the schema of this build.
+        If Not bMadeAnew Then DropDatabase() : bMadeAnew = True
         If CInt(Scalar0("SELECT COUNT(*) FROM pg_database WHERE datname = '" & DbName & "'")) = 0 Then
             UI.AnswerBox("OK")
             myMain = UI.StartMain()
@@ -89,9 +93,42 @@ Public Module UI
         Loop While Now < myEnd
     End Sub
 
+    ''' <summary>Boxes that stayed open with no one to answer them; the watchdog closed them.</summary>
+    Public Unexpected As New List(Of String)
+
+    ''' <summary>
+    ''' Closes a modal box that nobody answers within eight seconds, so that a test fails instead
+    ''' of hanging; the box's text goes into Unexpected.
+    ''' </summary>
+    Private Function StartWatchdog() As Timer
+        Dim myTimer As New Timer
+        Dim mySeen As New Dictionary(Of Form, Date)
+        myTimer.Interval = 250
+        AddHandler myTimer.Tick, Sub()
+                                     For Each myForm As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                         If Not myForm.Modal Then Continue For
+                                         If Not mySeen.ContainsKey(myForm) Then
+                                             mySeen(myForm) = Now
+                                         ElseIf Now > mySeen(myForm).AddSeconds(8) Then
+                                             Dim sText As String = myForm.Text
+                                             For Each myLabel As Control In myForm.Controls
+                                                 If TypeOf myLabel Is Label Then sText &= ": " & myLabel.Text
+                                             Next
+                                             Unexpected.Add(sText)
+                                             myForm.DialogResult = DialogResult.Cancel
+                                             myForm.Close()
+                                         End If
+                                     Next
+                                 End Sub
+        myTimer.Start()
+        Return myTimer
+    End Function
+
     Public Function StartMain() As frmBellerophon
         GARTATEC.Settings.Default("S3MSConnectionString") = Db.ProgramConnectionString
         Dim myMain As New frmBellerophon
+        Dim myWatchdog As Timer = StartWatchdog()
+        AddHandler myMain.Disposed, Sub() myWatchdog.Dispose()
         myMain.Show()
         Pump()
         Return myMain
