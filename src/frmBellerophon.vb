@@ -84,6 +84,7 @@ Public Class frmBellerophon
         AddScreen("Sales Map", "frmMapAnal")
         AddScreen("Help Desk", "frmCustServ")
         AddScreen("Machine Processing Lists", "frmMachineProcessList")
+        AddScreen("Label Designer", "frmDesignLabel")
     End Sub
 
     Private Sub AddScreen(ByVal sCaption As String, ByVal sFormName As String)
@@ -151,6 +152,15 @@ Public Class frmBellerophon
                 bMyMachineProclist = True
                 HostScreen(f)
                 f.formstart()
+            Case "frmDesignLabel"
+                For Each myOpen As Control In PanelControl1.Controls
+                    If myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub
+                Next
+                Dim f As New frmDesignLabel
+                f.myDAD = Me
+                HostScreen(f)
+                f.formStart()
+                f.loadLB()
         End Select
     End Sub
 

@@ -1,7 +1,6 @@
 Imports System.Net.Mail
 Imports System.Data.OleDb
 
-Imports CrystalDecisions
 Imports CrystalDecisions.CrystalReports
 Imports CrystalDecisions.Shared
 Imports System.Reflection.Assembly

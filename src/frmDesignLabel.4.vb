@@ -63,6 +63,15 @@ Partial Public Class frmDesignLabel
         pnlLabel.Controls.Remove(sender)
     End Sub
 
+    ' The DoubleClick handlers loadLabel attaches: they hand the double-click to the bodies above.
+    Private Sub myChild(ByVal sender As Object, ByVal e As System.EventArgs)
+        myTextBox_DoubleClick(sender, If(TryCast(e, MouseEventArgs), New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)))
+    End Sub
+
+    Private Sub myParent(ByVal sender As Object, ByVal e As System.EventArgs)
+        myBarCodeBox_DoubleClick(sender, If(TryCast(e, MouseEventArgs), New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)))
+    End Sub
+
     Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
         If pnlLabel.Controls.Count > 0 Then
 

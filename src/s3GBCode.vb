@@ -187,4 +187,53 @@ Public Module s3GBCode
             AddParts(myRow("bCHILD"), myParts, myDad)
         Next
     End Sub
+
+    ''' <summary>Text made safe for the screens and for SQL literals: apostrophes are dropped.</summary>
+    Public Function CheckString(ByVal sText As String) As String
+        Return Replace(FixNull(sText), "'", "")
+    End Function
+
+    ''' <summary>
+    ''' A modal lookup grid of the query's rows, several chosen at once: returns the chosen rows' sKeyField
+    ''' values (empty if cancelled), or the one item "ALL" when bAllowAll and All is pressed.
+    ''' </summary>
+    Public Function ShowLookupGridMultiSelect(ByVal myDad As frmBellerophon, ByVal sSQL As String, ByVal sKeyField As String, ByVal sTitle As String, ByVal bAllowAll As Boolean, ByVal iMode As Integer) As Collection
+        Dim myReturn As New Collection
+        Dim myRows As New DataTable
+        Call New OleDbDataAdapter(sSQL, myDad.myOleConnection).Fill(myRows)
+        Dim myBox As New DevExpress.XtraEditors.XtraForm
+        myBox.Text = sTitle
+        myBox.StartPosition = FormStartPosition.CenterScreen
+        myBox.ClientSize = New Size(420, 420)
+        Dim myGrid As New DataGridView
+        myGrid.Dock = DockStyle.Fill
+        myGrid.ReadOnly = True
+        myGrid.AllowUserToAddRows = False
+        myGrid.SelectionMode = DataGridViewSelectionMode.FullRowSelect
+        myGrid.MultiSelect = True
+        myGrid.DataSource = myRows
+        Dim myButtons As New FlowLayoutPanel
+        myButtons.Dock = DockStyle.Bottom
+        myButtons.FlowDirection = FlowDirection.RightToLeft
+        myButtons.Height = 34
+        For Each sButton As String In New String() {"Cancel", "OK", "All"}
+            If sButton = "All" AndAlso Not bAllowAll Then Continue For
+            Dim myButton As New DevExpress.XtraEditors.SimpleButton
+            myButton.Text = sButton
+            myButton.DialogResult = If(sButton = "Cancel", DialogResult.Cancel, If(sButton = "OK", DialogResult.OK, DialogResult.Yes))
+            myButtons.Controls.Add(myButton)
+        Next
+        myBox.Controls.Add(myGrid)
+        myBox.Controls.Add(myButtons)
+        AddHandler myGrid.CellDoubleClick, Sub() myBox.DialogResult = DialogResult.OK
+        Select Case myBox.ShowDialog()
+            Case DialogResult.Yes
+                myReturn.Add("ALL")
+            Case DialogResult.OK
+                For Each myRow As DataGridViewRow In myGrid.Rows
+                    If myRow.Selected Then myReturn.Add(FixNull(CType(myRow.DataBoundItem, DataRowView)(sKeyField)))
+                Next
+        End Select
+        Return myReturn
+    End Function
 End Module

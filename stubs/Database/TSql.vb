@@ -306,6 +306,8 @@ Namespace Global.TSqlBridge
                     If w = "dbo" AndAlso Tk(t, i + 1).Text = "." Then
                         Blank(t, i, i + 1)
                         If Tk(t, i - 1).Text = "." AndAlso Tk(t, i - 2).Kind = "w"c Then Blank(t, i - 2, i - 1) ' s3ms.dbo.x
+                    ElseIf w = "information_schema" AndAlso Tk(t, i + 1).Text = "." Then
+                        t(i) = New Tok("w"c, "tsql_information_schema")
                     ElseIf w = "@@identity" Then
                         t(i) = New Tok("w"c, "lastval()")
                     ElseIf w = "scope_identity" Then

@@ -157,3 +157,19 @@ SELECT tsql_operator('>', 'interval', 'numeric', 'tsql_ivgt');
 SELECT tsql_operator('>=', 'interval', 'numeric', 'tsql_ivge');
 SELECT tsql_operator('=', 'interval', 'numeric', 'tsql_iveq');
 SELECT tsql_operator('<>', 'interval', 'numeric', 'tsql_ivne');
+
+-- INFORMATION_SCHEMA as SQL Server shows it: the database's own tables (public), names compared
+-- case-insensitively, DATA_TYPE in SQL Server's names. TSql.vb reads INFORMATION_SCHEMA.x as these.
+CREATE SCHEMA IF NOT EXISTS tsql_information_schema;
+CREATE OR REPLACE VIEW tsql_information_schema.tables AS
+  SELECT table_catalog::citext AS table_catalog, 'dbo'::citext AS table_schema, table_name::citext AS table_name,
+         table_type::citext AS table_type
+  FROM information_schema.tables WHERE table_schema = 'public';
+CREATE OR REPLACE VIEW tsql_information_schema.columns AS
+  SELECT table_catalog::citext AS table_catalog, 'dbo'::citext AS table_schema, table_name::citext AS table_name,
+         column_name::citext AS column_name, ordinal_position, is_nullable::citext AS is_nullable,
+         (CASE udt_name WHEN 'citext' THEN 'varchar' WHEN 'int4' THEN 'int' WHEN 'int8' THEN 'bigint'
+            WHEN 'int2' THEN 'smallint' WHEN 'bool' THEN 'bit' WHEN 'timestamp' THEN 'datetime'
+            WHEN 'float8' THEN 'float' WHEN 'float4' THEN 'real' WHEN 'bytea' THEN 'image'
+            ELSE udt_name END)::citext AS data_type
+  FROM information_schema.columns WHERE table_schema = 'public' ORDER BY table_name, ordinal_position;

@@ -3,22 +3,6 @@
 ' a value, methods that do nothing).  The behaviour that jobs rest on is in the other files.
 Option Strict Off
 
-Namespace Global.CrystalDecisions.Windows.Forms.Control
-    Public Class MousePosition
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Y] As Object
-        Public Property [X] As Object
-    End Class
-End Namespace
-
-Namespace Global.CrystalDecisions.Windows.Forms
-    Public Enum MouseButtons
-        [Left]
-        [Right]
-    End Enum
-End Namespace
-
 Namespace Global.DevExpress.Data
     Public Enum ColumnSortOrder
         [None]
@@ -416,70 +400,8 @@ Namespace Global.DevExpress.XtraEditors.BaseCheckedListBoxControl
 End Namespace
 
 Namespace Global.DevExpress.XtraEditors
-    Public Class CheckedListBoxControl
-        Inherits System.Windows.Forms.Panel
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [ItemCheck](ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ItemCheckEventArgs)
-        Public Property [CheckOnClick] As Object
-        Public Property [Items] As New DevExpress.XtraEditors.CheckedListBoxControl_Items
+    Partial Public Class CheckedListBoxControl
         Public Property [SortOrder] As Object
-        Public Property [CheckedItems] As New DevExpress.XtraEditors.CheckedListBoxControl_CheckedItems
-        Public Property [CheckedIndices] As Object
-        Public Property [ItemCount] As Object
-        Public Property [SelectedItems] As New DevExpress.XtraEditors.CheckedListBoxControl_SelectedItems
-    End Class
-    Public Class CheckedListBoxControl_CheckedItems
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Count] As Object
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraEditors.CheckedListBoxControl_CheckedItems_Item
-            Get
-                Return New DevExpress.XtraEditors.CheckedListBoxControl_CheckedItems_Item
-            End Get
-        End Property
-    End Class
-    Public Class CheckedListBoxControl_CheckedItems_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class CheckedListBoxControl_Items
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Clear](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraEditors.CheckedListBoxControl_Items_Item
-            Get
-                Return New DevExpress.XtraEditors.CheckedListBoxControl_Items_Item
-            End Get
-        End Property
-        Public Property [Count] As Object
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class CheckedListBoxControl_Items_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [CheckState] As Object
-    End Class
-    Public Class CheckedListBoxControl_SelectedItems
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Count] As Object
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraEditors.CheckedListBoxControl_SelectedItems_Item
-            Get
-                Return New DevExpress.XtraEditors.CheckedListBoxControl_SelectedItems_Item
-            End Get
-        End Property
-    End Class
-    Public Class CheckedListBoxControl_SelectedItems_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
     End Class
     Partial Public Class ComboBoxEdit
         Public Event [ButtonClick](ByVal sender As System.Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs)
@@ -563,9 +485,6 @@ Namespace Global.DevExpress.XtraEditors
         End Sub
         Public Property [SkinName] As Object
     End Class
-    Partial Public Class ListBoxControl
-        Public Property [ItemCount] As Object
-    End Class
     Partial Public Class PanelControl
         Public Property [Appearance] As New DevExpress.XtraEditors.PanelControl_Appearance
         Public Property [LookAndFeel] As New DevExpress.XtraEditors.PanelControl_LookAndFeel
@@ -611,14 +530,6 @@ Namespace Global.DevExpress.XtraEditors
         End Sub
         Public Property [WordWrap] As Object
     End Class
-    Partial Public Class SplitContainerControl
-        Public Property [PanelVisibility] As Object
-    End Class
-    Public Enum SplitPanelVisibility
-        [Panel1]
-        [Panel2]
-        [Both]
-    End Enum
     Partial Public Class TextEdit
         Public Event [EditValueChanged](ByVal sender As Object, ByVal e As System.EventArgs)
         Public Property [ToolTip] As Object
@@ -626,10 +537,6 @@ Namespace Global.DevExpress.XtraEditors
 End Namespace
 
 Namespace Global.DevExpress.XtraEditors.Controls
-    Public Class CheckedListBoxItem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
     Public Class CloseUpEventArgs
         Inherits System.EventArgs
         Public Sub New(ByVal ParamArray args() As Object)
@@ -638,12 +545,6 @@ Namespace Global.DevExpress.XtraEditors.Controls
     Public Class ImageListBoxItem
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
-    End Class
-    Public Class ItemCheckEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Index] As Object
     End Class
     Public Enum TextEditStyles
         [HideTextEditor]
@@ -666,7 +567,6 @@ Namespace Global.DevExpress.XtraEditors.Repository
     Partial Public Class RepositoryItemCheckEdit
         Public Property [Appearance] As New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit_Appearance
         Public Property [AutoHeight] As Object
-        Public Property [Caption] As Object
     End Class
     Public Class RepositoryItemCheckEdit_Appearance
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1300,18 +1200,6 @@ Namespace Global.DevExpress.XtraPrintingLinks
     End Class
 End Namespace
 
-Namespace Global.DevExpress.XtraReports.UI
-    Public Class XtraReport
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Event [BeforePrint](ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs)
-    End Class
-    Public Class frmReports2
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-End Namespace
-
 Namespace Global.DevExpress.XtraScheduler
     Partial Public Class AppointmentCollection
         Public Property [CustomFieldMappings] As New DevExpress.XtraScheduler.AppointmentCollection_CustomFieldMappings
@@ -1571,21 +1459,5 @@ Namespace Global.Dundas.Maps.WinControl
     Public Enum ZoomPanelStyle
         [CircularButtons]
     End Enum
-End Namespace
-
-Namespace Global.IDAutomation.Windows.Forms.LinearBarCode
-    Public Class Barcode
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [DataToEncode] As Object
-        Public Property [Picture] As Object
-    End Class
-End Namespace
-
-Namespace Global.IDAutomation.Windows.Forms.LinearBarCode.s3GBCode
-    Public Class CheckString
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
 End Namespace
 

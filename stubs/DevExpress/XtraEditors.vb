@@ -248,6 +248,15 @@ Namespace DevExpress.XtraEditors
                 Checked = Not (value Is Nothing OrElse IsDBNull(value)) AndAlso CBool(value)
             End Set
         End Property
+        ''' <summary>Properties.Caption, once set, is the text shown.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return If(Properties.Caption, MyBase.Text)
+            End Get
+            Set(ByVal value As String)
+                MyBase.Text = value
+            End Set
+        End Property
     End Class
 
     ''' <summary>A combo box whose list drops down; ClosePopup closes it.</summary>
@@ -262,6 +271,7 @@ Namespace DevExpress.XtraEditors
     Public Class RadioGroup
         Inherits System.Windows.Forms.Panel
         Private iSelected As Integer = -1
+        Private _value As Object
         Public ReadOnly Property Properties As New Repository.RepositoryItemRadioGroup
         Public Event SelectedIndexChanged As System.EventHandler
         Public Event EditValueChanged As System.EventHandler
@@ -281,6 +291,7 @@ Namespace DevExpress.XtraEditors
                 AddHandler myRadio.CheckedChanged, Sub() If myRadio.Checked Then SelectedIndex = iIndex
                 Controls.Add(myRadio)
             Next
+            If iSelected < 0 AndAlso _value IsNot Nothing Then EditValue = _value
         End Sub
 
         Public Property SelectedIndex As Integer
@@ -304,6 +315,7 @@ Namespace DevExpress.XtraEditors
             End Get
             Set(ByVal value As Object)
                 For i As Integer = 0 To Properties.Items.Count - 1
+                _value = value
                     If Object.Equals(Properties.Items(i).Value, value) Then SelectedIndex = i
                 Next
             End Set
@@ -468,6 +480,7 @@ Namespace DevExpress.XtraEditors.Repository
 
     Public Class RepositoryItemCheckEdit
         Inherits RepositoryItem
+        Public Property Caption As String
     End Class
 
     Public Class RepositoryItemRadioGroup
@@ -550,6 +563,18 @@ Namespace DevExpress.XtraEditors
             MyBase.OnSizeChanged(e)
             ShowPosition()
         End Sub
+        ''' <summary>Which panels show: the other one collapses.</summary>
+        Public Property PanelVisibility As SplitPanelVisibility
+            Get
+                Return If(Panel2Collapsed, SplitPanelVisibility.Panel1, If(Panel1Collapsed, SplitPanelVisibility.Panel2, SplitPanelVisibility.Both))
+            End Get
+            Set(ByVal value As SplitPanelVisibility)
+                Panel1Collapsed = False
+                Panel2Collapsed = False
+                If value = SplitPanelVisibility.Panel1 Then Panel2Collapsed = True
+                If value = SplitPanelVisibility.Panel2 Then Panel1Collapsed = True
+            End Set
+        End Property
     End Class
 
     ''' <summary>A picture box showing its Image stretched.</summary>
@@ -562,6 +587,7 @@ Namespace DevExpress.XtraEditors
     End Class
 
 End Namespace
+
 
 ' ---- Machine processing lists
 Namespace DevExpress.XtraEditors
@@ -654,5 +680,155 @@ Namespace DevExpress.XtraEditors.Controls
         Simple
         HotFlat
     End Enum
+
+End Namespace
+
+' ---- Label designer
+Namespace DevExpress.XtraEditors
+
+    Public Enum SplitPanelVisibility
+        Both
+        Panel1
+        Panel2
+    End Enum
+
+    Partial Public Class ListBoxControl
+        Public ReadOnly Property ItemCount As Integer
+            Get
+                Return Items.Count
+            End Get
+        End Property
+        ''' <summary>Without a DataSource, the selected item itself.</summary>
+        Public Shadows Property SelectedValue As Object
+            Get
+                Return If(DataSource Is Nothing, SelectedItem, MyBase.SelectedValue)
+            End Get
+            Set(ByVal value As Object)
+                MyBase.SelectedValue = value
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>A checked list of CheckedListBoxItems (Items(i).CheckState); CheckedItems and
+    ''' SelectedItems hold the values. ItemCheck is raised after a state has changed.</summary>
+    Public Class CheckedListBoxControl
+        Inherits System.Windows.Forms.CheckedListBox
+        Implements System.ComponentModel.ISupportInitialize
+        Private ReadOnly _pending As New Queue(Of Controls.ItemCheckEventArgs)
+        Public Shadows ReadOnly Property Items As Controls.CheckedListBoxItemCollection
+        Public Shadows Event ItemCheck As Controls.ItemCheckEventHandler
+
+        Public Sub New()
+            Items = New Controls.CheckedListBoxItemCollection(Me)
+        End Sub
+
+        Friend ReadOnly Property BaseItems As System.Windows.Forms.CheckedListBox.ObjectCollection
+            Get
+                Return MyBase.Items
+            End Get
+        End Property
+
+        Public ReadOnly Property ItemCount As Integer
+            Get
+                Return MyBase.Items.Count
+            End Get
+        End Property
+
+        Protected Overrides Sub OnItemCheck(ByVal e As System.Windows.Forms.ItemCheckEventArgs)
+            MyBase.OnItemCheck(e)
+            _pending.Enqueue(New Controls.ItemCheckEventArgs(e.Index, e.NewValue))
+        End Sub
+
+        Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
+            MyBase.WndProc(m)
+            RaisePending()
+        End Sub
+
+        Friend Sub SetState(ByVal index As Integer, ByVal state As CheckState)
+            SetItemCheckState(index, state)
+            RaisePending()
+        End Sub
+
+        Private Sub RaisePending()
+            While _pending.Count > 0
+                RaiseEvent ItemCheck(Me, _pending.Dequeue())
+            End While
+        End Sub
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraEditors.Controls
+
+    Public Delegate Sub ItemCheckEventHandler(ByVal sender As Object, ByVal e As ItemCheckEventArgs)
+
+    Public Class ItemCheckEventArgs
+        Inherits System.EventArgs
+        Public ReadOnly Property Index As Integer
+        Public ReadOnly Property State As CheckState
+        Public Sub New(ByVal index As Integer, ByVal state As CheckState)
+            Me.Index = index
+            Me.State = state
+        End Sub
+    End Class
+
+    ''' <summary>An item of a checked list: its value and, once in a list, that list's check state.</summary>
+    Public Class CheckedListBoxItem
+        Private _state As CheckState
+        Friend Owner As DevExpress.XtraEditors.CheckedListBoxControl
+        Friend Index As Integer
+        Public Property Value As Object
+        Public Sub New(ByVal value As Object, Optional ByVal state As CheckState = CheckState.Unchecked)
+            Me.Value = value
+            _state = state
+        End Sub
+        Public Property CheckState As CheckState
+            Get
+                Return If(Owner Is Nothing, _state, Owner.GetItemCheckState(Index))
+            End Get
+            Set(ByVal value As CheckState)
+                If Owner Is Nothing Then _state = value Else Owner.SetState(Index, value)
+            End Set
+        End Property
+        Public Overrides Function ToString() As String
+            Return If(Value Is Nothing, "", Value.ToString)
+        End Function
+    End Class
+
+    Public Class CheckedListBoxItemCollection
+        Private ReadOnly _owner As DevExpress.XtraEditors.CheckedListBoxControl
+        Public Sub New(ByVal owner As DevExpress.XtraEditors.CheckedListBoxControl)
+            _owner = owner
+        End Sub
+        Public ReadOnly Property Count As Integer
+            Get
+                Return _owner.BaseItems.Count
+            End Get
+        End Property
+        Default Public ReadOnly Property Item(ByVal index As Integer) As CheckedListBoxItem
+            Get
+                Dim myItem As New CheckedListBoxItem(_owner.BaseItems(index))
+                myItem.Owner = _owner
+                myItem.Index = index
+                Return myItem
+            End Get
+        End Property
+        Public Function Add(ByVal value As Object, Optional ByVal state As CheckState = CheckState.Unchecked) As Integer
+            Return _owner.BaseItems.Add(value, state)
+        End Function
+        Public Sub AddRange(ByVal items() As CheckedListBoxItem)
+            For Each myItem As CheckedListBoxItem In items
+                Add(myItem.Value, myItem.CheckState)
+            Next
+        End Sub
+        Public Sub Clear()
+            _owner.BaseItems.Clear()
+        End Sub
+    End Class
 
 End Namespace
