@@ -505,7 +505,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             AddHandler _grid.CellValueChanged, AddressOf GridCellValueChanged
             AddHandler _grid.CellEndEdit, AddressOf GridCellEndEdit
             AddHandler _grid.CellFormatting, AddressOf GridCellFormatting
-            AddHandler _grid.CellFormatting, AddressOf GridCellFormatting
             AddHandler _grid.Click, Sub() RaiseClick()
             AddHandler _grid.DoubleClick, Sub() RaiseDoubleClick()
             AddHandler _grid.DataError, Sub(s, e) e.ThrowException = False
