@@ -82,6 +82,7 @@ Partial Public Class frmMachineProcessList
         Dim rsBOM As ADODB.Recordset
         Dim cmBOM As New OleDb.OleDbCommand
         cmBOM.Connection = myDad.myOleConnection
+        lvTemp.Items.Clear()
         orderNo = GVorders.GetRowCellValue(rowNo, "Order No").ToString
         rsBOM = New ADODB.Recordset
         Dim rsChild As New ADODB.Recordset

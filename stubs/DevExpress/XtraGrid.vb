@@ -27,6 +27,7 @@ Namespace DevExpress.XtraGrid
                 If Not ViewCollection.Contains(value) Then ViewCollection.Add(value)
                 value.GridControl = Me
                 value.Display.Dock = DockStyle.Fill
+                AddHandler value.Display.MouseClick, Sub(s, e) OnMouseClick(e)
                 Controls.Add(value.Display)
                 value.SetSource(_source)
             End Set
