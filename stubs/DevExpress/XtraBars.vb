@@ -570,6 +570,8 @@ Namespace DevExpress.XtraBars.Ribbon
                 myOld.Controls.Clear()
             Next
             myGroupBar.Controls.Clear()
+            ' A hidden selected page gives way to the first visible one, as the ribbon does.
+            If mySelected Is Nothing OrElse Not mySelected.Visible Then mySelected = Pages.FirstOrDefault(Function(p) p.Visible)
             If mySelected Is Nothing Then Exit Sub
             For Each myGroup As RibbonPageGroup In mySelected.Groups
                 If Not myGroup.Visible Then Continue For
