@@ -31,6 +31,9 @@ Public Class frmBellerophon
         MyTopMenu1.myMum = Me
         MyTopMenu1.lblTitle.Text = "S3MS - " & Environment.UserName
         AddScreens()
+        Dim myCustom As New OleDbCommand("SELECT ISNULL(SHOWSHORTCUTS, 'False') FROM S3USERCUSTOM WHERE USERID = ?", myOleConnection)
+        myCustom.Parameters.AddWithValue("@USERID", UserId)
+        bShowShortcuts = FixNullBool(myCustom.ExecuteScalar())
         checkfordesktop()
     End Sub
 
@@ -85,6 +88,7 @@ Public Class frmBellerophon
         AddScreen("Help Desk", "frmCustServ")
         AddScreen("Machine Processing Lists", "frmMachineProcessList")
         AddScreen("Label Designer", "frmDesignLabel")
+        AddScreen("My Shortcuts", "frmShortcutPage")
     End Sub
 
     Private Sub AddScreen(ByVal sCaption As String, ByVal sFormName As String)
@@ -161,6 +165,16 @@ Public Class frmBellerophon
                 HostScreen(f)
                 f.formStart()
                 f.loadLB()
+            Case "frmShortcutPage"
+                For Each myOpen As Control In PanelControl1.Controls
+                    If TypeOf myOpen Is frmShortcutPage Then myOpen.BringToFront() : Exit Sub
+                Next
+                Dim f As New frmShortcutPage
+                f.myDad = Me
+                f.myMum = Me
+                bMyShorts = True
+                HostScreen(f)
+                f.FormStart()
         End Select
     End Sub
 
@@ -168,6 +182,7 @@ Public Class frmBellerophon
         myScreen.Tag = myScreen.Name
         myScreen.TopLevel = False
         myScreen.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        myScreen.AutoSize = False ' an AutoSize screen docked Fill re-lays itself out without end
         myScreen.Dock = DockStyle.Fill
         PanelControl1.Controls.Add(myScreen)
         myScreen.Show()
@@ -175,13 +190,11 @@ Public Class frmBellerophon
     End Sub
 
     ''' <summary>
-    ''' Shows the user's shortcuts on the desktop as buttons when SHOWSHORTCUTS is set, hides them
-    ''' when not; each button opens the form its shortcut names.
+    ''' Shows the user's shortcuts on the desktop as buttons when bShowShortcuts is set (read from
+    ''' S3USERCUSTOM.SHOWSHORTCUTS at login, set by the shortcuts screen), hides them when not; each
+    ''' button opens the form its shortcut names.
     ''' </summary>
     Public Sub checkfordesktop()
-        Dim myExec As New OleDbCommand("SELECT ISNULL(SHOWSHORTCUTS, 'False') FROM S3USERCUSTOM WHERE USERID = ?", myOleConnection)
-        myExec.Parameters.AddWithValue("@USERID", UserId)
-        bShowShortcuts = FixNullBool(myExec.ExecuteScalar())
         FlowLayoutPanel1.Controls.Clear()
         If bShowShortcuts Then
             Dim myShortcuts As New DataTable

@@ -210,7 +210,7 @@ Public Class frmShortcutPage
         ssComd &= "'"
         myNewRecordSet2.Open(ssComd, myDad.myConnection, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockUnspecified)
 
-        If myNewRecordSet2.Fields("SHOWSHORTS").Value = 1 Then
+        If myNewRecordSet2.RecordCount > 0 AndAlso myNewRecordSet2.Fields("SHOWSHORTS").Value = True Then
             ' Besides the preview here, this changes the visibility of the shortcut panel on the
             ' main form.
             myDad.FlowLayoutPanel1.Visible = True

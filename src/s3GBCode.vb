@@ -111,18 +111,21 @@ Public Module s3GBCode
 
     ''' <summary>
     ''' Whether the user may use a form's button: granted through a security group or directly,
-    ''' less the group buttons that have an agUSERSECEX row, as the shortcuts screen reads them.
+    ''' less the buttons the user has through a group that have an agUSERSECEX row (even when also
+    ''' granted directly), as the shortcuts screen's UNION ... EXCEPT reads them.
     ''' </summary>
     Public Function CanUserAccess(ByVal myDad As frmBellerophon, ByVal sFormName As String, ByVal sButtonName As String, ByVal sUserID As String, ByVal bFlag As Boolean) As Boolean
+        Dim sGroupBtns As String = "SELECT agUSERSECGROUPBTNS.iBTNID FROM agUSERSECGROUPBTNS INNER JOIN agUSERSECINGROUPS ON agUSERSECINGROUPS.SYSUSERSECGROUPS = agUSERSECGROUPBTNS.SYSUSERSECGROUPS WHERE agUSERSECINGROUPS.iUSERID = ?"
         Dim myExec As New OleDbCommand("SELECT COUNT(*) FROM s3SECURITYBUTTONS INNER JOIN s3SECURITYFORMS ON s3SECURITYBUTTONS.fFORMID = s3SECURITYFORMS.SYSID " & _
             "WHERE s3SECURITYFORMS.sFORMNAME = ? AND s3SECURITYBUTTONS.bBUTTONSYSNAME = ? AND (" & _
             "s3SECURITYBUTTONS.SYSID IN (SELECT oOPTIONID FROM s3SECURITYACCESS WHERE USERID = ?) OR " & _
-            "(s3SECURITYBUTTONS.SYSID IN (SELECT agUSERSECGROUPBTNS.iBTNID FROM agUSERSECGROUPBTNS INNER JOIN agUSERSECINGROUPS ON agUSERSECINGROUPS.SYSUSERSECGROUPS = agUSERSECGROUPBTNS.SYSUSERSECGROUPS WHERE agUSERSECINGROUPS.iUSERID = ?) " & _
-            "AND s3SECURITYBUTTONS.SYSID NOT IN (SELECT iBTNID FROM agUSERSECEX)))", myDad.myOleConnection)
+            "s3SECURITYBUTTONS.SYSID IN (" & sGroupBtns & ")) AND NOT (s3SECURITYBUTTONS.SYSID IN (" & sGroupBtns & ") " & _
+            "AND s3SECURITYBUTTONS.SYSID IN (SELECT iBTNID FROM agUSERSECEX))", myDad.myOleConnection)
         myExec.Parameters.AddWithValue("@FORM", sFormName)
         myExec.Parameters.AddWithValue("@BUTTON", sButtonName)
         myExec.Parameters.AddWithValue("@USER1", sUserID)
         myExec.Parameters.AddWithValue("@USER2", sUserID)
+        myExec.Parameters.AddWithValue("@USER3", sUserID)
         Return CInt(myExec.ExecuteScalar()) > 0
     End Function
 

@@ -423,26 +423,6 @@ Namespace Global.DevExpress.XtraEditors
         End Sub
         Public Property [UseBackColor] As Object
     End Class
-    Public Class ImageAlignToText
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [TopCenter] As Object
-    End Class
-    Public Class ImageListBoxControl
-        Inherits System.Windows.Forms.Panel
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [ImageList] As Object
-        Public Property [Items] As New DevExpress.XtraEditors.ImageListBoxControl_Items
-        Public Property [SelectedIndex] As Object
-    End Class
-    Public Class ImageListBoxControl_Items
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
     Public Enum LabelAutoSizeMode
         [None]
         [Vertical]
@@ -531,7 +511,6 @@ Namespace Global.DevExpress.XtraEditors
         Public Property [WordWrap] As Object
     End Class
     Partial Public Class TextEdit
-        Public Event [EditValueChanged](ByVal sender As Object, ByVal e As System.EventArgs)
         Public Property [ToolTip] As Object
     End Class
 End Namespace
@@ -539,10 +518,6 @@ End Namespace
 Namespace Global.DevExpress.XtraEditors.Controls
     Public Class CloseUpEventArgs
         Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class ImageListBoxItem
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
     End Class

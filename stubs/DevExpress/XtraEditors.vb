@@ -26,7 +26,7 @@ Namespace DevExpress.XtraEditors
     End Class
 
     ''' <summary>A text box whose EditValue is its text.</summary>
-    Public Class TextEdit
+    Partial Public Class TextEdit
         Inherits System.Windows.Forms.TextBox
         Public ReadOnly Property Properties As New Repository.RepositoryItemTextEdit
         Public Overridable Property EditValue As Object
@@ -68,7 +68,7 @@ Namespace DevExpress.XtraEditors
                 EditValue = value
             End Set
         End Property
-        Public Event EditValueChanged As EventHandler
+        Public Shadows Event EditValueChanged As EventHandler
         Protected Overridable Sub OnEditValueChanged(ByVal e As EventArgs)
             RaiseEvent EditValueChanged(Me, e)
         End Sub
@@ -829,6 +829,54 @@ Namespace DevExpress.XtraEditors.Controls
         Public Sub Clear()
             _owner.BaseItems.Clear()
         End Sub
+    End Class
+
+End Namespace
+
+' ---- Top menu and shortcuts
+Namespace DevExpress.XtraEditors
+
+    Public Enum ImageAlignToText
+        None
+        TopCenter
+        LeftCenter
+    End Enum
+
+    ''' <summary>A list box of ImageListBoxItems; the item's image index is its place in ImageList.</summary>
+    Public Class ImageListBoxControl
+        Inherits System.Windows.Forms.ListBox
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
+        Public Property ImageList As Object
+    End Class
+
+    ''' <summary>A text edit raises EditValueChanged when its text changes.</summary>
+    Partial Public Class TextEdit
+        Public Event EditValueChanged As EventHandler
+        Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
+            MyBase.OnTextChanged(e)
+            RaiseEvent EditValueChanged(Me, e)
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraEditors.Controls
+
+    Public Class ImageListBoxItem
+        Public Property Value As Object
+        Public Property ImageIndex As Integer
+        Public Sub New(ByVal myValue As Object, ByVal iImageIndex As Integer)
+            Value = myValue
+            ImageIndex = iImageIndex
+        End Sub
+        Public Overrides Function ToString() As String
+            If Value IsNot Nothing Then Return Value.ToString
+            Return "Icon " & (ImageIndex + 1)
+        End Function
     End Class
 
 End Namespace
