@@ -124,7 +124,7 @@ Partial Public Class frmHRStaffDetail
             mySQLString = "SELECT * FROM agHRSTAFFECONT WHERE sSTAFFID=?"
             myAdaptie = New System.Data.OleDb.OleDbDataAdapter(mySQLString, myDad.myOleConnection)
             ' OLE DB parameters are bound by position, so the "?" name is ignored.
-            myAdaptie.SelectCommand.Parameters.AddWithValue("?", myStaffID.ToString)
+            myAdaptie.SelectCommand.Parameters.AddWithValue("?", If(myStaffID, ""))
             myAdaptie.Fill(myPhoneTable)
             gridEPhone.DataSource = myPhoneTable
             ' The columns are looked up by name, so this assumes the agHRSTAFFECONT column names.

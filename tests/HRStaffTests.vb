@@ -62,4 +62,76 @@ Public Class HRStaffTests
         UI.CloseMain(myMain)
     End Sub
 
+    <Fact>
+    Public Sub CreatesANewMemberWithHisFirstRotaWeekAndListsHim()
+        NewData()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myList As frmHRCalendar = OpenList(myMain)
+        myList.bttnNew.PerformClick()
+        UI.Pump()
+        Dim myRecord As frmHRStaffDetail = myList.tabStaff.SelectedTabPage.Controls(0)
+        Assert.False(myRecord.tabpageJobRole.PageEnabled)
+        myRecord.txtForename.Text = "Bob"
+        myRecord.txtSurname.Text = "Jones"
+        myRecord.comboDeptGen.SelectedIndex = 1
+        myRecord.bttnApplyGeneral.PerformClick()
+        UI.Pump()
+        Dim sID As String = Db.Scalar("SELECT staffid FROM s3staff WHERE surname = 'Jones'")
+        Assert.Equal(2, Db.Scalar("SELECT department FROM s3staff WHERE staffid = @p0", sID))
+        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM aghrstaffdetail WHERE sstaffid = @p0", sID))
+        Assert.Equal(1, Db.Scalar("SELECT iweek FROM aghrstaffhours WHERE sstaffid = @p0", sID))
+        Assert.Equal(sID, myList.tabStaff.SelectedTabPage.Name)
+        Assert.Equal(1, myList.myStaffTable.Select("StaffID = '" & sID & "'").Length)
+        Assert.True(myRecord.tabpageJobRole.PageEnabled)
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub TickingADayWritesItsHoursIntoTheRotaWeek()
+        NewData()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myRecord As frmHRStaffDetail = OpenRecord(OpenList(myMain), "T1")
+        myRecord.tabStaffDetail.SelectedTabPage = myRecord.tabpageJobRole
+        myRecord.XtraTabControl2.SelectedTabPage = myRecord.tabPageSchedule
+        UI.Pump()
+        myRecord.chkTuesday.Checked = True
+        UI.Pump()
+        Dim myRow As DataRow = Db.Rows("SELECT dtuestart, dtuefin, dtuelunchstart FROM aghrstaffhours WHERE sstaffid = 'T1' AND iweek = 1").Rows(0)
+        Assert.Equal("09:00 17:00 12:00", Format(myRow(0), "HH:mm") & " " & Format(myRow(1), "HH:mm") & " " & Format(myRow(2), "HH:mm"))
+        myRecord.chkMonday.Checked = False
+        UI.Pump()
+        Assert.True(IsDBNull(Db.Scalar("SELECT dmonstart FROM aghrstaffhours WHERE sstaffid = 'T1'")))
+        myRecord.bttnAddWeek.PerformClick()
+        UI.Pump()
+        Assert.Equal(2L, Db.Scalar("SELECT COUNT(*) FROM aghrstaffhours WHERE sstaffid = 'T1'"))
+        Assert.Equal(2, myRecord.comboWeek.Properties.Items.Count)
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub AddsAnAbsenceShowsItAndItsTotalsThenDeletesIt()
+        NewData()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myRecord As frmHRStaffDetail = OpenRecord(OpenList(myMain), "T1")
+        myRecord.tabStaffDetail.SelectedTabPage = myRecord.tabpageSicknessAndHolidays
+        UI.Pump()
+        myRecord.bttnViewAdd.PerformClick()
+        myRecord.comboType.EditValue = "Illness"
+        myRecord.comboDateStart.EditValue = New Date(2024, 3, 4)
+        myRecord.comboDateEnd.EditValue = New Date(2024, 3, 6)
+        myRecord.txtEditNotes.Text = "Flu"
+        myRecord.bttnEditSave.PerformClick()
+        UI.Pump()
+        Dim myRow As DataRow = Db.Rows("SELECT stype, dstart, dend, snotes, sauthorisedby FROM aghrstaffattendance WHERE sstaffid = 'T1'").Rows(0)
+        Assert.Equal("Illness|04/03/2024|06/03/2024|Flu|Una User", myRow(0) & "|" & Format(myRow(1), "dd/MM/yyyy") & "|" & Format(myRow(2), "dd/MM/yyyy") & "|" & myRow(3) & "|" & myRow(4))
+        Assert.Equal(1, myRecord.gridviewStaffAttendance.RowCount)
+        Assert.Equal(1, myRecord.schedStoreStaffAttendance.Appointments.Count)
+        Assert.StartsWith("3 (Of which 1 were workdays)", myRecord.lblTotIll.Text)
+        Assert.NotEqual("", myRecord.lblTotalEntitle.Text)
+        myRecord.gridviewStaffAttendance.FocusedRowHandle = 0
+        myRecord.bttnRemove.PerformClick()
+        Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM aghrstaffattendance"))
+        UI.CloseMain(myMain)
+    End Sub
+
 End Class
