@@ -107,7 +107,7 @@ Partial Public Class frmHRStaffDetail
                         'Loop through table populated from the grid and write to database
                         For iAloop = 0 To myOutletTable.Rows.Count - 1
                             Dim lngSysid As Long = GetNewSeed(myDad)
-                            mySQLString = "INSERT INTO s3STAFFOUTLETS (SYSID, sSTAFFOUTLETID, sOUTLETID, sCODEREQ, sDEFAULT) VALUES (" + lngSysid.ToString + "," + myStaffOutletID.ToString + "," + myOutletTable.Rows(iAloop).Item("sOUTLETID").ToString + ",'" + myOutletTable.Rows(iAloop).Item("sCODEREQ") + "','" + myOutletTable.Rows(iAloop).Item("sDEFAULT") + "')"
+                            mySQLString = "INSERT INTO s3STAFFOUTLETS (SYSID, sSTAFFOUTLETID, sOUTLETID, sCODEREQ, sDEFAULT) VALUES (" + lngSysid.ToString + "," + myStaffOutletID.ToString + "," + myOutletTable.Rows(iAloop).Item("sOUTLETID").ToString + ",'" + myOutletTable.Rows(iAloop).Item("Code Req") + "','" + myOutletTable.Rows(iAloop).Item("Default") + "')"
                             myExec.CommandText = mySQLString
                             myExec.Connection = myDad.myOleConnection
                             myExec.ExecuteNonQuery()
@@ -124,7 +124,7 @@ Partial Public Class frmHRStaffDetail
                                 lngSysid = myOutletTable.Rows(iAloop).Item("SYSID")
                             End If
 
-                            mySQLString = "INSERT INTO s3STAFFOUTLETS (SYSID, sSTAFFOUTLETID, sOUTLETID, sCODEREQ, sDEFAULT) VALUES (" + lngSysid.ToString + "," + myStaffOutletID.ToString + "," + myOutletTable.Rows(iAloop).Item("sOUTLETID").ToString + ",'" + myOutletTable.Rows(iAloop).Item("sCODEREQ") + "','" + myOutletTable.Rows(iAloop).Item("sDEFAULT") + "')"
+                            mySQLString = "INSERT INTO s3STAFFOUTLETS (SYSID, sSTAFFOUTLETID, sOUTLETID, sCODEREQ, sDEFAULT) VALUES (" + lngSysid.ToString + "," + myStaffOutletID.ToString + "," + myOutletTable.Rows(iAloop).Item("sOUTLETID").ToString + ",'" + myOutletTable.Rows(iAloop).Item("Code Req") + "','" + myOutletTable.Rows(iAloop).Item("Default") + "')"
                             myExec.CommandText = mySQLString
                             myExec.Connection = myDad.myOleConnection
                             myExec.ExecuteNonQuery()

@@ -134,7 +134,7 @@ Partial Public Class frmHRStaffDetail
                     Case "txtNewLevel"
                         strLevel = scrollEducation.Controls.Item(iAloop).Text
                     Case "dateNewAttain"
-                        dtAttained = CType(scrollEducation.Controls.Item(iAloop).Text, Date)
+                        If IsDate(scrollEducation.Controls.Item(iAloop).Text) Then dtAttained = CType(scrollEducation.Controls.Item(iAloop).Text, Date)
                 End Select
 
             Next

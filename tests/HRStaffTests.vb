@@ -13,7 +13,8 @@ Public Class HRStaffTests
         Db.Exec("INSERT INTO s3staffdivisions (sysid, division) VALUES (1, 'North'), (2, 'South')")
         Db.Exec("INSERT INTO s3salesoutlets (sysid, name) VALUES (1, 'High Street'), (2, 'Market')")
         Db.Exec("INSERT INTO s3staff (staffid, sysid, userid, forename, surname, department, enabled) VALUES ('U1', 1, 1, 'Una', 'User', 1, true)")
-        Db.Exec("INSERT INTO s3staff (staffid, sysid, forename, surname, department, division, role, enabled, cansell) VALUES ('T1', 10, 'Ann', 'Smith', 1, 'North', 'Clerk', true, false)")
+        Db.Exec("INSERT INTO s3staff (staffid, sysid, forename, surname, department, division, role, enabled, cansell, retailoutlet) VALUES ('T1', 10, 'Ann', 'Smith', 1, 'North', 'Clerk', true, true, 50)")
+        Db.Exec("INSERT INTO s3staffoutlets (sysid, sstaffoutletid, soutletid, scodereq, sdefault) VALUES (51, 50, 1, 'False', 'True')")
         Db.Exec("INSERT INTO aghrstaffdetail (sstaffid, stitle, saddress1, spostcode, dstart, iovertime, ssalaryrate, iLEAVEENTITLEMENT) VALUES ('T1', 'Ms', '1 Main Road', 'AB1 2CD', '2020-03-02', 5, 'Yearly', 20)")
         Db.Exec("INSERT INTO aghrstaffecont (syshrstaffecont, sstaffid, sdesc, inumber) VALUES (5, 'T1', 'Home', '0123')")
         Db.Exec("INSERT INTO aghrstaffhours (syshrstaffhours, sstaffid, iweek, dweekstart, dmonstart, dmonfin, dmonlunchstart, dmonlunchfin) VALUES (6, 'T1', 1, '2020-03-02', '1900-01-01 08:00', '1900-01-01 16:00', '1900-01-01 12:00', '1900-01-01 12:30')")
@@ -37,6 +38,12 @@ Public Class HRStaffTests
         UI.Pump()
         Return myList.tabStaff.SelectedTabPage.Controls(0)
     End Function
+
+    ''' <summary>The user leaves the box (tabs on).</summary>
+    Private Shared Sub Leave(ByVal myBox As Control)
+        GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(myBox, {EventArgs.Empty})
+        UI.Pump()
+    End Sub
 
     <Fact>
     Public Sub OpensARecordAndSavesTheGeneralTabWithTheAuditStamp()
@@ -131,6 +138,109 @@ Public Class HRStaffTests
         myRecord.gridviewStaffAttendance.FocusedRowHandle = 0
         myRecord.bttnRemove.PerformClick()
         Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM aghrstaffattendance"))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub SavesTheJobRoleTabWithItsSalesOutlets()
+        NewData()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myRecord As frmHRStaffDetail = OpenRecord(OpenList(myMain), "T1")
+        myRecord.tabStaffDetail.SelectedTabPage = myRecord.tabpageJobRole
+        UI.Pump()
+        myRecord.txtJobTitle.Text = "Manager"
+        myRecord.comboDivision.EditValue = "South"
+        myRecord.radiogroupEmpType.SelectedIndex = 2
+        myRecord.txtSalary.EditValue = "26000"
+        myRecord.comboOutlet.SelectedIndex = 1
+        myRecord.bttnOutletAdd.PerformClick()
+        UI.AnswerBox("OK")
+        myRecord.bttnSaveJobRole.PerformClick()
+        UI.Pump()
+        Dim myRow As DataRow = Db.Rows("SELECT s.role, s.division, s.cansell, d.sEMPTYPE, d.isalary, d.dstartrole, s.retailoutlet FROM s3staff s JOIN aghrstaffdetail d ON d.sstaffid = s.staffid WHERE s.staffid = 'T1'").Rows(0)
+        Assert.Equal("Manager|South|True|Contract|26000|" & Format(Today, "dd/MM/yyyy"), myRow(0) & "|" & myRow(1) & "|" & myRow(2) & "|" & myRow(3) & "|" & myRow(4) & "|" & Format(myRow(5), "dd/MM/yyyy"))
+        Assert.Equal("True|False", String.Join("|", Db.Rows("SELECT sdefault FROM s3staffoutlets WHERE sstaffoutletid = 50 ORDER BY soutletid").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString)))
+        Assert.Equal("Start Date As Manager", myRecord.lblStartTitle.Text)
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub AddsEducationAndAQualificationThenRemovesTheSchool()
+        NewData()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myRecord As frmHRStaffDetail = OpenRecord(OpenList(myMain), "T1")
+        myRecord.tabStaffDetail.SelectedTabPage = myRecord.tabpageTrainingAndDevelopment
+        UI.Pump()
+        myRecord.scrollEducation.Controls("txtNewLocation").Text = "Town School"
+        Leave(myRecord.scrollEducation.Controls("txtNewLocation"))
+        Assert.Equal("Town School", Db.Scalar("SELECT slocation FROM aghrstafftandd WHERE sstaffid = 'T1' AND stype = 'Education'"))
+        myRecord.scrollProfessional.Controls("txtQualNew").Text = "First Aid"
+        Leave(myRecord.scrollProfessional.Controls("txtQualNew"))
+        Assert.Equal("First Aid", Db.Scalar("SELECT ssubject FROM aghrstafftandd WHERE stype = 'Professional'"))
+        CType(myRecord.scrollEducation.Controls("bttnRemoveTown School"), Button).PerformClick()
+        UI.Pump()
+        Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM aghrstafftandd WHERE stype = 'Education'"))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub RecordsThirdPartyTrainingAndListsItAsCurrent()
+        NewData()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myRecord As frmHRStaffDetail = OpenRecord(OpenList(myMain), "T1")
+        myRecord.tabStaffDetail.SelectedTabPage = myRecord.tabpageTrainingAndDevelopment
+        myRecord.tabTandD.SelectedTabPage = myRecord.tabpageTraining
+        UI.Pump()
+        myRecord.bttnTypeChange.PerformClick()
+        UI.Pump()
+        myRecord.txt3rdName.Text = "Forklift"
+        myRecord.date3rdStart.EditValue = New Date(2024, 5, 1)
+        myRecord.date3rdEnd.EditValue = New Date(2024, 5, 2)
+        myRecord.time3rdStart.EditValue = New Date(1900, 1, 1, 9, 0, 0)
+        myRecord.time3rdEnd.EditValue = New Date(1900, 1, 1, 17, 0, 0)
+        myRecord.bttnSave3rdParty.PerformClick()
+        UI.Pump()
+        Assert.Equal(-1, Db.Scalar("SELECT ilevels FROM aghrtrainingcourses WHERE scoursename = 'Forklift'"))
+        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM aghrstafftraining WHERE sstaffid = 'T1'"))
+        Assert.Equal("Forklift", myRecord.gridviewTraining.GetRowCellValue(0, "Course Name"))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub UploadsAPhotoPrintsTheCardAndEnrolsAPrintWithoutASensor()
+        NewData()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myRecord As frmHRStaffDetail = OpenRecord(OpenList(myMain), "T1")
+        Dim sFile As String = IO.Path.Combine(IO.Path.GetTempPath, "hrphoto.png")
+        Using myBitmap As New Bitmap(240, 300)
+            myBitmap.Save(sFile, Imaging.ImageFormat.Png)
+        End Using
+        myRecord.OpenFileDialog1.FileName = sFile
+        GetType(FileDialog).GetMethod("OnFileOk", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(myRecord.OpenFileDialog1, {New System.ComponentModel.CancelEventArgs})
+        UI.Pump()
+        Assert.Equal(IO.File.ReadAllBytes(sFile), Db.Scalar("SELECT image FROM s3staffimages WHERE staffid = 10"))
+        Assert.Equal(150, myRecord.picStaff.Height)
+        myRecord.tabStaffDetail.SelectedTabPage = myRecord.tabpageClockIn
+        UI.Pump()
+        myRecord.bttnBarcode.PerformClick()
+        Assert.True(myRecord.bttnBarcode.Enabled)
+        myRecord.bttnInsert.PerformClick()
+        Assert.Equal("Save Print To Selected Finger", myRecord.bttnInsert.Text)
+        myRecord.gridviewPrint.FocusedRowHandle = 0
+        myRecord.bttnInsert.PerformClick()
+        UI.Pump()
+        Assert.Equal("New Print", myRecord.bttnInsert.Text)
+        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM aghrprint WHERE sstaffid = 'T1'"))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub HoverShowsAControlsHelpInTheMainWindow()
+        NewData()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myRecord As frmHRStaffDetail = OpenRecord(OpenList(myMain), "T1")
+        GetType(Control).GetMethod("OnMouseHover", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(myRecord.bttnApplyGeneral, {EventArgs.Empty})
+        Assert.Equal("Apply Changes", myMain.MyTopMenu1.pMessages.Controls(0).Text)
         UI.CloseMain(myMain)
     End Sub
 

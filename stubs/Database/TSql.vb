@@ -168,7 +168,8 @@ Namespace Global.TSqlBridge
             ElseIf TypeOf value Is IFormattable Then
                 p.Value = CType(value, IFormattable).ToString(Nothing, CultureInfo.InvariantCulture)
             Else
-                p.Value = value.ToString()
+                ' PostgreSQL text holds no NUL characters (SQL Server's varchar can): they are dropped.
+                p.Value = value.ToString().Replace(ChrW(0), "")
             End If
             Return p
         End Function
