@@ -37,12 +37,6 @@ Namespace DevExpress.XtraEditors
                 Text = If(value Is Nothing OrElse IsDBNull(value), "", value.ToString)
             End Set
         End Property
-        ''' <summary>Follows every change of the text, typed or set.</summary>
-        Public Event EditValueChanged As EventHandler
-        Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
-            MyBase.OnTextChanged(e)
-            RaiseEvent EditValueChanged(Me, e)
-        End Sub
     End Class
 
     ''' <summary>A text box holding a date (EditValue a Date or Nothing), shown as dd/MM/yyyy; typed text is read as a date.</summary>
