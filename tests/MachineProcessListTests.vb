@@ -212,4 +212,164 @@ Public Class MachineProcessListTests
         Assert.Equal(3L, Db.Scalar("SELECT COUNT(*) FROM s3orderbom"))
         UI.CloseMain(myMain)
     End Sub
+
+    <Fact>
+    Public Sub TickedMissingPartsAreSentToTheSawOrDeleted()
+        NewData()
+        Db.Exec("INSERT INTO s3ordermissing VALUES (2, 202, 3), (1, 201, 4)")
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myScreen As frmMachineProcessList = OpenScreen(myMain)
+        myScreen.XtraTabControl1.SelectedTabPage = myScreen.XtraTabPage4
+        Dim myView As DevExpress.XtraGrid.Views.Grid.GridView = myScreen.GVmissing
+        myView.FocusedColumn = myView.Columns("CHECK")
+        myView.SetRowCellValue(RowOf(myView, "PARTID", 202), "CHECK", True)
+        myScreen.btsendmissing.PerformClick()
+        Assert.Equal("10|2|202|1|3|True|1001", String.Join("|", Db.Rows("SELECT saw, colour, part, material, qty, missing, batchno FROM s3sawlist").Rows(0).ItemArray))
+        Assert.Equal("201", ColumnText(myView, "PARTID"))
+        myView.SetRowCellValue(0, "CHECK", True)
+        UI.AnswerBox("Yes")
+        myScreen.btnDelMiss.PerformClick()
+        Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM s3ordermissing"))
+        Assert.Equal(0, myView.RowCount)
+        UI.Answered.Clear()
+        UI.AnswerBox("Ok")
+        myScreen.btsendmissing.PerformClick()
+        Assert.Equal("There are no Missing Items Ticked to Send.", String.Join("|", UI.Answered))
+        UI.CloseMain(myMain)
+    End Sub
+
+    ''' <summary>Gives the user the screen's two remove buttons.</summary>
+    Private Shared Sub AllowRemove()
+        Db.Exec("INSERT INTO s3securityforms (sysid, sformname) VALUES (1, 'frmMachineProcessList')")
+        Db.Exec("INSERT INTO s3securitybuttons (sysid, fformid, bbuttonsysname) VALUES (1, 1, 'btremove'), (2, 1, 'RemChecked')")
+        Db.Exec("INSERT INTO s3securityaccess (sysid, userid, ooptionid) VALUES (1, 1, 1), (2, 1, 2)")
+    End Sub
+
+    <Fact>
+    Public Sub RemovingAnExplodedOrderReturnsItsStockAndPutsItBack()
+        NewData()
+        AllowRemove()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Db.Exec("INSERT INTO s3orderbom VALUES (502, 2, 201, 1, 1)")
+        Dim myScreen As frmMachineProcessList = OpenScreen(myMain)
+        myScreen.GVorders.SelectRow(RowOf(myScreen.GVorders, "Order No", 501))
+        UI.AnswerBox("OK")
+        myScreen.btnExplodeOrders.PerformClick()
+        UI.Pump()
+        myScreen.XtraTabControl1.SelectedTabPage = myScreen.XtraTabPage2
+        Dim myView As DevExpress.XtraGrid.Views.Grid.GridView = myScreen.GVbatchOrders
+        ClickRow(myView, RowOf(myView, "Order No", 502))
+        ClickRow(myView, RowOf(myView, "Order No", 501))
+        Assert.Equal("501", myScreen.tbremove.Text)
+        UI.AnswerBox("Yes")
+        myScreen.btremove.PerformClick()
+        Assert.Equal("502", Db.Scalar("SELECT string_agg(orderid::text, ',') FROM s3orderbom"))
+        Assert.Equal("0|0", String.Join("|", Db.Rows("SELECT sallocated, sonorder FROM s3stocklevels WHERE sstockid = 202 AND scolourid = 2").Rows(0).ItemArray))
+        Assert.Equal("50|False", String.Join("|", Db.Rows("SELECT ordprogress, ordcut FROM s3orders WHERE sysid = 501").Rows(0).ItemArray))
+        Assert.Equal("501|502", ColumnText(myScreen.GVorders, "Order No", True))
+        Assert.Equal("502", ColumnText(myView, "Order No"))
+        UI.CloseMain(myMain)
+    End Sub
+
+    ''' <summary>A click on a row: it alone is selected, then focused.</summary>
+    Private Shared Sub ClickRow(ByVal myView As DevExpress.XtraGrid.Views.Grid.GridView, ByVal iRow As Integer)
+        myView.ClearSelection()
+        myView.SelectRow(iRow)
+        myView.FocusedRowHandle = iRow
+    End Sub
+
+    <Fact>
+    Public Sub TickedOrdersAreRemovedOnlyForAUserAllowedTo()
+        NewData()
+        AddBom()
+        Db.Exec("UPDATE s3orders SET ordprogress = 60, ordcut = true WHERE sysid IN (501, 502)")
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myScreen As frmMachineProcessList = OpenScreen(myMain)
+        myScreen.XtraTabControl1.SelectedTabPage = myScreen.XtraTabPage2
+        Dim myView As DevExpress.XtraGrid.Views.Grid.GridView = myScreen.GVbatchOrders
+        For i As Integer = 0 To myView.RowCount - 1
+            myView.SetRowCellValue(i, "CHECK", True)
+        Next
+        myScreen.tbremove.Text = "501"
+        myScreen.RemChecked.PerformClick()
+        Assert.Equal(3L, Db.Scalar("SELECT COUNT(*) FROM s3orderbom"))
+        AllowRemove()
+        UI.AnswerBox("Yes")
+        myScreen.RemChecked.PerformClick()
+        Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM s3orderbom"))
+        Assert.Equal(2L, Db.Scalar("SELECT COUNT(*) FROM s3orders WHERE ordprogress = 50 AND NOT ordcut"))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub BatchAllColoursMixesTheListAndBinEmptiesIt()
+        NewData()
+        AddBom()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myScreen As frmMachineProcessList = OpenScreen(myMain)
+        myScreen.XtraTabControl1.SelectedTabPage = myScreen.XtraTabPage3
+        Raise(myScreen.cbbatchall, "Click", EventArgs.Empty)
+        Assert.True(myScreen.cbbatchall.Checked)
+        Assert.Equal("MIXED COLOURS|MIXED COLOURS|MIXED COLOURS", ColumnText(myScreen.GVcutlist, "Colour"))
+        UI.AnswerBox("NO")
+        Raise(myScreen.cbbatchall, "Click", EventArgs.Empty)
+        Assert.False(myScreen.cbbatchall.Checked)
+        Assert.Equal("RED|RED|WHITE", ColumnText(myScreen.GVcutlist, "Colour"))
+        UI.AnswerBox("Yes")
+        myScreen.btchkedtobin.PerformClick()
+        Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM s3orderbom"))
+        Assert.Equal(0, myScreen.GVcutlist.RowCount)
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub OrdersMenuSelectsAllNoneOrTheOthersAndSumsAProductColumn()
+        NewData()
+        Db.Exec("UPDATE s3orderinfo SET sactdate = @p0", Monday)
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myScreen As frmMachineProcessList = OpenScreen(myMain)
+        Dim myView As DevExpress.XtraGrid.Views.Grid.GridView = myScreen.GVorders
+        myScreen.BarButtonItem1.PerformClick()
+        Assert.Equal(3, myView.SelectedRowsCount)
+        myScreen.BarButtonItem2.PerformClick()
+        Assert.Equal(0, myView.SelectedRowsCount)
+        myView.SelectRow(RowOf(myView, "Order No", 503))
+        myScreen.BarButtonItem3.PerformClick()
+        Assert.Equal("False|True|True", String.Join("|", New Boolean() {myView.IsRowSelected(RowOf(myView, "Order No", 503)), myView.IsRowSelected(RowOf(myView, "Order No", 501)), myView.IsRowSelected(RowOf(myView, "Order No", 502))}.Select(Function(b) b.ToString)))
+        myView.FocusedColumn = myView.Columns(" Cabinets")
+        Raise(myScreen.GCorders, "MouseClick", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
+        Assert.Equal("Count Selected  Cabinets", myScreen.BarButtonItem4.Caption)
+        UI.Answered.Clear()
+        UI.AnswerBox("OK")
+        myScreen.BarButtonItem4.PerformClick()
+        Assert.Equal("Total  Cabinets = 3", String.Join("|", UI.Answered))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub HoverShowsHelpAndClosingClearsTheOpenFlag()
+        NewData()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myScreen As frmMachineProcessList = OpenScreen(myMain)
+        Raise(myScreen.btrefresh, "MouseHover", EventArgs.Empty)
+        Assert.Equal(myScreen.btrefresh.Text, myMain.MyTopMenu1.pMessages.Controls(0).Text)
+        myScreen.Close()
+        UI.Pump()
+        Assert.False(myMain.bMyMachineProclist)
+        Assert.True(myScreen.IsDisposed)
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub ExplodingTwoOrdersMakesEachOrdersPartsOnce()
+        NewData()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myScreen As frmMachineProcessList = OpenScreen(myMain)
+        myScreen.GVorders.SelectAll()
+        UI.AnswerBox("OK")
+        myScreen.btnExplodeOrders.PerformClick()
+        UI.Pump()
+        Assert.Equal("501|1|202|2;502|2|201|1;502|2|202|1", String.Join(";", Db.Rows("SELECT orderid, colorid, partid, qty FROM s3orderbom ORDER BY orderid, partid").Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray))))
+        UI.CloseMain(myMain)
+    End Sub
 End Class
