@@ -137,6 +137,9 @@ Public Module UI
     Public Sub CloseMain(ByVal myMain As frmBellerophon)
         If Not myMain.IsDisposed Then myMain.Close()
         Pump()
+        ' The program leaves its two connections to the server open at exit; a test run ends them.
+        If myMain.myConnection IsNot Nothing Then myMain.myConnection.Close()
+        If myMain.myOleConnection IsNot Nothing Then myMain.myOleConnection.Close()
     End Sub
 
     ''' <summary>
