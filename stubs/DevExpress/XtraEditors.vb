@@ -751,7 +751,8 @@ Namespace DevExpress.XtraEditors
 
         Private Sub RaisePending()
             While _pending.Count > 0
-                RaiseEvent ItemCheck(Me, _pending.Dequeue())
+                Dim e As Controls.ItemCheckEventArgs = _pending.Dequeue()
+                RaiseEvent ItemCheck(Me, e)
             End While
         End Sub
 
