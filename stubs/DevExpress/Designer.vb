@@ -423,13 +423,7 @@ Namespace Global.DevExpress.XtraEditors
         End Sub
         Public Property [UseBackColor] As Object
     End Class
-    Public Enum LabelAutoSizeMode
-        [None]
-        [Vertical]
-        [Horizontal]
-    End Enum
     Partial Public Class LabelControl
-        Public Property [AutoSizeMode] As Object
         Public Property [Appearance] As New DevExpress.XtraEditors.LabelControl_Appearance
         Public Property [LookAndFeel] As New DevExpress.XtraEditors.LabelControl_LookAndFeel
         Public Property [ImageAlignToText] As Object

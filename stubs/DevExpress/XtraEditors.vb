@@ -837,6 +837,30 @@ End Namespace
 ' ---- Top menu and shortcuts
 Namespace DevExpress.XtraEditors
 
+    Public Enum LabelAutoSizeMode
+        [Default]
+        None
+        Horizontal
+        Vertical
+    End Enum
+
+    ''' <summary>A label sizes itself to its text unless AutoSizeMode is None or Vertical.</summary>
+    Partial Public Class LabelControl
+        Private _autoSizeMode As LabelAutoSizeMode
+        Public Sub New()
+            AutoSize = True
+        End Sub
+        Public Property AutoSizeMode As LabelAutoSizeMode
+            Get
+                Return _autoSizeMode
+            End Get
+            Set(ByVal value As LabelAutoSizeMode)
+                _autoSizeMode = value
+                AutoSize = (value = LabelAutoSizeMode.Default OrElse value = LabelAutoSizeMode.Horizontal)
+            End Set
+        End Property
+    End Class
+
     Public Enum ImageAlignToText
         None
         TopCenter
