@@ -89,6 +89,7 @@ Public Class frmBellerophon
         AddScreen("Machine Processing Lists", "frmMachineProcessList")
         AddScreen("Label Designer", "frmDesignLabel")
         AddScreen("My Shortcuts", "frmShortcutPage")
+        AddScreen("Customers", "frmCusts")
     End Sub
 
     Private Sub AddScreen(ByVal sCaption As String, ByVal sFormName As String)
@@ -175,6 +176,14 @@ Public Class frmBellerophon
                 bMyShorts = True
                 HostScreen(f)
                 f.FormStart()
+            Case "frmCusts"
+                For Each myOpen As Control In PanelControl1.Controls
+                    If myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub
+                Next
+                Dim f As New frmCusts
+                f.myDad = Me
+                HostScreen(f)
+                f.FrmStart()
         End Select
     End Sub
 

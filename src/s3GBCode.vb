@@ -239,4 +239,16 @@ Public Module s3GBCode
         End Select
         Return myReturn
     End Function
+
+    ''' <summary>Writes an audit-trail row: who did what (insert, update, Delete) to which record of which table, and when.</summary>
+    Public Sub audit(ByVal myUserID As Object, ByVal sTable As String, ByVal sAction As String, ByVal myRecordID As Object, ByVal myDad As frmBellerophon)
+        Dim myExec As New OleDbCommand("INSERT INTO s3AUDIT (SYSID, USERID, sTABLE, sACTION, RECORDID, dAUDIT) VALUES (?, ?, ?, ?, ?, ?)", myDad.myOleConnection)
+        myExec.Parameters.AddWithValue("@SYSID", GetNewSeed(myDad))
+        myExec.Parameters.AddWithValue("@USERID", myUserID)
+        myExec.Parameters.AddWithValue("@TABLE", sTable)
+        myExec.Parameters.AddWithValue("@ACTION", sAction)
+        myExec.Parameters.AddWithValue("@RECORDID", CLng(myRecordID))
+        myExec.Parameters.AddWithValue("@DAUDIT", Now)
+        myExec.ExecuteNonQuery()
+    End Sub
 End Module

@@ -391,18 +391,7 @@ Namespace Global.DevExpress.XtraCharts
     End Class
 End Namespace
 
-Namespace Global.DevExpress.XtraEditors.BaseCheckedListBoxControl
-    Public Class CheckedIndexCollection
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Count] As Object
-    End Class
-End Namespace
-
 Namespace Global.DevExpress.XtraEditors
-    Partial Public Class CheckedListBoxControl
-        Public Property [SortOrder] As Object
-    End Class
     Partial Public Class ComboBoxEdit
         Public Event [ButtonClick](ByVal sender As System.Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs)
     End Class

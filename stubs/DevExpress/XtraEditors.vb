@@ -709,10 +709,23 @@ Namespace DevExpress.XtraEditors
         End Property
     End Class
 
+    ''' <summary>A CheckedListBox (its CheckedIndices live) that SortOrder Ascending or Descending sorts by text.</summary>
+    Public Class BaseCheckedListBoxControl
+        Inherits System.Windows.Forms.CheckedListBox
+        Public Property SortOrder As SortOrder
+            Get
+                Return If(Sorted, SortOrder.Ascending, SortOrder.None)
+            End Get
+            Set(ByVal value As SortOrder)
+                Sorted = (value <> SortOrder.None)
+            End Set
+        End Property
+    End Class
+
     ''' <summary>A checked list of CheckedListBoxItems (Items(i).CheckState); CheckedItems and
     ''' SelectedItems hold the values. ItemCheck is raised after a state has changed.</summary>
     Public Class CheckedListBoxControl
-        Inherits System.Windows.Forms.CheckedListBox
+        Inherits BaseCheckedListBoxControl
         Implements System.ComponentModel.ISupportInitialize
         Private ReadOnly _pending As New Queue(Of Controls.ItemCheckEventArgs)
         Public Shadows ReadOnly Property Items As Controls.CheckedListBoxItemCollection
@@ -750,6 +763,7 @@ Namespace DevExpress.XtraEditors
         End Sub
 
         Private Sub RaisePending()
+            ' Dequeued first: RaiseEvent reads its arguments only when there is a handler.
             While _pending.Count > 0
                 Dim e As Controls.ItemCheckEventArgs = _pending.Dequeue()
                 RaiseEvent ItemCheck(Me, e)
@@ -819,7 +833,12 @@ Namespace DevExpress.XtraEditors.Controls
                 Return myItem
             End Get
         End Property
+        ''' <summary>Adds a value, or a CheckedListBoxItem's value with its check state.</summary>
         Public Function Add(ByVal value As Object, Optional ByVal state As CheckState = CheckState.Unchecked) As Integer
+            If TypeOf value Is CheckedListBoxItem Then
+                state = CType(value, CheckedListBoxItem).CheckState
+                value = CType(value, CheckedListBoxItem).Value
+            End If
             Return _owner.BaseItems.Add(value, state)
         End Function
         Public Sub AddRange(ByVal items() As CheckedListBoxItem)
