@@ -90,6 +90,7 @@ Public Class frmBellerophon
         AddScreen("Label Designer", "frmDesignLabel")
         AddScreen("My Shortcuts", "frmShortcutPage")
         AddScreen("Customers", "frmCusts")
+        AddScreen("Close Screen", "")
     End Sub
 
     Private Sub AddScreen(ByVal sCaption As String, ByVal sFormName As String)
@@ -111,6 +112,11 @@ Public Class frmBellerophon
     ''' </summary>
     Public Sub OpenScreen(ByVal sFormName As String)
         Select Case sFormName
+            Case ""
+                ' Closes the screen in front; its Disposed handler clears its flag.
+                For Each myOpen As Control In PanelControl1.Controls
+                    If TypeOf myOpen Is Form Then CType(myOpen, Form).Close() : Exit Sub
+                Next
             Case "frmHRCalendar"
                 For Each myOpen As Control In PanelControl1.Controls
                     If myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub

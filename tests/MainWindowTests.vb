@@ -18,3 +18,19 @@ Public Class MainWindowTests
         Assert.Equal("LOGOUT", Db.Scalar("SELECT status FROM s3usermovements WHERE userid = 1 ORDER BY sysid DESC LIMIT 1"))
     End Sub
 End Class
+
+Public Class MainWindowScreenTests
+    <Fact>
+    Public Sub CloseScreenClosesTheScreenInFront()
+        Db.EnsureUser()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        myMain.OpenScreen("frmShortcutPage")
+        UI.Pump()
+        Assert.True(myMain.bMyShorts)
+        myMain.OpenScreen("")
+        UI.Pump()
+        Assert.False(myMain.bMyShorts)
+        Assert.Empty(myMain.PanelControl1.Controls.OfType(Of Form)())
+        UI.CloseMain(myMain)
+    End Sub
+End Class
