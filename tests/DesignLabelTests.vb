@@ -6,7 +6,7 @@ Public Class DesignLabelTests
     Private Sub MakeRows()
         Db.EnsureUser()
         If Db.Scalar("SELECT to_regclass('agstocklabel')::text") Is DBNull.Value Then Db.DropDatabase() : Db.EnsureUser()
-        For Each t As String In {"aglabeltables", "agstocklabel", "agstocklabelbarcode", "s3stockstructure", "s3materialtype", "s3orderhanding", "s3stocklevels", "s3stockdescription", "s3colours", "s3sawlist", "s3stockcolours"}
+        For Each t As String In {"aglabeltables", "agstocklabel", "agstocklabelbarcode", "s3stockstructure", "s3materialtype", "s3orderhanding", "s3stocklevels", "s3stockdescription", "s3colours", "s3sawlist", "s3stockcolours", "agstockstructure"}
             Db.Exec("DELETE FROM " & t)
         Next
         Db.Exec("INSERT INTO s3stockstructure (sstockid, smaterialtype, shanding) VALUES (7, 1, 1)")
@@ -148,6 +148,150 @@ Public Class DesignLabelTests
         Pick(f, "Saw label")
         Assert.Equal(sCanvas, Canvas(f))
         Assert.Equal(New Size(350, 120), f.pnlLabel.Size)
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub BarcodeIsBuiltSavedEditedAndPutOnTheLabel()
+        MakeRows()
+        MakeLabel("Bar label", "s3stockdescription")
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim f As frmDesignLabel = Pick(Open(myMain), "Bar label")
+        f.cbBarCode.Checked = True
+        Assert.Equal(DevExpress.XtraEditors.SplitPanelVisibility.Both, f.spCLabel.PanelVisibility)
+        f.rdGrpBCAdd.SelectedIndex = 0
+        f.txtBarCodeText.Text = "LBL"
+        f.btnAddToBC.PerformClick()
+        f.rdGrpBCAdd.SelectedIndex = 1
+        f.chFields.SelectedIndex = f.chFields.FindStringExact("s3stockdescription.sourcode")
+        f.btnAddToBC.PerformClick()
+        f.txtBCName.Text = "Stock code"
+        f.btnSaveBC.PerformClick()
+        Assert.Equal("Stock code:LBL,s3stockdescription.sourcode", String.Join(":", Db.Rows("SELECT sbcname, sbcformula FROM agstocklabelbarcode").Rows(0).ItemArray))
+        ' Edit: a click on the saved barcode loads it; saving again updates it
+        f.lbBarCodes.SelectedIndex = 0
+        Raise(f.lbBarCodes, "OnClick", EventArgs.Empty)
+        Assert.Equal("LBL s3stockdescription.sourcode", f.txtBCFormula.Text)
+        f.txtBCName.Text = "Stock code 2"
+        f.btnSaveBC.PerformClick()
+        Assert.Equal("Stock code 2", Db.Scalar("SELECT string_agg(sbcname, ',') FROM agstocklabelbarcode"))
+        ' On the label: a barcode picture, saved with its formula's key and rebuilt on the next pick
+        f.lbBarCodes.SelectedIndex = 0
+        UI.AnswerBox("OK")
+        f.btnBarCode.PerformClick()
+        Assert.Equal("PictureBox:Stock code 2:0,30", Canvas(f))
+        Assert.IsType(Of Imaging.Metafile)(CType(f.pnlLabel.Controls(0), PictureBox).Image)
+        f.btnSaveLabel.PerformClick()
+        Assert.Equal(Db.Scalar("SELECT sysstocklabelbarcode FROM agstocklabelbarcode"), Db.Scalar("SELECT sbcformulaid FROM agstocklabel WHERE bbarcode AND stabname = 'Stock code 2'"))
+        Pick(f, "")
+        Pick(f, "Bar label")
+        Assert.Equal("PictureBox:Stock code 2:0,30", Canvas(f))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub PreviewDrawsCaptionFieldAndBarcodeAndPrintNeedsAPrinter()
+        MakeRows()
+        Dim iLabel As Integer = MakeLabel("Preview label", "s3stockdescription")
+        Db.Exec("INSERT INTO agstocklabelbarcode (sysstocklabelbarcode, sbcname, sbcformula) VALUES (50, 'Code bars', 'LBL,s3stockdescription.sourcode')")
+        Db.Exec("INSERT INTO agstockstructure (sysid, sstockid) VALUES (1, 7)")
+        Db.Exec("INSERT INTO agstocklabel (sysstocklabel, stabname, sfieldname, iwidth, iheight, iypos, ixpos, bbarcode, blabel, sbcformulaid, syslabeltables) VALUES " &
+                "(1, 'Code:', 'Code:', 60, 20, 10, 10, false, true, 0, @p0), (2, 'S3STOCKDESCRIPTION', 'SOURCODE', 100, 20, 10, 200, false, false, 0, @p0), (3, 'Code bars', 'Code bars', 400, 60, 80, 10, true, false, 50, @p0)", iLabel)
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim f As frmDesignLabel = Pick(Open(myMain), "Preview label")
+        f.btnPreview.PerformClick()
+        UI.Pump(300)
+        Dim myView As frmImageView = Application.OpenForms.OfType(Of frmImageView).Single
+        Assert.Equal("Close Preview|Print Label", String.Join("|", myView.Controls.OfType(Of Button).Select(Function(b) b.Text).OrderBy(Function(s) s)))
+        ' What the preview paints: the caption, K120 and the bars, each at its place
+        Dim myPicture As New Bitmap(600, 200)
+        Using g As Graphics = Graphics.FromImage(myPicture)
+            g.Clear(Color.White)
+            f.generatePreview(g, iLabel)
+        End Using
+        Dim bInk = Function(r As Rectangle) Enumerable.Range(r.Left, r.Width).Any(Function(x) Enumerable.Range(r.Top, r.Height).Any(Function(y) myPicture.GetPixel(x, y).R < 100))
+        Assert.True(bInk(New Rectangle(10, 10, 60, 25)))
+        Assert.True(bInk(New Rectangle(200, 10, 60, 25)))
+        Assert.False(bInk(New Rectangle(100, 10, 90, 25)))
+        Assert.True(bInk(New Rectangle(10, 80, 200, 60)))
+        ' No printer on this machine: printing stops where Windows Forms printing finds none
+        Dim myPrint As Button = myView.Controls.OfType(Of Button).First(Function(b) b.Text = "Print Label")
+        Assert.Throws(Of Printing.InvalidPrinterException)(Sub() myPrint.PerformClick())
+        myView.Controls.OfType(Of Button).First(Function(b) b.Text = "Close Preview").PerformClick()
+        Assert.True(myView.IsDisposed)
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub RefusalsAndSelectAll()
+        MakeRows()
+        MakeLabel("Used label", "s3colours,s3sawlist")
+        Db.Exec("UPDATE aglabeltables SET sforms = 'Machines'")
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim f As frmDesignLabel = Pick(Open(myMain), "Used label")
+        ' Select All ticks every table but itself
+        f.chLBTables.Items(0).CheckState = CheckState.Checked
+        Assert.Equal("s3colours|s3sawlist", String.Join("|", f.chLBTables.CheckedItems.Cast(Of Object)))
+        UI.Answered.Clear()
+        UI.AnswerBox("OK")
+        f.btnDeleteLabel.PerformClick()
+        f.chLBForms.Items(0).CheckState = CheckState.Unchecked
+        UI.AnswerBox("OK")
+        f.btnAddLabToForm.PerformClick()
+        f.cbBarCode.Checked = True
+        f.rdGrpBCAdd.SelectedIndex = 0
+        f.txtBarCodeText.Text = "A B"
+        UI.AnswerBox("OK")
+        f.btnAddToBC.PerformClick()
+        f.txtBarCodeText.Text = "AB"
+        f.btnAddToBC.PerformClick()
+        UI.AnswerBox("OK")
+        f.btnSaveBC.PerformClick()
+        f.cbBarCode.Checked = False
+        UI.AnswerBox("OK")
+        f.btnPreview.PerformClick()
+        Assert.Equal(New String() {"The label Used label is currently assigned to at least one form, please remove this label from those form(s) before removing the label.",
+                                   "No form(s) have been selected.", "Please remove any spaces you have in the text.", "You haven't entered a name for the barcode.",
+                                   "This label has no information on it and won't be displayed."}, UI.Answered.ToArray)
+        Assert.Equal("Machines", Db.Scalar("SELECT sforms FROM aglabeltables"))
+        Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM agstocklabelbarcode"))
+        Assert.Equal(" AB", f.txtBCFormula.Text)
+        UI.CloseMain(myMain)
+    End Sub
+    <Fact>
+    Public Sub DraggingMovesAndResizesBoxesAndTheCanvas()
+        MakeRows()
+        MakeLabel("Drag label", "s3colours")
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim f As frmDesignLabel = Pick(Open(myMain), "Drag label")
+        f.btnAddLabel.PerformClick()
+        Dim myBox As TextBox = f.pnlLabel.Controls(0)
+        Dim myLeft As MouseEventArgs = New MouseEventArgs(MouseButtons.Left, 0, 1, 1, 0)
+        Dim Drag = Sub(myControl As Control, x As Integer, y As Integer)
+                       Cursor.Position = New Point(x, y)
+                       UI.Pump(50)
+                       Raise(myControl, "OnMouseMove", myLeft)
+                   End Sub
+        ' A left drag moves the box with the pointer
+        Drag(myBox, 700, 400)
+        Dim myAt As Point = myBox.Location
+        Drag(myBox, 730, 420)
+        Assert.Equal(New Point(myAt.X + 30, myAt.Y + 20), myBox.Location)
+        ' Shift held: the drag resizes it
+        Raise(myBox, "OnKeyDown", New KeyEventArgs(Keys.ShiftKey))
+        Drag(myBox, 740, 440)
+        Dim mySize As Size = myBox.Size
+        Drag(myBox, 790, 470)
+        Assert.Equal(New Size(mySize.Width + 50, mySize.Height + 30), myBox.Size)
+        Assert.Equal(New Point(myAt.X + 30, myAt.Y + 20), myBox.Location)
+        Raise(myBox, "OnKeyUp", New KeyEventArgs(Keys.ShiftKey))
+        ' Dragging the canvas sizes it and shows the size
+        Drag(f.pnlLabel, 900, 500)
+        mySize = f.pnlLabel.Size
+        Drag(f.pnlLabel, 940, 510)
+        Assert.Equal(New Size(mySize.Width + 40, mySize.Height + 10), f.pnlLabel.Size)
+        Assert.Equal(f.pnlLabel.Width.ToString, f.txtLabelWidth.Text)
+        Assert.Equal(f.pnlLabel.Height.ToString, f.txtLabelHeight.Text)
         UI.CloseMain(myMain)
     End Sub
 End Class
