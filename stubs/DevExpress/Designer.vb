@@ -3,17 +3,6 @@
 ' a value, methods that do nothing).  The behaviour that jobs rest on is in the other files.
 Option Strict Off
 
-Namespace Global.DevExpress.Data
-    Public Enum ColumnSortOrder
-        [None]
-    End Enum
-    Public Class SelectionChangedEventArgs
-        Inherits System.EventArgs
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-End Namespace
-
 Namespace Global.DevExpress.Utils
     Partial Public Class AppearanceObject
         Public Property [GetStringFormat] As Object
@@ -128,108 +117,42 @@ Namespace Global.DevExpress.XtraBars.Ribbon
 End Namespace
 
 Namespace Global.DevExpress.XtraCharts
-    Public Class ChartControl
-        Inherits System.Windows.Forms.Panel
+    Partial Public Class Axis
+        Public Property [Label] As New DevExpress.XtraCharts.Axis_Label
+        Public Property [VisibleInPanesSerializable] As Object
+        Public Property [NumericOptions] As New DevExpress.XtraCharts.Axis_NumericOptions
+    End Class
+    Partial Public Class AxisRange
+        Public Property [SideMarginsEnabled] As Object
+    End Class
+    Public Class Axis_Label
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
-        Public Event [BoundDataChanged](ByVal sender As Object, ByVal e As System.EventArgs)
-        Public Event [Paint](ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+        Public Property [Staggered] As Object
+    End Class
+    Public Class Axis_NumericOptions
+        Public Sub New(ByVal ParamArray args() As Object)
+        End Sub
+        Public Property [Format] As Object
+        Public Property [Precision] As Object
+    End Class
+    Partial Public Class ChartControl
         Public Property [AppearanceName] As Object
-        Public Property [Diagram] As Object
         Public Property [OptionsPrint] As New DevExpress.XtraCharts.ChartControl_OptionsPrint
-        Public Property [PaletteName] As Object
-        Public Property [PaletteRepository] As New DevExpress.XtraCharts.ChartControl_PaletteRepository
-        Public Property [SeriesSerializable] As Object
         Public Property [SeriesTemplate] As New DevExpress.XtraCharts.ChartControl_SeriesTemplate
-        Public Property [Titles] As New DevExpress.XtraCharts.ChartControl_Titles
-        Public Property [DataSource] As Object
-        Public Function [Series](ByVal ParamArray args() As Object) As DevExpress.XtraCharts.ChartControl_Series
-            Return New DevExpress.XtraCharts.ChartControl_Series
-        End Function
-        Public Function [RefreshData](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
     Public Class ChartControl_OptionsPrint
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
         Public Property [SizeMode] As Object
     End Class
-    Public Class ChartControl_PaletteRepository
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class ChartControl_Series
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [ArgumentDataMember] As Object
-        Public Property [ValueDataMembers] As New DevExpress.XtraCharts.ChartControl_Series_ValueDataMembers
-        Public Property [ArgumentScaleType] As Object
-        Public Property [Count] As Object
-        Public Function [Clear](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [Remove](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [Label] As New DevExpress.XtraCharts.ChartControl_Series_Label
-        Public Function [ChangeView](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
     Public Class ChartControl_SeriesTemplate
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
         Public Property [View] As Object
     End Class
-    Public Class ChartControl_Series_Label
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Visible] As Object
-    End Class
-    Public Class ChartControl_Series_ValueDataMembers
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class ChartControl_Titles
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraCharts.ChartControl_Titles_Item
-            Get
-                Return New DevExpress.XtraCharts.ChartControl_Titles_Item
-            End Get
-        End Property
-    End Class
-    Public Class ChartControl_Titles_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Text] As Object
-    End Class
-    Public Class ChartTitle
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Font] As Object
-        Public Property [Text] As Object
-    End Class
-    Public Class ConstantLine
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [AxisValueSerializable] As Object
+    Partial Public Class ConstantLine
         Public Property [LineStyle] As New DevExpress.XtraCharts.ConstantLine_LineStyle
-        Public Property [Color] As Object
-        Public Property [Name] As Object
     End Class
     Public Class ConstantLine_LineStyle
         Public Sub New(ByVal ParamArray args() As Object)
@@ -237,25 +160,9 @@ Namespace Global.DevExpress.XtraCharts
         Public Property [Thickness] As Object
         Public Property [DashStyle] As Object
     End Class
-    Public Class LineSeriesView
-        Inherits DevExpress.XtraCharts.Series_View
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
     Public Enum NumericFormat
         [FixedPoint]
         [Percent]
-    End Enum
-    Public Class Palette
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Class PaletteEntry
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-    End Class
-    Public Enum PaletteScaleMode
-        [Repeat]
     End Enum
     Public Class PointOptions
         Inherits DevExpress.XtraCharts.Series_PointOptions
@@ -268,9 +175,7 @@ Namespace Global.DevExpress.XtraCharts
         End Sub
         Public Property [Format] As Object
     End Class
-    Public Class PointSeriesView
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
+    Partial Public Class PointSeriesView
         Public Property [PointMarkerOptions] As New DevExpress.XtraCharts.PointSeriesView_PointMarkerOptions
     End Class
     Public Class PointSeriesView_PointMarkerOptions
@@ -278,27 +183,14 @@ Namespace Global.DevExpress.XtraCharts
         End Sub
         Public Property [Kind] As Object
     End Class
-    Public Enum ScaleType
-        [DateTime]
-        [Numerical]
-    End Enum
-    Public Class Series
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Name] As Object
-        Public Property [View] As Object = New DevExpress.XtraCharts.Series_View
-        Public Property [ArgumentScaleType] As Object
+    Partial Public Class Series
         Public Property [PointOptions] As Object = New DevExpress.XtraCharts.Series_PointOptions
-        Public Property [ValueScaleType] As Object
-        Public Property [Visible] As Object
-        Public Function [ChangeView](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [Points] As New DevExpress.XtraCharts.Series_Points
+        Public Property [Label] As New DevExpress.XtraCharts.Series_Label
     End Class
-    Public Class SeriesPoint
+    Public Class Series_Label
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
+        Public Property [Visible] As Object
     End Class
     Public Class Series_PointOptions
         Public Sub New(ByVal ParamArray args() As Object)
@@ -308,86 +200,6 @@ Namespace Global.DevExpress.XtraCharts
     Public Class Series_PointOptions_ValueNumericOptions
         Public Sub New(ByVal ParamArray args() As Object)
         End Sub
-    End Class
-    Public Class Series_Points
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [Add](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class Series_View
-        Inherits DevExpress.XtraCharts.PointSeriesView
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Color] As Object
-    End Class
-    Public Class XYDiagram
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [AxisX] As New DevExpress.XtraCharts.XYDiagram_AxisX
-        Public Property [AxisY] As New DevExpress.XtraCharts.XYDiagram_AxisY
-    End Class
-    Public Class XYDiagram_AxisX
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Label] As New DevExpress.XtraCharts.XYDiagram_AxisX_Label
-        Public Property [VisibleInPanesSerializable] As Object
-        Public Property [Range] As New DevExpress.XtraCharts.XYDiagram_AxisX_Range
-    End Class
-    Public Class XYDiagram_AxisX_Label
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Staggered] As Object
-    End Class
-    Public Class XYDiagram_AxisX_Range
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [SideMarginsEnabled] As Object
-        Public Property [Auto] As Object
-        Public Property [MinValue] As Object
-        Public Property [MaxValue] As Object
-    End Class
-    Public Class XYDiagram_AxisY
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [ConstantLines] As New DevExpress.XtraCharts.XYDiagram_AxisY_ConstantLines
-        Public Property [VisibleInPanesSerializable] As Object
-        Public Property [Range] As New DevExpress.XtraCharts.XYDiagram_AxisY_Range
-        Public Property [NumericOptions] As New DevExpress.XtraCharts.XYDiagram_AxisY_NumericOptions
-    End Class
-    Public Class XYDiagram_AxisY_ConstantLines
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Public Property [Count] As Object
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraCharts.XYDiagram_AxisY_ConstantLines_Item
-            Get
-                Return New DevExpress.XtraCharts.XYDiagram_AxisY_ConstantLines_Item
-            End Get
-        End Property
-    End Class
-    Public Class XYDiagram_AxisY_ConstantLines_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [AxisValue] As Object
-    End Class
-    Public Class XYDiagram_AxisY_NumericOptions
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Format] As Object
-        Public Property [Precision] As Object
-    End Class
-    Public Class XYDiagram_AxisY_Range
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [MinValueSerializable] As Object
-        Public Property [MaxValueSerializable] As Object
-        Public Property [Auto] As Object
-        Public Property [SideMarginsEnabled] As Object
-        Public Property [MaxValue] As Object
     End Class
 End Namespace
 
@@ -945,13 +757,6 @@ End Namespace
 Namespace Global.DevExpress.XtraGrid.Columns
     Partial Public Class GridColumn
         Public Property [AppearanceCell] As New DevExpress.XtraGrid.Columns.GridColumn_AppearanceCell
-        Public Property [GroupIndex] As Object
-        Public Property [SortOrder] As Object
-    End Class
-    Public Class GridColumnSortInfo
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [SortOrder] As Object
     End Class
     Public Class GridColumn_AppearanceCell
         Public Sub New(ByVal ParamArray args() As Object)
@@ -1003,15 +808,11 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
     End Enum
     Partial Public Class GridView
         Public Event [EndSorting](ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Public Event [SelectionChanged](ByVal sender As Object, ByVal e As DevExpress.Data.SelectionChangedEventArgs)
         Public Event [StartSorting](ByVal sender As Object, ByVal e As System.EventArgs)
         Public Property [FocusRectStyle] As Object
         Public Property [OptionsSelection] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsSelection
         Public Property [OptionsView] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsView
         Public Property [OptionsCustomization] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsCustomization
-        Public Function [CopyToClipboard](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
         Public Property [Appearance] As New DevExpress.XtraGrid.Views.Grid.GridView_Appearance
         Public Property [OptionsFilter] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsFilter
         Public Property [OptionsMenu] As New DevExpress.XtraGrid.Views.Grid.GridView_OptionsMenu
@@ -1088,47 +889,9 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
 End Namespace
 
 Namespace Global.DevExpress.XtraPrinting
-    Public Class PrintableComponentLink
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Component] As Object
-        Public Property [CustomPaperSize] As Object
+    Partial Public Class PrintableComponentLink
         Public Property [ImageStream] As Object
-        Public Property [PaperKind] As Object
-        Public Property [PrintingSystem] As Object
         Public Property [VerticalContentSplitting] As Object
-    End Class
-    Public Class PrintingSystem
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [Links] As New DevExpress.XtraPrinting.PrintingSystem_Links
-        Public Property [PreviewFormEx] As New DevExpress.XtraPrinting.PrintingSystem_PreviewFormEx
-    End Class
-    Public Class PrintingSystem_Links
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-        Default Public ReadOnly Property [Item](ByVal index As Object, ByVal ParamArray more() As Object) As DevExpress.XtraPrinting.PrintingSystem_Links_Item
-            Get
-                Return New DevExpress.XtraPrinting.PrintingSystem_Links_Item
-            End Get
-        End Property
-    End Class
-    Public Class PrintingSystem_Links_Item
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [CreateDocument](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
-    End Class
-    Public Class PrintingSystem_PreviewFormEx
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [ShowDialog](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
     Public Enum VerticalContentSplitting
         [Smart]
@@ -1136,25 +899,9 @@ Namespace Global.DevExpress.XtraPrinting
 End Namespace
 
 Namespace Global.DevExpress.XtraPrintingLinks
-    Public Class CompositeLink
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Property [BreakSpace] As Object
-        Public Property [CustomPaperSize] As Object
+    Partial Public Class CompositeLink
         Public Property [ImageStream] As Object
-        Public Property [Landscape] As Object
-        Public Property [Links] As New DevExpress.XtraPrintingLinks.CompositeLink_Links
-        Public Property [Margins] As Object
-        Public Property [PaperKind] As Object
-        Public Property [PrintingSystem] As Object
         Public Property [VerticalContentSplitting] As Object
-    End Class
-    Public Class CompositeLink_Links
-        Public Sub New(ByVal ParamArray args() As Object)
-        End Sub
-        Public Function [AddRange](ByVal ParamArray args() As Object) As Object
-            Return Nothing
-        End Function
     End Class
 End Namespace
 

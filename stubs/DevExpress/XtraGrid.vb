@@ -145,6 +145,7 @@ Namespace DevExpress.XtraGrid.Columns
                 Return If(View Is Nothing, -1, View.Columns.IndexOf(Me))
             End Get
             Set(ByVal value As Integer)
+                If View IsNot Nothing AndAlso value <> AbsoluteIndex Then View.Columns.Move(Me, value)
             End Set
         End Property
         Private Sub Changed()
@@ -185,6 +186,12 @@ Namespace DevExpress.XtraGrid.Columns
             For Each c As GridColumn In cols
                 Add(c)
             Next
+        End Sub
+        ''' <summary>Puts the column at this position (its AbsoluteIndex).</summary>
+        Friend Sub Move(ByVal c As GridColumn, ByVal index As Integer)
+            MyBase.RemoveItem(IndexOf(c))
+            MyBase.InsertItem(Math.Max(0, Math.Min(index, Count)), c)
+            _view.ColumnsChanged()
         End Sub
         Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As GridColumn)
             item.View = _view
@@ -763,25 +770,47 @@ Namespace DevExpress.XtraGrid.Views.Grid
             End Get
         End Property
 
+        Public Event SelectionChanged As DevExpress.Data.SelectionChangedEventHandler
+
         Public Sub SelectRow(ByVal rowHandle As Integer)
-            mySelected.Add(rowHandle)
+            If mySelected.Add(rowHandle) Then RaiseSelectionChanged()
         End Sub
 
         Public Sub UnselectRow(ByVal rowHandle As Integer)
-            mySelected.Remove(rowHandle)
+            If mySelected.Remove(rowHandle) Then RaiseSelectionChanged()
         End Sub
 
         Public Sub ClearSelection()
-            mySelected.Clear()
             _grid.ClearSelection()
+            If mySelected.Count = 0 Then Exit Sub
+            mySelected.Clear()
+            RaiseSelectionChanged()
+        End Sub
+
+        ''' <summary>The selected rows' visible cells as text: a tab between cells, a line per row.</summary>
+        Public Sub CopyToClipboard()
+            Dim cols = Columns.Where(Function(c) c.Visible).OrderBy(Function(c) c.VisibleIndex).ToList
+            Dim lines As New List(Of String)
+            For Each h As Integer In GetSelectedRows()
+                lines.Add(String.Join(vbTab, cols.Select(Function(c) GetRowCellDisplayText(h, c))))
+            Next
+            If lines.Count > 0 Then Clipboard.SetText(String.Join(vbCrLf, lines))
+        End Sub
+
+        Private Sub RaiseSelectionChanged()
+            RaiseEvent SelectionChanged(Me, New DevExpress.Data.SelectionChangedEventArgs)
         End Sub
 
         ''' <summary>A click in the grid makes its selected cells' rows the selected rows.</summary>
         Private Sub GridCellMouseUp(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs)
-            mySelected.Clear()
+            Dim rows As New SortedSet(Of Integer)
             For Each myCell As DataGridViewCell In _grid.SelectedCells
-                mySelected.Add(myCell.RowIndex)
+                rows.Add(myCell.RowIndex)
             Next
+            If rows.SetEquals(mySelected) Then Exit Sub
+            mySelected.Clear()
+            mySelected.UnionWith(rows)
+            RaiseSelectionChanged()
         End Sub
     End Class
 
@@ -825,6 +854,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 mySelected.Add(i)
             Next
             _grid.SelectAll()
+            RaiseSelectionChanged()
         End Sub
     End Class
 
@@ -847,5 +877,38 @@ Namespace DevExpress.XtraGrid.Views.Grid
         End Sub
     End Class
     Public Delegate Sub RowCellStyleEventHandler(ByVal sender As Object, ByVal e As RowCellStyleEventArgs)
+
+End Namespace
+
+Namespace DevExpress.XtraGrid.Columns
+
+    Partial Public Class GridColumn
+        Public Property GroupIndex As Integer = -1
+        Public Property SortOrder As DevExpress.Data.ColumnSortOrder = DevExpress.Data.ColumnSortOrder.None
+    End Class
+
+    Public Class GridColumnSortInfo
+        Public ReadOnly Property Column As GridColumn
+        Public ReadOnly Property SortOrder As DevExpress.Data.ColumnSortOrder
+        Public Sub New(ByVal column As GridColumn, ByVal sortOrder As DevExpress.Data.ColumnSortOrder)
+            Me.Column = column
+            Me.SortOrder = sortOrder
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace DevExpress.Data
+
+    Public Enum ColumnSortOrder
+        None
+        Ascending
+        Descending
+    End Enum
+
+    Public Class SelectionChangedEventArgs
+        Inherits EventArgs
+    End Class
+    Public Delegate Sub SelectionChangedEventHandler(ByVal sender As Object, ByVal e As SelectionChangedEventArgs)
 
 End Namespace

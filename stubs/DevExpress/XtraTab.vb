@@ -7,6 +7,7 @@ Namespace DevExpress.XtraTab
         Inherits System.Windows.Forms.TabControl
         Implements ISupportInitialize
         Private _shown As XtraTabPage
+        Private _changing As Boolean
         Public Shadows ReadOnly Property TabPages As XtraTabPageCollection
         Public Event SelectedPageChanged As TabPageChangedEventHandler
         Public Event SelectedPageChanging As TabPageChangingEventHandler
@@ -17,7 +18,8 @@ Namespace DevExpress.XtraTab
 
         Public Property SelectedTabPage As XtraTabPage
             Get
-                Return TryCast(SelectedTab, XtraTabPage)
+                ' While SelectedPageChanging runs, the selected page is still the old one.
+                Return If(_changing, _shown, TryCast(SelectedTab, XtraTabPage))
             End Get
             Set(ByVal value As XtraTabPage)
                 If value IsNot Nothing AndAlso MyBase.TabPages.Contains(value) Then SelectedTab = value
@@ -37,7 +39,12 @@ Namespace DevExpress.XtraTab
             MyBase.OnSelecting(e)
             If _shown Is Nothing OrElse e.TabPage Is _shown Then Exit Sub
             Dim args As New TabPageChangingEventArgs(_shown, TryCast(e.TabPage, XtraTabPage))
-            RaiseEvent SelectedPageChanging(Me, args)
+            _changing = True
+            Try
+                RaiseEvent SelectedPageChanging(Me, args)
+            Finally
+                _changing = False
+            End Try
             e.Cancel = args.Cancel
         End Sub
 
