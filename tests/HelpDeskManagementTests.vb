@@ -27,9 +27,16 @@ Public Class HelpDeskManagementTests
 
     ''' <summary>Opens the help desk from the navigation bar, then its Management tab.</summary>
     Private Function OpenManagement(ByVal myMain As frmBellerophon) As frmCustServManagement
+        Return OpenManagement(Desk(myMain))
+    End Function
+
+    Private Function Desk(ByVal myMain As frmBellerophon) As frmCustServ
         myMain.OpenScreen("frmCustServ")
         UI.Pump()
-        Dim f As frmCustServ = myMain.PanelControl1.Controls.OfType(Of frmCustServ)().First()
+        Return myMain.PanelControl1.Controls.OfType(Of frmCustServ)().First()
+    End Function
+
+    Private Function OpenManagement(ByVal f As frmCustServ) As frmCustServManagement
         f.tbMain.SelectedTabPage = f.tpManage
         UI.Pump()
         Return f.tpManage.Controls(0)
@@ -52,6 +59,113 @@ Public Class HelpDeskManagementTests
         Assert.Equal("Cat Cole 0 0 0 0 000.00% 000.00% 000.00%", Row(m, 2))
         Assert.Equal("% Completed On Time", m.GridView1.Columns(5).Caption)
         Assert.False(m.GridView1.Columns("StaffID").Visible)
+        UI.CloseMain(myMain)
+    End Sub
+    ''' <summary>A series' values, rounded, as text.</summary>
+    Private Function Values(ByVal m As frmCustServManagement, ByVal sSeries As String) As String
+        Return String.Join(" ", m.chartUser.Series(sSeries).Points.Select(Function(p) Math.Round(p.Values(0)).ToString))
+    End Function
+
+    Private Function Labels(ByVal m As frmCustServManagement) As String
+        Return String.Join(" ", m.lblTotalJobs.Text, m.lblTotalComplete.Text, m.lblTotalNotComplete.Text, m.lblTotalOverdue.Text, m.lblPCompletedOnTime.Text, m.lblPOverdue.Text)
+    End Function
+
+    <Fact>
+    Public Sub SelectingMembersShowsTheirTotalsAndCompletionChart()
+        MakeTeam()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim m As frmCustServManagement = OpenManagement(myMain)
+        m.GridView1.FocusedRowHandle = 0
+        m.GridView1.SelectRow(0)
+        m.GridView1.SelectRow(1)
+        ' Ann's totals over all dates, without the cancelled job.
+        Assert.Equal("4 3 1 1 066.7% 025.0%", Labels(m))
+        Assert.Equal("The Job Completion Record For Ann Able and Bob Baker", m.chartUser.Titles(0).Text)
+        ' From last month's on-time job, day by day through 61 (on time), 62 (late), 65 (changed date).
+        Assert.Equal("100 100 67 50", Values(m, "Completed On Time"))
+        Assert.Equal("0 0 33 25", Values(m, "Completed Late"))
+        Assert.Equal("0 0 0 25", Values(m, "Completed On Change"))
+        Assert.Equal(80.0, CDbl(m.chartUser.Diagram.AxisY.ConstantLines(0).AxisValue))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub TheDepartmentToggleShowsTheWholeDepartmentAndBack()
+        MakeTeam()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim f As frmCustServ = Desk(myMain)
+        Dim m As frmCustServManagement = OpenManagement(f)
+        f.bttnDeptTot.PerformClick()
+        ' All eight jobs of all dates; the cancelled one counts here.
+        Assert.Equal("8 5 3 2 060.0% 025.0%", Labels(m))
+        Assert.Equal("The Support Department Job Completion Record", m.chartUser.Titles(0).Text)
+        Assert.False(m.gridUsers.Visible)
+        Assert.False(m.bttnExport.Enabled)
+        Assert.Equal("50 67 50 40", Values(m, "Completed On Time"))
+        f.bttnDeptTot.PerformClick()
+        Assert.True(m.gridUsers.Visible)
+        Assert.True(m.bttnExport.Enabled)
+        Assert.Equal(3, m.GridView1.RowCount)
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub ChangingTheDatesRecountsAndTheChartTypeChanges()
+        MakeTeam()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim f As frmCustServ = Desk(myMain)
+        Dim m As frmCustServManagement = OpenManagement(f)
+        f.bttnAddMonthTo.PerformClick()
+        Assert.Equal(New Date(Now.Year, Now.Month, 1).AddMonths(-1), m.myDateFrom)
+        Assert.Equal("Ann Able 1 1 0 0 100.00% 000.00% 000.00%", Row(m, 0))
+        Assert.Equal("Bob Baker 0 0 0 0 000.00% 000.00% 000.00%", Row(m, 1))
+        Assert.Equal("Cat Cole 1 1 0 0 000.00% 000.00% 000.00%", Row(m, 2))
+        f.listViewChart.PerformListItemClick(f.listViewChart.Strings.IndexOf("Area"))
+        Assert.True(m.chartUser.Series.All(Function(s) s.View.Kind = DevExpress.XtraCharts.ViewType.Area))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub PrintShowsTheGridAndChartInAPreview()
+        MakeTeam()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim m As frmCustServManagement = OpenManagement(myMain)
+        UI.AnswerBox("Close")
+        Dim n As Integer = UI.Answered.Count
+        m.bttnPrint.PerformClick()
+        Assert.Equal(n + 1, UI.Answered.Count)
+        Assert.Equal(1, m.PrintingSystem1.Pages.Count)
+        Assert.True(m.PrintingSystem1.Pages(0).Width > m.PrintingSystem1.Pages(0).Height)
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub ExportPutsTheSelectedRowsWithCaptionsOnTheClipboard()
+        MakeTeam()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim m As frmCustServManagement = OpenManagement(myMain)
+        m.GridView1.SelectRow(0)
+        m.GridView1.SelectRow(2)
+        UI.AnswerBox("OK")
+        m.bttnExport.PerformClick()
+        Assert.Equal("Selection Has Been Copied To Clipboard", UI.Answered.Last)
+        Dim sLines() As String = Clipboard.GetText().Split({vbCrLf}, StringSplitOptions.None)
+        Assert.Equal(3, sLines.Length)
+        Assert.StartsWith("Name" & vbTab & "Total Jobs" & vbTab & "Total Complete", sLines(0))
+        Assert.StartsWith("Ann Able" & vbTab & "3" & vbTab & "2" & vbTab & "1" & vbTab & "1" & vbTab & "050.00%", sLines(1))
+        Assert.StartsWith("Cat Cole" & vbTab & "0", sLines(2))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub HoveringAControlShowsItsHelp()
+        MakeTeam()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim m As frmCustServManagement = OpenManagement(myMain)
+        GetType(Control).GetMethod("OnMouseHover", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m.bttnExport, {EventArgs.Empty})
+        Dim myLabel As Control = myMain.MyTopMenu1.pMessages.Controls(0)
+        Assert.Equal("Export Selected Rows", myLabel.Text)
+        Assert.Equal("frmCustServManagement.bttnExport", myLabel.Tag)
         UI.CloseMain(myMain)
     End Sub
 End Class
