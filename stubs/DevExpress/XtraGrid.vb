@@ -596,7 +596,11 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Private Sub GridCurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs)
             If _showing OrElse _grid.CurrentCell Is Nothing Then Exit Sub
             ' A click on a row selects it before the focus moves, as the click's MouseUp will.
-            If Control.MouseButtons <> MouseButtons.None AndAlso Control.ModifierKeys = Keys.None Then mySelected.Clear() : mySelected.Add(_grid.CurrentCell.RowIndex)
+            Dim bChanged As Boolean = False
+            If Control.MouseButtons <> MouseButtons.None AndAlso Control.ModifierKeys = Keys.None Then
+                bChanged = Not (mySelected.Count = 1 AndAlso mySelected.Contains(_grid.CurrentCell.RowIndex))
+                mySelected.Clear() : mySelected.Add(_grid.CurrentCell.RowIndex)
+            End If
             _showing = True
             Try
                 FocusedRowHandle = _grid.CurrentCell.RowIndex
@@ -604,6 +608,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Finally
                 _showing = False
             End Try
+            ' The selection changes after the focus, as a click on another row does.
+            If bChanged Then RaiseSelectionChanged()
         End Sub
 
         ' A value typed into a cell is reported once the cell has left edit mode (the handler may reload the rows).
