@@ -5,12 +5,15 @@ Public Class HelpDeskManagementTests
     ''' Department Support (10), target 80%, staff Ann (20), Bob (21) and Cat (22). This month (from
     ''' its first day, m): Ann 61 completed on time, 62 completed late, 63 open and overdue, 64
     ''' cancelled (not counted); Bob 65 completed after an estimated-date change, 66 open and not due.
-    ''' Last month: Ann 67 completed on time, Cat 68 completed late.
+    ''' Last month: Ann 67 completed on time, Cat 68 completed late. Staff without a user go: the
+    ''' help desk's filter lists stop at one (its SQL then reads "iUSERID=").
     ''' </summary>
     Private Sub MakeTeam()
         Db.EnsureUser()
         Db.Exec("DELETE FROM agHELPDESKJOBS; DELETE FROM agHELPDESKUSERS; DELETE FROM agHELPDESKMAINTENANCE; DELETE FROM s3STAFFDEPARTMENTS WHERE sysid = 10; " &
                 "INSERT INTO s3STAFFDEPARTMENTS VALUES (10, 'Support', true); " &
+                "DELETE FROM s3STAFF WHERE sysid IN (20, 21, 22) OR staffid IN ('HD20', 'HD21', 'HD22') OR userid IS NULL; INSERT INTO s3STAFF (staffid, sysid, forename, surname, enabled, userid, department) VALUES " &
+                "('HD20', 20, 'Ann', 'Able', true, 1, 10), ('HD21', 21, 'Bob', 'Baker', true, 2, 10), ('HD22', 22, 'Cat', 'Cole', true, 3, 10); " &
                 "INSERT INTO agHELPDESKMAINTENANCE (syshelpdeskmaintenance, ideptid, ipercent) VALUES (90, 10, 80); " &
                 "INSERT INTO agHELPDESKUSERS (syshelpdeskusers, ideptid, iuserid, benabled, istaffsysid, sforename, ssurname) VALUES " &
                 "(30, 10, 1, true, 20, 'Ann', 'Able'), (31, 10, 2, true, 21, 'Bob', 'Baker'), (32, 10, 3, true, 22, 'Cat', 'Cole')")
@@ -20,7 +23,7 @@ Public Class HelpDeskManagementTests
                                    {65, 21, 4, m.AddDays(4), m.AddDays(6), "Changed the EST COMP DATE to later"}, {66, 21, 1, m.AddDays(1), Now.AddDays(40), ""},
                                    {67, 20, 4, m.AddDays(-10), m.AddDays(-8), ""}, {68, 22, 4, m.AddDays(-12), m.AddDays(-14), ""}}
         For i As Integer = 0 To myJobs.GetUpperBound(0)
-            Db.Exec("INSERT INTO agHELPDESKJOBS (syshelpdeskjobs, ijobno, ideptid, istatus, iassignedto, dlastdate, dlasttime, destcompdate, snotes) VALUES (@p0, @p0, 10, @p1, @p2, @p3, @p4, @p5, @p6)",
+            Db.Exec("INSERT INTO agHELPDESKJOBS (syshelpdeskjobs, ijobno, ideptid, istatus, iassignedto, dlastdate, dlasttime, destcompdate, snotes, sreqtype, irequestfrom) VALUES (@p0, @p0, 10, @p1, @p2, @p3, @p4, @p5, @p6, 'Staff', 21)",
                     myJobs(i, 0), myJobs(i, 2), myJobs(i, 1), myJobs(i, 3), CDate(myJobs(i, 3)).AddHours(10), myJobs(i, 4), myJobs(i, 5))
         Next
     End Sub
@@ -167,5 +170,19 @@ Public Class HelpDeskManagementTests
         Assert.Equal("Export Selected Rows", myLabel.Text)
         Assert.Equal("frmCustServManagement.bttnExport", myLabel.Tag)
         UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
+    Public Sub AJobDueTodayIsNotOverdueAndExcludedStatusesAreNotCounted()
+        MakeTeam()
+        Dim m As Date = New Date(Now.Year, Now.Month, 1)
+        Db.Exec("DELETE FROM agHELPDESKSTATUS WHERE syshelpdeskstatus = 6; INSERT INTO agHELPDESKSTATUS VALUES (6, 'ON HOLD', true)")
+        Db.Exec("INSERT INTO agHELPDESKJOBS (syshelpdeskjobs, ijobno, ideptid, istatus, iassignedto, dlastdate, dlasttime, destcompdate, snotes, sreqtype, irequestfrom) VALUES (69, 69, 10, 1, 22, @p0, @p1, @p2, '', 'Staff', 21), (70, 70, 10, 6, 22, @p0, @p1, @p3, '', 'Staff', 21)",
+                m, m.AddHours(9), Today, Today.AddDays(-5))
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim f As frmCustServManagement = OpenManagement(myMain)
+        Assert.Equal("Cat Cole 1 0 1 0 000.00% 000.00% 000.00%", Row(f, 2))
+        UI.CloseMain(myMain)
+        Db.Exec("DELETE FROM agHELPDESKSTATUS WHERE syshelpdeskstatus = 6")
     End Sub
 End Class
