@@ -197,7 +197,7 @@ Public Module s3GBCode
     End Function
 
     ''' <summary>
-    ''' A modal lookup grid of the query's rows, several chosen at once: returns the chosen rows' sKeyField
+    ''' A modal lookup grid of the query's rows, several chosen at once (ticked, or else selected): returns their sKeyField
     ''' values (empty if cancelled), or the one item "ALL" when bAllowAll and All is pressed.
     ''' </summary>
     Public Function ShowLookupGridMultiSelect(ByVal myDad As frmBellerophon, ByVal sSQL As String, ByVal sKeyField As String, ByVal sTitle As String, ByVal bAllowAll As Boolean, ByVal iMode As Integer) As Collection
@@ -210,11 +210,14 @@ Public Module s3GBCode
         myBox.ClientSize = New Size(420, 420)
         Dim myGrid As New DataGridView
         myGrid.Dock = DockStyle.Fill
-        myGrid.ReadOnly = True
         myGrid.AllowUserToAddRows = False
         myGrid.SelectionMode = DataGridViewSelectionMode.FullRowSelect
         myGrid.MultiSelect = True
+        Dim myTick As New DataGridViewCheckBoxColumn
+        myTick.HeaderText = "Choose"
+        myGrid.Columns.Add(myTick)
         myGrid.DataSource = myRows
+        AddHandler myGrid.CellBeginEdit, Sub(sender As Object, e As DataGridViewCellCancelEventArgs) e.Cancel = e.ColumnIndex <> myTick.Index
         Dim myButtons As New FlowLayoutPanel
         myButtons.Dock = DockStyle.Bottom
         myButtons.FlowDirection = FlowDirection.RightToLeft
@@ -233,8 +236,10 @@ Public Module s3GBCode
             Case DialogResult.Yes
                 myReturn.Add("ALL")
             Case DialogResult.OK
+                ' The ticked rows; with none ticked, the selected rows.
+                Dim bTicked As Boolean = myGrid.Rows.Cast(Of DataGridViewRow).Any(Function(r) CBool(r.Cells(myTick.Index).EditedFormattedValue))
                 For Each myRow As DataGridViewRow In myGrid.Rows
-                    If myRow.Selected Then myReturn.Add(FixNull(CType(myRow.DataBoundItem, DataRowView)(sKeyField)))
+                    If If(bTicked, CBool(myRow.Cells(myTick.Index).EditedFormattedValue), myRow.Selected) Then myReturn.Add(FixNull(CType(myRow.DataBoundItem, DataRowView)(sKeyField)))
                 Next
         End Select
         Return myReturn

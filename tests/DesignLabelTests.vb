@@ -52,7 +52,7 @@ Public Class DesignLabelTests
         GetType(Control).GetMethod(sMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType}, Nothing).Invoke(myControl, {e})
     End Sub
 
-    ''' <summary>In the next lookup grid, chooses the rows of these tables and presses OK.</summary>
+    ''' <summary>In the next lookup grid, ticks the rows of these tables and presses OK.</summary>
     Private Sub AnswerLookup(ByVal ParamArray sTables() As String)
         Dim myTimer As New Timer
         myTimer.Interval = 50
@@ -62,7 +62,7 @@ Public Class DesignLabelTests
                                          If Not myForm.Modal OrElse myGrid Is Nothing Then Continue For
                                          myTimer.Stop()
                                          For Each myRow As DataGridViewRow In myGrid.Rows
-                                             myRow.Selected = sTables.Contains(myRow.Cells("TABLE_NAME").Value.ToString)
+                                             myRow.Cells(0).Value = sTables.Contains(myRow.Cells("TABLE_NAME").Value.ToString)
                                          Next
                                          myForm.Controls.OfType(Of FlowLayoutPanel).Single.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
                                          Exit Sub
@@ -213,7 +213,7 @@ Public Class DesignLabelTests
         Assert.True(bInk(New Rectangle(10, 10, 60, 25)))
         Assert.True(bInk(New Rectangle(200, 10, 60, 25)))
         Assert.False(bInk(New Rectangle(100, 10, 90, 25)))
-        Assert.True(bInk(New Rectangle(10, 80, 200, 60)))
+        Assert.True(bInk(New Rectangle(100, 80, 100, 60)))
         ' No printer on this machine: printing stops where Windows Forms printing finds none
         Dim myPrint As Button = myView.Controls.OfType(Of Button).First(Function(b) b.Text = "Print Label")
         Assert.Throws(Of Printing.InvalidPrinterException)(Sub() myPrint.PerformClick())

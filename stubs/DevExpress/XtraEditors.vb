@@ -14,6 +14,12 @@ Namespace DevExpress.XtraEditors
         Inherits System.Windows.Forms.Button
         ''' <summary>An ImageCollection or ImageList; the stand-in shows no image.</summary>
         Public Shadows Property ImageList As Object
+        ''' <summary>A caption too tall for the button's inner box (a 20-pixel button) is drawn over the button.</summary>
+        Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+            MyBase.OnPaint(e)
+            If ClientSize.Height - 8 >= Font.Height Then Exit Sub
+            System.Windows.Forms.TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText), System.Windows.Forms.TextFormatFlags.HorizontalCenter Or System.Windows.Forms.TextFormatFlags.VerticalCenter)
+        End Sub
     End Class
 
     Public Class PanelControl
@@ -314,8 +320,8 @@ Namespace DevExpress.XtraEditors
                 Return If(iSelected >= 0 AndAlso iSelected < Properties.Items.Count, Properties.Items(iSelected).Value, Nothing)
             End Get
             Set(ByVal value As Object)
-                For i As Integer = 0 To Properties.Items.Count - 1
                 _value = value
+                For i As Integer = 0 To Properties.Items.Count - 1
                     If Object.Equals(Properties.Items(i).Value, value) Then SelectedIndex = i
                 Next
             End Set
