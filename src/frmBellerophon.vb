@@ -111,6 +111,10 @@ Public Class frmBellerophon
     ''' myDad, myMum and Tag, sets its open flag, hosts it in PanelControl1 and calls its start.
     ''' </summary>
     Public Sub OpenScreen(ByVal sFormName As String)
+        ' A screen already open is brought to the front instead.
+        For Each myOpen As Control In PanelControl1.Controls
+            If TypeOf myOpen Is Form AndAlso myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub
+        Next
         Select Case sFormName
             Case ""
                 ' Closes the screen in front; its Disposed handler clears its flag.
@@ -118,9 +122,6 @@ Public Class frmBellerophon
                     If TypeOf myOpen Is Form Then CType(myOpen, Form).Close() : Exit Sub
                 Next
             Case "frmHRCalendar"
-                For Each myOpen As Control In PanelControl1.Controls
-                    If myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub
-                Next
                 Dim myStaff As New frmHRCalendar
                 myStaff.myDad = Me
                 myStaff.myMum = Me
@@ -128,16 +129,10 @@ Public Class frmBellerophon
                 HostScreen(myStaff)
                 myStaff.FormStart()
             Case "frmHRTimeAndAttendance"
-                For Each myOpen As Control In PanelControl1.Controls
-                    If myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub
-                Next
                 Dim myScreen As New frmHRTimeAndAttendance
                 myScreen.myDad = Me
                 HostScreen(myScreen)
             Case "frmMapAnal"
-                For Each myOpen As Control In PanelControl1.Controls
-                    If myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub
-                Next
                 Dim f As New frmMapAnal
                 f.myDad = Me
                 f.myMum = Me
@@ -145,18 +140,12 @@ Public Class frmBellerophon
                 HostScreen(f)
                 f.FrmStart()
             Case "frmCustServ"
-                For Each myOpen As Control In PanelControl1.Controls
-                    If TypeOf myOpen Is frmCustServ Then myOpen.BringToFront() : Exit Sub
-                Next
                 Dim f As New frmCustServ
                 f.myDad = Me
                 f.myMum = Me
                 bHelpDeskMain = True
                 HostScreen(f)
             Case "frmMachineProcessList"
-                For Each myOpen As Control In PanelControl1.Controls
-                    If myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub
-                Next
                 Dim f As New frmMachineProcessList
                 f.myDad = Me
                 f.myMum = Me
@@ -164,18 +153,12 @@ Public Class frmBellerophon
                 HostScreen(f)
                 f.formstart()
             Case "frmDesignLabel"
-                For Each myOpen As Control In PanelControl1.Controls
-                    If myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub
-                Next
                 Dim f As New frmDesignLabel
                 f.myDAD = Me
                 HostScreen(f)
                 f.formStart()
                 f.loadLB()
             Case "frmShortcutPage"
-                For Each myOpen As Control In PanelControl1.Controls
-                    If TypeOf myOpen Is frmShortcutPage Then myOpen.BringToFront() : Exit Sub
-                Next
                 Dim f As New frmShortcutPage
                 f.myDad = Me
                 f.myMum = Me
@@ -183,9 +166,6 @@ Public Class frmBellerophon
                 HostScreen(f)
                 f.FormStart()
             Case "frmCusts"
-                For Each myOpen As Control In PanelControl1.Controls
-                    If myOpen.Name = sFormName Then myOpen.BringToFront() : Exit Sub
-                Next
                 Dim f As New frmCusts
                 f.myDad = Me
                 HostScreen(f)
