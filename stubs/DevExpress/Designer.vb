@@ -1,6 +1,6 @@
 ' Stand-in for the DevExpress suite and the other outside libraries: designer-only members,
-' made by /work/tools/stubgen.py from the program's use of them (plain properties that keep
-' a value, methods that do nothing).  The behaviour that jobs rest on is in the other files.
+' generated from the program's use of them (plain properties that keep a value, methods that
+' do nothing).  The behaviour that jobs rest on is in the other files.
 Option Strict Off
 
 Namespace Global.DevExpress.Utils
