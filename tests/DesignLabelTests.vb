@@ -190,7 +190,7 @@ Public Class DesignLabelTests
     End Sub
 
     <Fact>
-    Public Sub PreviewDrawsCaptionFieldAndBarcodeAndPrintNeedsAPrinter()
+    Public Sub PreviewAndPrintLabelDrawCaptionFieldAndBarcode()
         MakeRows()
         Dim iLabel As Integer = MakeLabel("Preview label", "s3stockdescription")
         Db.Exec("INSERT INTO agstocklabelbarcode (sysstocklabelbarcode, sbcname, sbcformula) VALUES (50, 'Code bars', 'LBL,s3stockdescription.sourcode')")
@@ -214,9 +214,12 @@ Public Class DesignLabelTests
         Assert.True(bInk(New Rectangle(200, 10, 60, 25)))
         Assert.False(bInk(New Rectangle(100, 10, 90, 25)))
         Assert.True(bInk(New Rectangle(100, 80, 100, 60)))
-        ' No printer on this machine: printing stops where Windows Forms printing finds none
-        Dim myPrint As Button = myView.Controls.OfType(Of Button).First(Function(b) b.Text = "Print Label")
-        Assert.Throws(Of Printing.InvalidPrinterException)(Sub() myPrint.PerformClick())
+        ' Print Label: the PDF printer's page holds the caption and the stock code
+        Dim sBefore() As String = Printer.Pdfs
+        myView.Controls.OfType(Of Button).First(Function(b) b.Text = "Print Label").PerformClick()
+        Dim sText As String = Printer.NewPdfText(sBefore)
+        Assert.Contains("Code:", sText)
+        Assert.Contains("K120", sText)
         myView.Controls.OfType(Of Button).First(Function(b) b.Text = "Close Preview").PerformClick()
         Assert.True(myView.IsDisposed)
         UI.CloseMain(myMain)

@@ -169,3 +169,31 @@ Public Module UI
         myTimer.Start()
     End Sub
 End Module
+
+''' <summary>The printer's stand-in (.ci/printer): cups-pdf writes each job as a PDF in ~/PDF.</summary>
+Public Module Printer
+    Public ReadOnly Folder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+
+    Public Function Pdfs() As String()
+        Return If(IO.Directory.Exists(Folder), IO.Directory.GetFiles(Folder, "*.pdf"), New String() {})
+    End Function
+
+    ''' <summary>
+    ''' Waits (up to 30 seconds: CUPS prints in the background) for a PDF not among sBefore to be
+    ''' written to its end (%%EOF), and returns its text as pdftotext reads it.
+    ''' </summary>
+    Public Function NewPdfText(ByVal sBefore() As String) As String
+        Dim myEnd As Date = Now.AddSeconds(30)
+        Do
+            Dim sNew As String = Pdfs.Except(sBefore).FirstOrDefault
+            If sNew IsNot Nothing AndAlso IO.File.ReadAllText(sNew).TrimEnd.EndsWith("%%EOF") Then
+                Dim myRun As Diagnostics.Process = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", """" & sNew & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Dim sText As String = myRun.StandardOutput.ReadToEnd
+                myRun.WaitForExit()
+                Return sText
+            End If
+            Threading.Thread.Sleep(200)
+        Loop While Now < myEnd
+        Throw New TimeoutException("No new PDF in " & Folder)
+    End Function
+End Module
