@@ -129,16 +129,24 @@ Public Class HelpDeskManagementTests
     End Sub
 
     <Fact>
-    Public Sub PrintShowsTheGridAndChartInAPreview()
+    Public Sub PrintShowsTheGridAndChartInAPreviewAndPrintsThem()
         MakeTeam()
         Dim myMain As frmBellerophon = UI.StartMain()
         Dim m As frmCustServManagement = OpenManagement(myMain)
-        UI.AnswerBox("Close")
+        ' The preview's Print, then Close
         Dim n As Integer = UI.Answered.Count
+        Dim sBefore() As String = Printer.Pdfs
+        UI.AnswerBox("Print")
+        Dim myThen As New Timer With {.Interval = 50}
+        AddHandler myThen.Tick, Sub()
+                                    If UI.Answered.Count > n Then myThen.Stop() : UI.AnswerBox("Close")
+                                End Sub
+        myThen.Start()
         m.bttnPrint.PerformClick()
-        Assert.Equal(n + 1, UI.Answered.Count)
+        Assert.Equal(n + 2, UI.Answered.Count)
         Assert.Equal(1, m.PrintingSystem1.Pages.Count)
         Assert.True(m.PrintingSystem1.Pages(0).Width > m.PrintingSystem1.Pages(0).Height)
+        Printer.NewPdfText(sBefore)
         UI.CloseMain(myMain)
     End Sub
 

@@ -33,8 +33,10 @@ Namespace DevExpress.XtraPrinting
             Dim myDoc As New PrintDocument
             Dim iPage As Integer = 0
             myDoc.DefaultPageSettings.Landscape = Landscape
+            ' A page is sized in hundredths of an inch, the printer's unit; Mono's PageBounds stay
+            ' portrait on a landscape page.
             AddHandler myDoc.PrintPage, Sub(s, e)
-                                            e.Graphics.DrawImage(Pages(iPage), e.PageBounds)
+                                            e.Graphics.DrawImage(Pages(iPage), New Rectangle(Point.Empty, Pages(iPage).Size))
                                             iPage += 1
                                             e.HasMorePages = iPage < Pages.Count
                                         End Sub
