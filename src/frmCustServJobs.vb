@@ -43,7 +43,8 @@ Public Class frmCustServJobs
     ''' <summary>Reloads the list with the help desk's filter and this form's searches, then shows the focused job.</summary>
     Public Sub frmCustServJobs_Load()
         blnLoading = True
-        If myBuiltDept <> myDeptID Then BuildLists()
+        ' The help desk empties the Given To list whenever it refills its filters (a department click): build again then too.
+        If myBuiltDept <> myDeptID OrElse comboboxAssigned.Properties.Items.Count <> arrAssigned.Count Then BuildLists()
         Dim myFocused As String = If(myNewJobNo <> "", myNewJobNo, FixNull(gridviewJobs.GetRowCellValue(gridviewJobs.FocusedRowHandle, "Job No")))
         myNewJobNo = ""
         Dim myAdapter As New OleDbDataAdapter("SELECT DISTINCT agHELPDESKJOBS.iJOBNO AS [Job No], agHELPDESKSTATUS.sSTATUS AS Status, agHELPDESKPRIORITY.sPRIORITY AS SLA, " & _

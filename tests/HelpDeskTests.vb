@@ -220,6 +220,20 @@ Public Class HelpDeskTests
     End Sub
 
     <Fact>
+    Public Sub JobsOpenAfterTheDepartmentIsSwitchedAndSwitchedBack()
+        MakeDesk()
+        Db.Exec("DELETE FROM s3STAFFDEPARTMENTS WHERE sysid = 12; INSERT INTO s3STAFFDEPARTMENTS VALUES (12, 'I.T.', true); INSERT INTO agHELPDESKUSERS (syshelpdeskusers, ideptid, iuserid, benabled) VALUES (32, 12, 1, true)")
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim f As frmCustServ = OpenDesk(myMain)
+        f.listDepartments.PerformListItemClick(f.listDepartments.Strings.IndexOf("I.T."))
+        f.listDepartments.PerformListItemClick(f.listDepartments.Strings.IndexOf("Support"))
+        Dim myJobs As frmCustServJobs = Jobs(f)
+        Assert.Equal("5,2,1", JobNos(myJobs))
+        Assert.Equal("Ann Able", myJobs.comboboxAssigned.Text)
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
     Public Sub SchedulerShowsTheJobsAsAppointments()
         MakeDesk()
         Dim myMain As frmBellerophon = UI.StartMain()
