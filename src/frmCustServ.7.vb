@@ -39,7 +39,7 @@ Partial Public Class frmCustServ
         If repositoryGivenTo.Items.Contains(comboboxRibbonGivenTo.EditValue) = True Then
             ' The combo item's position is the index into arrStaffTo, so the items and the ID list
             ' must be filled in the same order. Text not in the list adds no clause.
-            sTemp += " AND agHELPDESKJOBS.iASSIGNEDTO=" & arrStaffTo.Item(repositoryGivenTo.Items.IndexOf(comboboxRibbonGivenTo.EditValue)).ToString
+            sTemp += " AND agHELPDESKJOBS.iASSIGNEDTO" & myGivenOp & arrStaffTo.Item(repositoryGivenTo.Items.IndexOf(comboboxRibbonGivenTo.EditValue)).ToString
         Else
             'IGNORE
         End If
@@ -71,7 +71,7 @@ Partial Public Class frmCustServ
 
         'SLA Filter
         If repositoryPriority.Items.Contains(comboBoxRibbonPriority.EditValue) = True Then
-            sTemp += " AND agHELPDESKJOBS.iPRIORITY " & myStatusOp & " " & arrStatus.Item(repositoryPriority.Items.IndexOf(comboBoxRibbonPriority.EditValue)).ToString
+            sTemp += " AND agHELPDESKJOBS.iPRIORITY " & myPriorityOp & " " & arrPriority.Item(repositoryPriority.Items.IndexOf(comboBoxRibbonPriority.EditValue)).ToString
         Else
             'IGNORE
         End If

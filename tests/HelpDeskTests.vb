@@ -234,6 +234,27 @@ Public Class HelpDeskTests
     End Sub
 
     <Fact>
+    Public Sub SlaAndGivenToFiltersAndTheirNotSwitches()
+        MakeDesk()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim f As frmCustServ = OpenDesk(myMain)
+        Dim myJobs As frmCustServJobs = Jobs(f)
+        f.comboBoxRibbonPriority.EditValue = "MEDIUM"
+        f.bttnFilterJobs.PerformClick()
+        Assert.Equal("2", JobNos(myJobs))
+        f.blnbttnPriority.PerformClick()
+        f.bttnFilterJobs.PerformClick()
+        Assert.Equal("5,1", JobNos(myJobs))
+        f.comboBoxRibbonPriority.EditValue = Nothing
+        f.comboboxRibbonGivenTo.EditValue = "Bob Baker"
+        f.blnbttnGiven.PerformClick()
+        Assert.Equal("Not Given To", f.blnbttnGiven.Caption)
+        f.bttnFilterJobs.PerformClick()
+        Assert.Equal("5,1", JobNos(myJobs))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
     Public Sub SchedulerShowsTheJobsAsAppointments()
         MakeDesk()
         Dim myMain As frmBellerophon = UI.StartMain()
