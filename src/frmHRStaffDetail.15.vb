@@ -62,6 +62,8 @@ Partial Public Class frmHRStaffDetail
                                 myExec.ExecuteNonQuery()
 
                                 mySeed = s3GBCode.GetNewSeed(myDad)
+                                ' The name is looked up first: the lookup runs through myExec and mySQLString.
+                                Dim myAuthName As String = GetDataField("s3staff", "FORENAME", "STAFFID='" & SQLSafe(myAuth) & "'") & " " & GetDataField("s3staff", "SURNAME", "STAFFID='" & SQLSafe(myAuth) & "'")
                                 ' Dates are written as MM/dd/yyyy text literals to match the
                                 ' format used in the clash query.
                                 mySQLString = "INSERT INTO agHRSTAFFATTENDANCE (SYSHRSTAFFATTENDANCE, sSTAFFID, dSTART, dEND, sTYPE, sAUTHORISEDBY, bPAYED,bHALFDAY ) VALUES  (" & mySeed.ToString & ",?,'" & Format(myStartDate, "MM/dd/yyyy") & "','" & Format(myEndDate, "MM/dd/yyyy") & "', 'Training', ?, ?, ?)"
@@ -69,7 +71,7 @@ Partial Public Class frmHRStaffDetail
                                 myExec.Connection = myDad.myOleConnection
                                 myExec.Parameters.Clear()
                                 myExec.Parameters.AddWithValue("@sSTAFFID", myStaffID.ToString)
-                                myExec.Parameters.AddWithValue("@sAUTHORISEDBY", GetDataField("s3staff", "FORENAME", "STAFFID='" & SQLSafe(myAuth) & "'") & " " & GetDataField("s3staff", "SURNAME", "STAFFID='" & SQLSafe(myAuth) & "'"))
+                                myExec.Parameters.AddWithValue("@sAUTHORISEDBY", myAuthName)
                                 myExec.Parameters.AddWithValue("@bPAYED", myTrainingRec.Fields("bPAYED").Value.ToString)
                                 myExec.Parameters.AddWithValue("@bHALFDAY", myTrainingRec.Fields("bHALFDAY").Value.ToString)
                                 myExec.ExecuteNonQuery()
@@ -133,12 +135,13 @@ Partial Public Class frmHRStaffDetail
                                 Dim myStartDate As Date = CDate(myTrainingRec.Fields("dSTART").Value)
                                 Dim myEndDate As Date = CDate(myTrainingRec.Fields("dEND").Value)
                                 mySeed = s3GBCode.GetNewSeed(myDad)
+                                Dim myAuthName As String = GetDataField("s3staff", "FORENAME", "STAFFID='" & SQLSafe(myStaffID) & "'") & " " & GetDataField("s3staff", "SURNAME", "STAFFID='" & SQLSafe(myStaffID) & "'")
                                 mySQLString = "INSERT INTO agHRSTAFFATTENDANCE (SYSHRSTAFFATTENDANCE, sSTAFFID, dSTART, dEND, sTYPE, sAUTHORISEDBY, bPAYED, bHALFDAY) VALUES (" & mySeed.ToString & ",?,'" & Format(myStartDate, "MM/dd/yyyy") & "','" & Format(myEndDate, "MM/dd/yyyy") & "', 'Training', ?, ?, ?)"
                                 myExec.CommandText = mySQLString
                                 myExec.Connection = myDad.myOleConnection
                                 myExec.Parameters.Clear()
                                 myExec.Parameters.AddWithValue("@sSTAFFID", myStaffID)
-                                myExec.Parameters.AddWithValue("@sAUTHORISEDBY", GetDataField("s3staff", "FORENAME", "STAFFID='" & SQLSafe(myStaffID) & "'") & " " & GetDataField("s3staff", "SURNAME", "STAFFID='" & SQLSafe(myStaffID) & "'"))
+                                myExec.Parameters.AddWithValue("@sAUTHORISEDBY", myAuthName)
                                 myExec.Parameters.AddWithValue("@bPAYED", myTrainingRec.Fields("bPAYED").Value.ToString)
                                 myExec.Parameters.AddWithValue("@bHALFDAY", myTrainingRec.Fields("bHALFDAY").Value.ToString)
                                 myExec.ExecuteNonQuery()

@@ -160,13 +160,14 @@ Partial Public Class frmHRStaffDetail
             ' OleDb binds ? placeholders by position, so the values added below must stay in the
             ' order staff ID, authorised by, course name.
             myExecString = "INSERT INTO agHRSTAFFATTENDANCE (SYSHRSTAFFATTENDANCE, sSTAFFID, dSTART, dEND, sTYPE, sAUTHORISEDBY, sNAME, bPAYED, bHALFDAY) VALUES (" & GetNewSeed(myDad).ToString & ",?,'" & Format(date3rdStart.EditValue, "MM/dd/yyyy") & " " & Format(time3rdStart.EditValue, "HH:mm:ss") & "','" & Format(date3rdEnd.EditValue, "MM/dd/yyyy") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss") & "','Training',?,?," & CInt(chk3rdPayed.Checked) & "," & CInt(myHalfDay) & ")"
+            Dim myAuthName As String = GetDataField("s3STAFF", "FORENAME", "USERID=" & myDad.UserId.ToString) & GetDataField("s3STAFF", "SURNAME", "USERID=" & myDad.UserId.ToString)
             myExec.CommandText = myExecString
             myExec.Connection = myDad.myOleConnection
             myExec.Parameters.Clear()
             myExec.Parameters.AddWithValue("?", If(myStaffID, ""))
             ' The authoriser is the logged-in user, not the staff member, and forename and surname
             ' are joined with no space between them.
-            myExec.Parameters.AddWithValue("?", GetDataField("s3STAFF", "FORENAME", "USERID=" & myDad.UserId.ToString) & GetDataField("s3STAFF", "SURNAME", "USERID=" & myDad.UserId.ToString))
+            myExec.Parameters.AddWithValue("?", myAuthName)
             myExec.Parameters.AddWithValue("?", txt3rdName.Text)
             myExec.ExecuteNonQuery()
             myExec.Parameters.Clear()

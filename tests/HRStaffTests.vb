@@ -207,6 +207,33 @@ Public Class HRStaffTests
     End Sub
 
     <Fact>
+    Public Sub BookedCourseIsATrainingAbsenceAndCannotBeBookedTwice()
+        NewData()
+        Db.Exec("DELETE FROM aghrtrainingdepts; INSERT INTO aghrtrainingdepts (itrainingdeptid, istaffdeptid) VALUES (7, 1)")
+        Db.Exec("INSERT INTO aghrtrainingcourses (syshrtrainingcourses, scoursename, idepartments) VALUES (7, 'First Aid', 7)")
+        Db.Exec("INSERT INTO aghrtrainingevents (syshrtrainingevents, icourseid, dstart, dend, bpayed, bhalfday) VALUES (8, 7, '2024-06-03', '2024-06-04', true, false)")
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myRecord As frmHRStaffDetail = OpenRecord(OpenList(myMain), "T1")
+        myRecord.tabStaffDetail.SelectedTabPage = myRecord.tabpageTrainingAndDevelopment
+        myRecord.tabTandD.SelectedTabPage = myRecord.tabpageTraining
+        UI.Pump()
+        myRecord.gridviewCourses.FocusedRowHandle = 0
+        myRecord.bttnAdd.PerformClick()
+        UI.Pump()
+        Dim myRow As DataRow = Db.Rows("SELECT dstart, dend, sauthorisedby FROM aghrstaffattendance WHERE sstaffid = 'T1' AND stype = 'Training'").Rows(0)
+        Assert.Equal("03/06/2024|04/06/2024|Una User", Format(myRow(0), "dd/MM/yyyy") & "|" & Format(myRow(1), "dd/MM/yyyy") & "|" & myRow(2))
+        UI.AnswerBox("OK")
+        myRecord.bttnAdd.PerformClick()
+        UI.Pump()
+        Assert.Contains("Ann Smith is not available for training on these dates", String.Join("|", UI.Answered))
+        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM aghrstafftraining WHERE sstaffid = 'T1'"))
+        myRecord.tabStaffDetail.SelectedTabPage = myRecord.tabpageSicknessAndHolidays
+        UI.Pump()
+        Assert.StartsWith("2 (Of which 1 were workdays)", myRecord.lblTotTrain.Text)
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
     Public Sub UploadsAPhotoPrintsTheCardAndEnrolsAPrintWithoutASensor()
         NewData()
         Dim myMain As frmBellerophon = UI.StartMain()
