@@ -224,6 +224,7 @@ Public Class frmHRTimeAndAttendance
                         rowAttend = myAttendTable.NewRow
                         rowAttend("Staff ID") = objStaffDetail.StaffID
                         rowAttend("Name") = objStaffDetail.Name
+                        rowAttend("Week") = objStaffDetail.CurrentWeek
                         rowAttend("Time") = Format(CDate(myReturn), "HH:mm:ss")
                         rowAttend("Status") = "OUT"
                         Dim imgStaff As Image = GetStaffPic(objStaffDetail.StaffID)
@@ -242,6 +243,7 @@ Public Class frmHRTimeAndAttendance
                         rowAttend = myAttendTable.NewRow
                         rowAttend("Staff ID") = objStaffDetail.StaffID
                         rowAttend("Name") = objStaffDetail.Name
+                        rowAttend("Week") = objStaffDetail.CurrentWeek
                         rowAttend("Time") = Format(recStaff.Fields("dTIME").Value, "HH:mm:ss")
                         rowAttend("Status") = recStaff.Fields("bSTATUS").Value
                         Dim imgStaff As Image = GetStaffPic(objStaffDetail.StaffID)
@@ -273,6 +275,7 @@ Public Class frmHRTimeAndAttendance
 
                     rowAttend("Staff ID") = objStaffDetail.StaffID
                     rowAttend("Name") = objStaffDetail.Name
+                    rowAttend("Week") = objStaffDetail.CurrentWeek
                     rowAttend("Status") = "OUT"
                     myAttendTable.Rows.Add(rowAttend)
                 End If

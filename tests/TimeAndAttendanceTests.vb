@@ -200,6 +200,22 @@ Public Class TimeAndAttendanceTests
     End Sub
 
     <Fact>
+    Public Sub EachCardShowsItsRotaWeek()
+        NewData()
+        For iWeeks As Integer = 1 To 3
+            ' The rota began iWeeks - 1 weeks ago, so this week is its last, which holds today's hours.
+            AddStaff("TW" & iWeeks, 95 + iWeeks, "Rota", "Of" & iWeeks, 1, iWeeks)
+            Db.Exec("UPDATE aghrstaffhours SET dweekstart = dweekstart - @p1 * interval '7 days', iweek = @p1 + 2 - iweek WHERE sstaffid = @p0", "TW" & iWeeks, iWeeks - 1)
+        Next
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myView As DevExpress.XtraGrid.Views.Card.CardView = OpenScreen(myMain).gridviewAttend
+        For iWeeks As Integer = 1 To 3
+            Assert.Equal(iWeeks.ToString, myView.GetRowCellValue(RowOf(myView, "TW" & iWeeks), "Week").ToString)
+        Next
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
     Public Sub RotaWeekCountsFromWeekStartInRotasOfThreeWeeks()
         NewData()
         AddStaff("TA5", 95, "Eve", "Rota", 1, 3)
