@@ -92,6 +92,10 @@ Public Class TimeAndAttendanceTests
         Assert.True(myColour("TA1").G > 100 AndAlso myColour("TA1").R < 50, myColour("TA1").ToString)
         Assert.True(myColour("TA2").R > 200 AndAlso myColour("TA2").G < 50, myColour("TA2").ToString)
         Assert.True(myColour("TA3").B > 200 AndAlso myColour("TA3").R < 50, myColour("TA3").ToString)
+        ' The legend's swatch beside "Holiday" is blue too
+        Dim mySwatch As New Bitmap(myScreen.PanelControl9.Width, myScreen.PanelControl9.Height)
+        myScreen.PanelControl9.DrawToBitmap(mySwatch, New Rectangle(Point.Empty, mySwatch.Size))
+        Assert.Equal(Color.Blue.ToArgb, mySwatch.GetPixel(mySwatch.Width \ 2, mySwatch.Height \ 2).ToArgb)
         UI.CloseMain(myMain)
     End Sub
 

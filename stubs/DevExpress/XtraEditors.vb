@@ -632,6 +632,27 @@ Namespace DevExpress.XtraEditors
                 MyBase.BorderStyle = If(value = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
             End Set
         End Property
+        ''' <summary>Appearance.BackColor and ForeColor, where set, are the label's colours, as in DevExpress.</summary>
+        Public Overrides Property BackColor As Color
+            Get
+                Dim c As Color = If(Appearance Is Nothing, Nothing, Appearance.BackColor)
+                Return If(c.IsEmpty, MyBase.BackColor, c)
+            End Get
+            Set(ByVal value As Color)
+                If Appearance IsNot Nothing Then Appearance.BackColor = value
+                MyBase.BackColor = value
+            End Set
+        End Property
+        Public Overrides Property ForeColor As Color
+            Get
+                Dim c As Color = If(Appearance Is Nothing, Nothing, Appearance.ForeColor)
+                Return If(c.IsEmpty, MyBase.ForeColor, c)
+            End Get
+            Set(ByVal value As Color)
+                If Appearance IsNot Nothing Then Appearance.ForeColor = value
+                MyBase.ForeColor = value
+            End Set
+        End Property
     End Class
 
     Partial Public Class PanelControl
@@ -642,6 +663,17 @@ Namespace DevExpress.XtraEditors
             End Get
             Set(ByVal value As DevExpress.XtraEditors.Controls.BorderStyles)
                 MyBase.BorderStyle = If(value = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
+            End Set
+        End Property
+        ''' <summary>Appearance.BackColor, where set, is the panel's colour, as in DevExpress.</summary>
+        Public Overrides Property BackColor As Color
+            Get
+                Dim c As Color = If(Appearance Is Nothing, Nothing, Appearance.BackColor)
+                Return If(c.IsEmpty, MyBase.BackColor, c)
+            End Get
+            Set(ByVal value As Color)
+                If Appearance IsNot Nothing Then Appearance.BackColor = value
+                MyBase.BackColor = value
             End Set
         End Property
     End Class
