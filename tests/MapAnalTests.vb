@@ -29,6 +29,8 @@ Public Class MapAnalTests
 
     ''' <summary>Opens the screen through its navigation item.</summary>
     Private Function OpenMap(ByVal myMain As frmBellerophon) As frmMapAnal
+        ' The main window at the display's corner, so that the whole map is on the screen.
+        myMain.Location = Point.Empty
         Dim myItem = myMain.nbcMain.Controls.OfType(Of DevExpress.XtraNavBar.NavBarItem).First(Function(i) i.Caption = "Sales Map")
         myMain.OpenScreen(myItem.Tag)
         UI.Pump()
@@ -38,6 +40,12 @@ Public Class MapAnalTests
     ''' <summary>The map's symbols as "postcode's X,Y:colour:style:text", sorted.</summary>
     Private Function Plotted(ByVal f As frmMapAnal) As String
         Return String.Join("|", f.mpUK.Symbols.Select(Function(s) s.X & "," & s.Y & ":" & s.Color.Name & ":" & s.MarkerStyle.ToString & ":" & s.Text).OrderBy(Function(s) s))
+    End Function
+
+    ''' <summary>The colour the map shows on the screen at this longitude and latitude (dX, dY are offsets in pixels).</summary>
+    Private Function Seen(ByVal f As frmMapAnal, ByVal dLng As Double, ByVal dLat As Double, Optional ByVal dX As Integer = 0, Optional ByVal dY As Integer = 0) As Color
+        Dim p As PointF = f.mpUK.ToScreen(dLng, dLat)
+        Return UI.OnScreen(f.mpUK).GetPixel(CInt(p.X) + dX, CInt(p.Y) + dY)
     End Function
 
     <Fact>
@@ -86,6 +94,7 @@ Public Class MapAnalTests
         f.cbPeriodFrom.Text = "1"
         f.btRefresh.PerformClick()
         Assert.Equal("-2.2,57:Red:Diamond:|-2.6,51.45:Orange:Diamond:|-3.4,51.5:Orange:Diamond:", Plotted(f))
+        Assert.Equal(Color.Orange.ToArgb, Seen(f, -3.4, 51.5).ToArgb)
         f.cbK.Checked = False
         f.btRefresh.PerformClick()
         Assert.Equal("-2.6,51.45:Orange:Diamond:", Plotted(f))
@@ -97,7 +106,7 @@ Public Class MapAnalTests
     End Sub
 
     <Fact>
-    Public Sub ShowOutletsPlotsEveryPhysicalOutlet()
+    Public Sub ShowOutletsPlotsEveryPhysicalOutletWithItsRadius()
         MakeRows()
         Db.Exec("INSERT INTO s3salesoutlets (sysid, name) VALUES (3, 'Online')")
         Db.Exec("INSERT INTO s3salesoutletsaddresses (sysid, customerid, postcode, physical) VALUES (3, 3, 'CF72 8LF', false)")
@@ -107,6 +116,15 @@ Public Class MapAnalTests
         f.lvSalesOutlets.Items(0).Checked = False
         f.btRefresh.PerformClick()
         Assert.Equal("-2.1,57.1:Red:Circle:North|-2.6,51.45:Green:Circle:West", Plotted(f))
+        Assert.Equal(Color.Red.ToArgb, Seen(f, -2.1, 57.1).ToArgb)
+        ' The radius (in degrees) is a line from the outlet to a point 1 north and 1 east of it.
+        f.cbRad.Checked = True
+        f.tbRadius.Text = "1"
+        f.btRefresh.PerformClick()
+        Assert.Contains(Color.White.ToArgb, {-1, 0, 1}.Select(Function(d) Seen(f, -1.9, 57.3, d).ToArgb))
+        f.cbAll.Checked = False
+        f.btRefresh.PerformClick()
+        Assert.NotEqual(Color.Red.ToArgb, Seen(f, -2.1, 57.1).ToArgb)
         UI.CloseMain(myMain)
     End Sub
 

@@ -168,4 +168,14 @@ Public Module UI
                                  End Sub
         myTimer.Start()
     End Sub
+
+    ''' <summary>What the display shows of a control now, copied from the screen (not drawn afresh).</summary>
+    Public Function OnScreen(ByVal myControl As Control) As Bitmap
+        Pump()
+        Dim myPicture As New Bitmap(myControl.Width, myControl.Height)
+        Using g As Graphics = Graphics.FromImage(myPicture)
+            g.CopyFromScreen(myControl.PointToScreen(Point.Empty), Point.Empty, myControl.Size)
+        End Using
+        Return myPicture
+    End Function
 End Module

@@ -1,6 +1,7 @@
 ' Stand-in for Dundas Maps (Dundas.Maps.WinControl), a renderer: the map control keeps the symbols,
-' shapes and legends the code adds and draws the symbols at their longitude (X) and latitude (Y)
-' around the centre, with the legends at the top right.
+' shapes and legends the code adds and draws the shapes' points and the symbols at their longitude (X)
+' and latitude (Y) around the centre, with the legends at the top right; adding or removing any of
+' them repaints the map.
 Namespace Dundas.Maps.WinControl
 
     Public Structure MapPoint
@@ -56,8 +57,30 @@ Namespace Dundas.Maps.WinControl
         Public ReadOnly Offset As New SymbolOffset
     End Class
 
+    ''' <summary>The map's symbols, shapes or legends: adding, setting or removing one repaints the map.</summary>
+    Public Class MapCollection(Of T)
+        Inherits System.Collections.ObjectModel.Collection(Of T)
+        Friend Owner As Control
+        Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As T)
+            MyBase.InsertItem(index, item)
+            If Owner IsNot Nothing Then Owner.Invalidate()
+        End Sub
+        Protected Overrides Sub SetItem(ByVal index As Integer, ByVal item As T)
+            MyBase.SetItem(index, item)
+            If Owner IsNot Nothing Then Owner.Invalidate()
+        End Sub
+        Protected Overrides Sub RemoveItem(ByVal index As Integer)
+            MyBase.RemoveItem(index)
+            If Owner IsNot Nothing Then Owner.Invalidate()
+        End Sub
+        Protected Overrides Sub ClearItems()
+            MyBase.ClearItems()
+            If Owner IsNot Nothing Then Owner.Invalidate()
+        End Sub
+    End Class
+
     Public Class SymbolCollection
-        Inherits System.Collections.ObjectModel.Collection(Of Symbol)
+        Inherits MapCollection(Of Symbol)
         Public Overloads Function Add(ByVal sName As String) As Symbol
             Dim s As New Symbol
             s.Name = sName
@@ -104,14 +127,15 @@ Namespace Dundas.Maps.WinControl
         Implements System.ComponentModel.ISupportInitialize
 
         Public ReadOnly Symbols As New SymbolCollection
-        Public ReadOnly Shapes As New List(Of Shape)
-        Public ReadOnly Legends As New List(Of Legend)
+        Public ReadOnly Shapes As New MapCollection(Of Shape)
+        Public ReadOnly Legends As New MapCollection(Of Legend)
         Public ReadOnly Viewport As New MapViewport
         Public Center As MapPoint
 
         Public Sub New()
             DoubleBuffered = True
             Center.X = -3 : Center.Y = 54.5
+            Symbols.Owner = Me : Shapes.Owner = Me : Legends.Owner = Me
         End Sub
 
         Public Sub CenterView(ByVal myPoint As MapPoint)
@@ -128,6 +152,19 @@ Namespace Dundas.Maps.WinControl
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)
             Dim g As Graphics = e.Graphics
+            ' Each shape's segments take their Length of its points in turn; each is drawn as a closed line through them.
+            For Each sh As Shape In Shapes
+                If sh.Points Is Nothing OrElse sh.Segments Is Nothing Then Continue For
+                Dim iFirst As Integer = 0
+                For Each seg As ShapeSegment In sh.Segments
+                    Dim pts As New List(Of PointF)
+                    For i As Integer = iFirst To Math.Min(iFirst + seg.Length, sh.Points.Length) - 1
+                        pts.Add(ToScreen(sh.Points(i).X, sh.Points(i).Y))
+                    Next
+                    If pts.Count > 1 Then pts.Add(pts(0)) : g.DrawLines(Pens.White, pts.ToArray)
+                    iFirst += seg.Length
+                Next
+            Next
             For Each s As Symbol In Symbols
                 Dim p As PointF = ToScreen(s.X, s.Y)
                 Dim w As Single = s.Width / 2, h As Single = s.Height / 2
