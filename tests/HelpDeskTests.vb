@@ -152,23 +152,31 @@ Public Class HelpDeskTests
         UI.CloseMain(myMain)
     End Sub
 
+    ''' <summary>Chooses from a ribbon combo's list as the user does: Filter page, into the editor, then the item.</summary>
+    Private Sub Choose(ByVal f As frmCustServ, ByVal myItem As DevExpress.XtraBars.BarItem, ByVal sText As String)
+        f.RibbonControl.SelectedPage = f.rpageFilter
+        Dim myCombo As ComboBox = CType(myItem, DevExpress.XtraBars.BarEditItem).Editor
+        myCombo.Focus()
+        UI.Pump()
+        myCombo.SelectedIndex = myCombo.Items.IndexOf(sText)
+    End Sub
+
     <Fact>
     Public Sub FiltersNarrowTheListAndResetRestoresIt()
         MakeDesk()
         Dim myMain As frmBellerophon = UI.StartMain()
         Dim f As frmCustServ = OpenDesk(myMain)
         Dim myJobs As frmCustServJobs = Jobs(f)
-        Dim myCategory As DevExpress.XtraBars.BarEditItemLink = f.rpgFilter.ItemLinks.OfType(Of DevExpress.XtraBars.BarEditItemLink)().First(Function(l) l.Item.Name = "CustomComboProblem")
-        myCategory.EditValue = "Printer"
+        Choose(f, f.rpgFilter.ItemLinks.OfType(Of DevExpress.XtraBars.BarEditItemLink)().First(Function(l) l.Item.Name = "CustomComboProblem").Item, "Printer")
         f.bttnFilterJobs.PerformClick()
         Assert.Equal("1", JobNos(myJobs))
         f.bttnClearFilters.PerformClick()
         Assert.Equal("5,2,1", JobNos(myJobs))
-        f.comboBoxRibbonCust.EditValue = "Acme Ltd"
+        Choose(f, f.comboBoxRibbonCust, "Acme Ltd")
         f.bttnFilterJobs.PerformClick()
         Assert.Equal("2", JobNos(myJobs))
         f.comboBoxRibbonCust.EditValue = Nothing
-        f.comboBoxRibbonStaff.EditValue = "Bob Baker"
+        Choose(f, f.comboBoxRibbonStaff, "Bob Baker")
         f.bttnFilterJobs.PerformClick()
         Assert.Equal("1", JobNos(myJobs))
         f.comboBoxRibbonStaff.EditValue = Nothing

@@ -217,7 +217,7 @@ Namespace DevExpress.XtraBars
                     bSetting = False
                     AddHandler myEditor.TextChanged, AddressOf EditorChanged
                     If TypeOf myEditor Is System.Windows.Forms.CheckBox Then AddHandler CType(myEditor, System.Windows.Forms.CheckBox).CheckedChanged, AddressOf EditorChanged
-                    AddHandler myEditor.Enter, Sub() RaiseEvent ShowingEditor(Me, New ItemCancelEventArgs(Me))
+                    AddHandler myEditor.Enter, AddressOf EditorEnter
                 End If
                 Return myEditor
             End Get
@@ -229,15 +229,7 @@ Namespace DevExpress.XtraBars
             ElseIf TypeOf myEdit Is DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit Then
                 Return New DevExpress.XtraEditors.ButtonEdit(myEdit)
             ElseIf TypeOf myEdit Is DevExpress.XtraEditors.Repository.RepositoryItemComboBox Then
-                Dim myCombo As New DevExpress.XtraEditors.ComboBoxEdit
-                Dim myItems As DevExpress.XtraEditors.Controls.ComboBoxItemCollection = CType(myEdit, DevExpress.XtraEditors.Repository.RepositoryItemComboBox).Items
-                AddHandler myCombo.DropDown, Sub()
-                                                 myCombo.Items.Clear()
-                                                 For Each o As Object In myItems
-                                                     myCombo.Items.Add(o)
-                                                 Next
-                                             End Sub
-                Return myCombo
+                Return New DevExpress.XtraEditors.ComboBoxEdit
             ElseIf TypeOf myEdit Is DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit Then
                 Return New DevExpress.XtraEditors.CheckEdit
             ElseIf TypeOf myEdit Is DevExpress.XtraEditors.Repository.RepositoryItemDateEdit Then
@@ -245,6 +237,21 @@ Namespace DevExpress.XtraBars
             End If
             Return New DevExpress.XtraEditors.TextEdit
         End Function
+
+        ''' <summary>The user comes to the editor: ShowingEditor (the code may fill a list there), then a combo
+        ''' takes its repository item's Items before its list drops down (Mono sizes the list before DropDown).</summary>
+        Private Sub EditorEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+            RaiseEvent ShowingEditor(Me, New ItemCancelEventArgs(Me))
+            If Not TypeOf myEditor Is DevExpress.XtraEditors.ComboBoxEdit Then Exit Sub
+            Dim myCombo As DevExpress.XtraEditors.ComboBoxEdit = myEditor
+            bSetting = True
+            myCombo.Items.Clear()
+            For Each o As Object In CType(myEdit, DevExpress.XtraEditors.Repository.RepositoryItemComboBox).Items
+                myCombo.Items.Add(o)
+            Next
+            myCombo.EditValue = myValue
+            bSetting = False
+        End Sub
 
         Private Sub EditorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
             If Not bSetting Then EditValue = CObj(myEditor).EditValue
@@ -528,7 +535,6 @@ Namespace DevExpress.XtraBars.Ribbon
             myPageBar.Dock = System.Windows.Forms.DockStyle.Top
             myPageBar.Height = 28
             myGroupBar.Dock = System.Windows.Forms.DockStyle.Fill
-            myGroupBar.WrapContents = False
             myGroupBar.AutoScroll = True
             Controls.Add(myGroupBar)
             Controls.Add(myPageBar)
@@ -577,20 +583,39 @@ Namespace DevExpress.XtraBars.Ribbon
                 If Not myGroup.Visible Then Continue For
                 Dim myBox As New System.Windows.Forms.GroupBox
                 myBox.Text = myGroup.Text
-                myBox.AutoSize = True
+                myBox.Size = New System.Drawing.Size(4000, 110)
                 Dim myFlow As New System.Windows.Forms.FlowLayoutPanel
                 myFlow.Dock = System.Windows.Forms.DockStyle.Fill
                 myFlow.FlowDirection = System.Windows.Forms.FlowDirection.TopDown
-                myFlow.AutoSize = True
-                myFlow.MaximumSize = New System.Drawing.Size(0, Height - 45)
+                myBox.Controls.Add(myFlow)
                 For Each myLink As DevExpress.XtraBars.BarItemLink In myGroup.ItemLinks
                     If Not myLink.Visible OrElse myLink.Item.Visibility = DevExpress.XtraBars.BarItemVisibility.Never Then Continue For
                     myLink.Control = myLink.Item.CreateControl()
                     myFlow.Controls.Add(myLink.Control)
                 Next
-                myBox.Controls.Add(myFlow)
+                ' Three rows of the tallest item a column; the box is laid out wide, then cut to its columns.
+                myFlow.PerformLayout()
+                myBox.Height += 3 * myFlow.Controls.Cast(Of System.Windows.Forms.Control).Select(Function(c) c.Height + c.Margin.Vertical).DefaultIfEmpty(29).Max() - myFlow.Height
+                myFlow.PerformLayout()
+                myBox.Width = myBox.Width - myFlow.Width + myFlow.Controls.Cast(Of System.Windows.Forms.Control).Select(Function(c) c.Right + c.Margin.Right).DefaultIfEmpty(60).Max()
                 myGroupBar.Controls.Add(myBox)
             Next
+            FitHeight()
+        End Sub
+
+        ''' <summary>The ribbon takes the height of its page buttons and of its groups, wrapped to its width; a group wider than that scrolls sideways.</summary>
+        Private Sub FitHeight()
+            If myGroupBar.Controls.Count = 0 Then Exit Sub
+            myGroupBar.PerformLayout()
+            Dim myBoxes As IEnumerable(Of System.Windows.Forms.Control) = myGroupBar.Controls.Cast(Of System.Windows.Forms.Control)
+            Dim bScroll As Boolean = myBoxes.Max(Function(c) c.Right + c.Margin.Right - myGroupBar.AutoScrollPosition.X) > myGroupBar.Width
+            Dim iHeight As Integer = myPageBar.Height + myBoxes.Max(Function(c) c.Bottom + c.Margin.Bottom - myGroupBar.AutoScrollPosition.Y) + If(bScroll, System.Windows.Forms.SystemInformation.HorizontalScrollBarHeight, 0) + 2
+            If Height <> iHeight Then Height = iHeight
+        End Sub
+
+        Protected Overrides Sub OnLayout(ByVal e As System.Windows.Forms.LayoutEventArgs)
+            MyBase.OnLayout(e)
+            FitHeight()
         End Sub
     End Class
 
