@@ -338,6 +338,7 @@ Namespace DevExpress.XtraCharts
         End Sub
         Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As Series)
             MyBase.InsertItem(index, item)
+            item.Chart = _chart
             _chart.Invalidate()
         End Sub
         Protected Overrides Sub RemoveItem(ByVal index As Integer)
@@ -361,6 +362,7 @@ Namespace DevExpress.XtraCharts
         Public Property ValueScaleType As ScaleType = ScaleType.Numerical
         Public Property Visible As Boolean = True
         Public ReadOnly Property Points As New List(Of SeriesPoint)
+        Friend Chart As ChartControl
 
         Public Sub New()
         End Sub
@@ -369,11 +371,12 @@ Namespace DevExpress.XtraCharts
             ChangeView(type)
         End Sub
 
-        ''' <summary>Shows the series as another kind of chart.</summary>
+        ''' <summary>Shows the series as another kind of chart, redrawn at once.</summary>
         Public Sub ChangeView(ByVal type As ViewType)
             Dim v As SeriesViewBase = If(type.ToString.Contains("Line") OrElse type = ViewType.Point, New LineSeriesView, New SeriesViewBase)
             v.Kind = type
             View = v
+            If Chart IsNot Nothing Then Chart.Invalidate()
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
