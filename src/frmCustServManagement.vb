@@ -1214,6 +1214,8 @@ Public Class frmCustServManagement
             jCount = 0
             iCount = 0
             For iCount = 0 To GridView1.Columns.Count - 1
+                ' The hidden StaffID column (last, after Name through PCompleteOnChange) is not exported.
+                If Not GridView1.Columns.Item(iCount).Visible Then Continue For
                 Dim colDate As New DataColumn
                 colDate.DataType = GetType(System.String)
                 colDate.ColumnName = GridView1.Columns.Item(iCount).Name

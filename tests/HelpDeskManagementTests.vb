@@ -154,7 +154,7 @@ Public Class HelpDeskManagementTests
         Assert.Equal("Selection Has Been Copied To Clipboard", UI.Answered.Last)
         Dim sLines() As String = Clipboard.GetText().Split({vbCrLf}, StringSplitOptions.None)
         Assert.Equal(3, sLines.Length)
-        Assert.StartsWith("Name" & vbTab & "Total Jobs" & vbTab & "Total Complete", sLines(0))
+        Assert.Equal(String.Join(vbTab, "Name", "Total Jobs", "Total Complete", "Total Not Complete", "Total Overdue", "% Completed On Time", "% Overdue", "% Complete After Est Date Change"), sLines(0))
         Assert.StartsWith("Ann Able" & vbTab & "3" & vbTab & "2" & vbTab & "1" & vbTab & "1" & vbTab & "050.00%", sLines(1))
         Assert.StartsWith("Cat Cole" & vbTab & "0", sLines(2))
         UI.CloseMain(myMain)
