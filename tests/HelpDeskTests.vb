@@ -179,6 +179,10 @@ Public Class HelpDeskTests
         Choose(f, f.comboBoxRibbonStaff, "Bob Baker")
         f.bttnFilterJobs.PerformClick()
         Assert.Equal("1", JobNos(myJobs))
+        ' A date typed into Updated Date From is taken with Enter: Bob's job 1 was updated before it.
+        UI.Type(f.dateEditFrom.Editor, Format(Today.AddDays(-2), "dd/MM/yyyy"), Keys.Enter)
+        f.bttnFilterJobs.PerformClick()
+        Assert.Equal("", JobNos(myJobs))
         f.comboBoxRibbonStaff.EditValue = Nothing
         f.blnbttnStatus.PerformClick()
         Assert.Equal("Status", f.blnbttnStatus.Caption)

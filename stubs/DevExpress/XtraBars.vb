@@ -215,7 +215,12 @@ Namespace DevExpress.XtraBars
                     bSetting = True
                     CObj(myEditor).EditValue = myValue
                     bSetting = False
-                    AddHandler myEditor.TextChanged, AddressOf EditorChanged
+                    ' A date edit's typed value is taken when the user leaves it or presses Enter, not at each key.
+                    If TypeOf myEditor Is DevExpress.XtraEditors.DateEdit Then
+                        AddHandler CType(myEditor, DevExpress.XtraEditors.DateEdit).EditValueChanged, AddressOf EditorChanged
+                    Else
+                        AddHandler myEditor.TextChanged, AddressOf EditorChanged
+                    End If
                     If TypeOf myEditor Is System.Windows.Forms.CheckBox Then AddHandler CType(myEditor, System.Windows.Forms.CheckBox).CheckedChanged, AddressOf EditorChanged
                     AddHandler myEditor.Enter, AddressOf EditorEnter
                 End If
@@ -253,8 +258,11 @@ Namespace DevExpress.XtraBars
             bSetting = False
         End Sub
 
+        ''' <summary>The user changed the editor: its value becomes the item's, not written back into the editor while typed.</summary>
         Private Sub EditorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-            If Not bSetting Then EditValue = CObj(myEditor).EditValue
+            If bSetting OrElse Object.Equals(myValue, CObj(myEditor).EditValue) Then Exit Sub
+            myValue = CObj(myEditor).EditValue
+            RaiseEvent EditValueChanged(Me, System.EventArgs.Empty)
         End Sub
 
         Friend Overrides Function CreateControl() As System.Windows.Forms.Control
