@@ -78,11 +78,25 @@ Namespace DevExpress.XtraEditors
         Protected Overridable Sub OnEditValueChanged(ByVal e As EventArgs)
             RaiseEvent EditValueChanged(Me, e)
         End Sub
+        ''' <summary>Typed text becomes the value (raising EditValueChanged if it differs) when the user leaves the editor or presses Enter.</summary>
+        Private _typed As Boolean
         Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
             MyBase.OnTextChanged(e)
-            If _setting Then Exit Sub
-            _value = If(IsDate(Text), CDate(Text), Nothing)
-            OnEditValueChanged(e)
+            If Not _setting Then _typed = True
+        End Sub
+        Private Sub TakeTyped()
+            If Not _typed Then Exit Sub
+            _typed = False
+            Dim myValue As Object = If(IsDate(Text), CDate(Text), Nothing)
+            If Not Equals(myValue, _value) Then EditValue = myValue
+        End Sub
+        Protected Overrides Sub OnLostFocus(ByVal e As EventArgs)
+            TakeTyped()
+            MyBase.OnLostFocus(e)
+        End Sub
+        Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
+            If e.KeyCode = System.Windows.Forms.Keys.Enter Then TakeTyped()
+            MyBase.OnKeyDown(e)
         End Sub
     End Class
 
