@@ -101,6 +101,9 @@ Public Class HRStaffTests
         myRecord.tabStaffDetail.SelectedTabPage = myRecord.tabpageJobRole
         myRecord.XtraTabControl2.SelectedTabPage = myRecord.tabPageSchedule
         UI.Pump()
+        UI.Type(myRecord.timeStartMonday, "08:30:00", Keys.Tab)
+        Assert.Equal("08:30", Format(Db.Scalar("SELECT dmonstart FROM aghrstaffhours WHERE sstaffid = 'T1'"), "HH:mm"))
+        Assert.Equal("08:30:00", myRecord.timeStartMonday.Text)
         myRecord.chkTuesday.Checked = True
         UI.Pump()
         Dim myRow As DataRow = Db.Rows("SELECT dtuestart, dtuefin, dtuelunchstart FROM aghrstaffhours WHERE sstaffid = 'T1' AND iweek = 1").Rows(0)
@@ -194,14 +197,16 @@ Public Class HRStaffTests
         myRecord.bttnTypeChange.PerformClick()
         UI.Pump()
         myRecord.txt3rdName.Text = "Forklift"
-        myRecord.date3rdStart.EditValue = New Date(2024, 5, 1)
-        myRecord.date3rdEnd.EditValue = New Date(2024, 5, 2)
-        myRecord.time3rdStart.EditValue = New Date(1900, 1, 1, 9, 0, 0)
-        myRecord.time3rdEnd.EditValue = New Date(1900, 1, 1, 17, 0, 0)
+        UI.Type(myRecord.date3rdStart, "01/05/2024", Keys.Tab)
+        UI.Type(myRecord.date3rdEnd, "02/05/2024", Keys.Tab)
+        UI.Type(myRecord.time3rdStart, "09:00:00", Keys.Tab)
+        UI.Type(myRecord.time3rdEnd, "17:00:00", Keys.Enter)
         myRecord.bttnSave3rdParty.PerformClick()
         UI.Pump()
         Assert.Equal(-1, Db.Scalar("SELECT ilevels FROM aghrtrainingcourses WHERE scoursename = 'Forklift'"))
         Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM aghrstafftraining WHERE sstaffid = 'T1'"))
+        Dim myEvent As DataRow = Db.Rows("SELECT dstart, dend FROM aghrtrainingevents").Rows(0)
+        Assert.Equal("01/05/2024 09:00 02/05/2024 17:00", Format(myEvent(0), "dd/MM/yyyy HH:mm") & " " & Format(myEvent(1), "dd/MM/yyyy HH:mm"))
         Assert.Equal("Forklift", myRecord.gridviewTraining.GetRowCellValue(0, "Course Name"))
         UI.CloseMain(myMain)
     End Sub

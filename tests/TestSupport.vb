@@ -124,6 +124,28 @@ Public Module UI
         Return myTimer
     End Function
 
+    ''' <summary>
+    ''' Sends a key message as the message loop does: first to PreProcessControlMessage (where Tab,
+    ''' Enter and the other dialog keys are taken), then, unless taken there, to the window procedure.
+    ''' </summary>
+    Public Sub Key(ByVal myControl As Control, ByVal iMsg As Integer, ByVal iKey As Integer)
+        Dim myMessage As Message = Message.Create(myControl.Handle, iMsg, New IntPtr(iKey), IntPtr.Zero)
+        If myControl.PreProcessControlMessage(myMessage) = PreProcessControlState.MessageProcessed Then Exit Sub
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(myControl, {myMessage})
+    End Sub
+
+    ''' <summary>Focuses the box, types the text over its own and presses the key (Tab, Enter).</summary>
+    Public Sub Type(ByVal myBox As TextBoxBase, ByVal sText As String, ByVal myKey As Keys)
+        myBox.Focus()
+        myBox.SelectAll()
+        Pump()
+        For Each c As Char In sText
+            Key(myBox, &H102, AscW(c))
+        Next
+        Key(myBox, &H100, myKey)
+        Pump()
+    End Sub
+
     Public Function StartMain() As frmBellerophon
         GARTATEC.Settings.Default("S3MSConnectionString") = Db.ProgramConnectionString
         Dim myMain As New frmBellerophon

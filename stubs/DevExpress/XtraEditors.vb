@@ -100,11 +100,12 @@ Namespace DevExpress.XtraEditors
         End Sub
     End Class
 
-    ''' <summary>A date edit shown as a time of day (HH:mm:ss).</summary>
+    ''' <summary>A date edit shown as a time of day (HH:mm:ss); a new one holds today at 00:00:00.</summary>
     Public Class TimeEdit
         Inherits DateEdit
         Public Sub New()
             Shown = "HH:mm:ss"
+            EditValue = Today
         End Sub
         Public Shadows ReadOnly Property Properties As New Repository.RepositoryItemTimeEdit
         Public Property Time As Date
