@@ -98,6 +98,8 @@ Public Class HelpDeskManagementTests
         Dim myMain As frmBellerophon = UI.StartMain()
         Dim f As frmCustServ = Desk(myMain)
         Dim m As frmCustServManagement = OpenManagement(f)
+        ' With a member other than the first focused.
+        m.GridView1.FocusedRowHandle = 1
         f.bttnDeptTot.PerformClick()
         ' All eight jobs of all dates; the cancelled one counts here.
         Assert.Equal("8 5 3 2 060.0% 025.0%", Labels(m))
@@ -109,6 +111,8 @@ Public Class HelpDeskManagementTests
         Assert.True(m.gridUsers.Visible)
         Assert.True(m.bttnExport.Enabled)
         Assert.Equal(3, m.GridView1.RowCount)
+        Assert.Equal(1, m.GridView1.FocusedRowHandle)
+        Assert.DoesNotContain(UI.Unexpected, Function(s) s.Contains("User Table"))
         UI.CloseMain(myMain)
     End Sub
 

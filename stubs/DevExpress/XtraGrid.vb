@@ -584,6 +584,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Try
                 _grid.CurrentCell = _grid.Rows(FocusedRowHandle).Cells(col)
             Catch ex As InvalidOperationException
+            Catch ex As ArgumentOutOfRangeException
+                ' Mono's grid refuses a cell while it shows no rows (hidden); its current cell stays as it was.
             Finally
                 _showing = False
             End Try
