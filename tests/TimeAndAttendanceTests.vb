@@ -160,9 +160,7 @@ Public Class TimeAndAttendanceTests
         Dim iCol As Integer = myScreen.gridviewMovement.Columns.IndexOf(myScreen.gridviewMovement.Columns("Time"))
         myGrid.CurrentCell = myGrid.Rows(iRow).Cells(iCol)
         Assert.True(myGrid.BeginEdit(True))
-        myGrid.EditingControl.Text = sTime
-        myGrid.EndEdit()
-        UI.Pump()
+        UI.Type(myGrid.EditingControl, sTime, Keys.Enter)
     End Sub
 
     <Fact>

@@ -621,10 +621,13 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If Not _grid.IsCurrentCellInEditMode Then GridCellEndEdit(sender, e)
         End Sub
 
+        ' Raised after the grid has done with the Enter, Tab or click that ended the edit, so a handler that reloads the rows does not pull them from under it.
         Private Sub GridCellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
             If _changed Is Nothing Then Exit Sub
             e = _changed : _changed = Nothing
-            RaiseCellValueChanged(e.RowIndex, CType(_grid.Columns(e.ColumnIndex).Tag, Columns.GridColumn), _grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+            Dim c As Columns.GridColumn = _grid.Columns(e.ColumnIndex).Tag
+            Dim v As Object = _grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
+            _grid.BeginInvoke(New MethodInvoker(Sub() RaiseCellValueChanged(e.RowIndex, c, v)))
         End Sub
     End Class
 
