@@ -151,6 +151,12 @@ Public Class TimeAndAttendanceTests
         myScreen.bttnClear.PerformClick()
         Assert.Equal(3, myView.RowCount)
         Assert.Equal("", myScreen.comboStatus.Text)
+        ' The next Filter, over the same times, no longer takes the cleared status.
+        myScreen.dateeditFrom.EditValue = Format(Today.AddDays(-1), "dd/MM/yyyy")
+        myScreen.timeeditFrom.EditValue = "00:00:00"
+        myScreen.timeeditTo.EditValue = "23:59:59"
+        myScreen.bttnFilter.PerformClick()
+        Assert.Equal(3, myView.RowCount)
         UI.CloseMain(myMain)
     End Sub
 

@@ -118,7 +118,7 @@ Namespace DevExpress.XtraEditors
         End Property
     End Class
 
-    ''' <summary>A combo box; Properties.Items are its items and EditValue its text.</summary>
+    ''' <summary>A combo box; Properties.Items are its items and EditValue its selected item, or its text (emptied text: no value).</summary>
     Public Class ComboBoxEdit
         Inherits System.Windows.Forms.ComboBox
         Public ReadOnly Property Properties As Repository.RepositoryItemComboBox
@@ -127,7 +127,7 @@ Namespace DevExpress.XtraEditors
         End Sub
         Public Property EditValue As Object
             Get
-                Return If(SelectedItem, CObj(Text))
+                Return If(Text = "", CObj(Text), If(SelectedItem, CObj(Text)))
             End Get
             Set(ByVal value As Object)
                 Dim i As Integer = If(value Is Nothing, -1, Items.IndexOf(value))
