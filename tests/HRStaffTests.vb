@@ -119,6 +119,30 @@ Public Class HRStaffTests
     End Sub
 
     <Fact>
+    Public Sub AppliesARotaTemplateChosenFromTheList()
+        NewData()
+        Db.Exec("INSERT INTO aghrstaffhours (syshrstaffhours, sstaffid, sdesc, iweek, dtuestart, dtuefin, dtuelunchstart, dtuelunchfin) VALUES (90, '-1', 'Early', 1, '1900-01-01 07:00', '1900-01-01 15:00', '1900-01-01 11:00', '1900-01-01 11:30')")
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myRecord As frmHRStaffDetail = OpenRecord(OpenList(myMain), "T1")
+        myRecord.tabStaffDetail.SelectedTabPage = myRecord.tabpageJobRole
+        myRecord.XtraTabControl2.SelectedTabPage = myRecord.tabPageSchedule
+        UI.Pump()
+        myRecord.bttnHourView.PerformClick()
+        UI.Pump()
+        ' The user picks the template in the list, then moves to Apply and answers Yes.
+        myRecord.comboTemplates.Focus()
+        myRecord.comboTemplates.SelectedIndex = 0
+        UI.Pump()
+        myRecord.bttnApplyTemplate.Focus()
+        UI.AnswerBox("Yes")
+        UI.AnswerBox("OK")
+        myRecord.bttnApplyTemplate.PerformClick()
+        UI.Pump()
+        Assert.Equal("07:00", Format(Db.Scalar("SELECT dtuestart FROM aghrstaffhours WHERE sstaffid = 'T1'"), "HH:mm"))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
     Public Sub AddsAnAbsenceShowsItAndItsTotalsThenDeletesIt()
         NewData()
         Dim myMain As frmBellerophon = UI.StartMain()

@@ -134,6 +134,13 @@ Namespace DevExpress.XtraEditors
                 If i >= 0 Then SelectedIndex = i Else SelectedIndex = -1 : Text = If(value Is Nothing OrElse IsDBNull(value), "", value.ToString)
             End Set
         End Property
+        ''' <summary>The editor keeps its text selection when it loses focus (Mono's combo drops it), so SelectedText still reads it.</summary>
+        Protected Overrides Sub OnLostFocus(ByVal e As EventArgs)
+            Dim iStart As Integer = SelectionStart
+            Dim iLength As Integer = SelectionLength
+            MyBase.OnLostFocus(e)
+            [Select](iStart, iLength)
+        End Sub
     End Class
 
 End Namespace
