@@ -308,12 +308,20 @@ Public Class MachineProcessListTests
         Dim myMain As frmBellerophon = UI.StartMain()
         Dim myScreen As frmMachineProcessList = OpenScreen(myMain)
         myScreen.XtraTabControl1.SelectedTabPage = myScreen.XtraTabPage3
-        Raise(myScreen.cbbatchall, "Click", EventArgs.Empty)
+        ' Ticking asks first; No leaves the box unticked, Yes ticks it; unticking asks nothing.
+        UI.AnswerBox("NO")
+        UI.Click(myScreen.cbbatchall)
+        Assert.False(myScreen.cbbatchall.Checked)
+        UI.AnswerBox("YES")
+        UI.Click(myScreen.cbbatchall)
         Assert.True(myScreen.cbbatchall.Checked)
         Assert.Equal("MIXED COLOURS|MIXED COLOURS|MIXED COLOURS", ColumnText(myScreen.GVcutlist, "Colour"))
-        UI.AnswerBox("NO")
-        Raise(myScreen.cbbatchall, "Click", EventArgs.Empty)
+        Dim iUnanswered As Integer = UI.Unexpected.Count
+        UI.Click(myScreen.cbbatchall)
+        Assert.Equal(iUnanswered, UI.Unexpected.Count)
         Assert.False(myScreen.cbbatchall.Checked)
+        ' The handler refreshed before the box toggled; Refresh shows the colours apart again.
+        myScreen.btrefresh.PerformClick()
         Assert.Equal("RED|RED|WHITE", ColumnText(myScreen.GVcutlist, "Colour"))
         UI.AnswerBox("Yes")
         myScreen.btchkedtobin.PerformClick()

@@ -128,8 +128,8 @@ Public Module UI
     ''' Sends a key message as the message loop does: first to PreProcessControlMessage (where Tab,
     ''' Enter and the other dialog keys are taken), then, unless taken there, to the window procedure.
     ''' </summary>
-    Public Sub Key(ByVal myControl As Control, ByVal iMsg As Integer, ByVal iKey As Integer)
-        Dim myMessage As Message = Message.Create(myControl.Handle, iMsg, New IntPtr(iKey), IntPtr.Zero)
+    Public Sub Key(ByVal myControl As Control, ByVal iMsg As Integer, ByVal iKey As Integer, Optional ByVal iParam As Integer = 0)
+        Dim myMessage As Message = Message.Create(myControl.Handle, iMsg, New IntPtr(iKey), New IntPtr(iParam))
         If myControl.PreProcessControlMessage(myMessage) = PreProcessControlState.MessageProcessed Then Exit Sub
         GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(myControl, {myMessage})
     End Sub
@@ -143,6 +143,14 @@ Public Module UI
             Key(myBox, &H102, AscW(c))
         Next
         Key(myBox, &H100, myKey)
+        Pump()
+    End Sub
+
+    ''' <summary>Clicks the middle of the control with the left mouse button (button down and up messages).</summary>
+    Public Sub Click(ByVal myControl As Control)
+        Dim iPoint As Integer = (myControl.Height \ 2) << 16 Or (myControl.Width \ 2)
+        Key(myControl, &H201, 1, iPoint)
+        Key(myControl, &H202, 0, iPoint)
         Pump()
     End Sub
 

@@ -285,6 +285,23 @@ Namespace DevExpress.XtraEditors
                 MyBase.Text = value
             End Set
         End Property
+        ''' <summary>
+        ''' A click raises Click before the box toggles, as the CheckEdit does. A box that the Click
+        ''' handler opens (a message loop of its own) takes the rest of the click: the box then keeps
+        ''' what the handler left.
+        ''' </summary>
+        Private bBox As Boolean
+        Protected Overrides Sub OnClick(ByVal e As EventArgs)
+            Dim bAuto As Boolean = AutoCheck
+            Dim myIdle As EventHandler = Sub(s, a) bBox = True
+            bBox = False
+            AddHandler System.Windows.Forms.Application.Idle, myIdle
+            AutoCheck = False
+            MyBase.OnClick(e)
+            AutoCheck = bAuto
+            RemoveHandler System.Windows.Forms.Application.Idle, myIdle
+            If bAuto AndAlso Not bBox Then Checked = Not Checked
+        End Sub
     End Class
 
     ''' <summary>A combo box whose list drops down; ClosePopup closes it.</summary>
