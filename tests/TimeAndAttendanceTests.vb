@@ -155,6 +155,12 @@ Public Class TimeAndAttendanceTests
         myScreen.bttnClear.PerformClick()
         Assert.Equal(3, myView.RowCount)
         Assert.Equal("", myScreen.comboStatus.Text)
+        ' The next Filter, over the same times, no longer takes the cleared status.
+        myScreen.dateeditFrom.EditValue = Format(Today.AddDays(-1), "dd/MM/yyyy")
+        myScreen.timeeditFrom.EditValue = "00:00:00"
+        myScreen.timeeditTo.EditValue = "23:59:59"
+        myScreen.bttnFilter.PerformClick()
+        Assert.Equal(3, myView.RowCount)
         UI.CloseMain(myMain)
     End Sub
 
@@ -164,9 +170,7 @@ Public Class TimeAndAttendanceTests
         Dim iCol As Integer = myScreen.gridviewMovement.Columns.IndexOf(myScreen.gridviewMovement.Columns("Time"))
         myGrid.CurrentCell = myGrid.Rows(iRow).Cells(iCol)
         Assert.True(myGrid.BeginEdit(True))
-        myGrid.EditingControl.Text = sTime
-        myGrid.EndEdit()
-        UI.Pump()
+        UI.Type(myGrid.EditingControl, sTime, Keys.Enter)
     End Sub
 
     <Fact>

@@ -100,11 +100,12 @@ Namespace DevExpress.XtraEditors
         End Sub
     End Class
 
-    ''' <summary>A date edit shown as a time of day (HH:mm:ss).</summary>
+    ''' <summary>A date edit shown as a time of day (HH:mm:ss); a new one holds today at 00:00:00.</summary>
     Public Class TimeEdit
         Inherits DateEdit
         Public Sub New()
             Shown = "HH:mm:ss"
+            EditValue = Today
         End Sub
         Public Shadows ReadOnly Property Properties As New Repository.RepositoryItemTimeEdit
         Public Property Time As Date
@@ -117,7 +118,7 @@ Namespace DevExpress.XtraEditors
         End Property
     End Class
 
-    ''' <summary>A combo box; Properties.Items are its items and EditValue its text.</summary>
+    ''' <summary>A combo box; Properties.Items are its items and EditValue its selected item, or its text (emptied text: no value).</summary>
     Public Class ComboBoxEdit
         Inherits System.Windows.Forms.ComboBox
         Public ReadOnly Property Properties As Repository.RepositoryItemComboBox
@@ -126,13 +127,20 @@ Namespace DevExpress.XtraEditors
         End Sub
         Public Property EditValue As Object
             Get
-                Return If(SelectedItem, CObj(Text))
+                Return If(Text = "", CObj(Text), If(SelectedItem, CObj(Text)))
             End Get
             Set(ByVal value As Object)
                 Dim i As Integer = If(value Is Nothing, -1, Items.IndexOf(value))
                 If i >= 0 Then SelectedIndex = i Else SelectedIndex = -1 : Text = If(value Is Nothing OrElse IsDBNull(value), "", value.ToString)
             End Set
         End Property
+        ''' <summary>The editor keeps its text selection when it loses focus (Mono's combo drops it), so SelectedText still reads it.</summary>
+        Protected Overrides Sub OnLostFocus(ByVal e As EventArgs)
+            Dim iStart As Integer = SelectionStart
+            Dim iLength As Integer = SelectionLength
+            MyBase.OnLostFocus(e)
+            [Select](iStart, iLength)
+        End Sub
     End Class
 
 End Namespace
@@ -277,6 +285,23 @@ Namespace DevExpress.XtraEditors
                 MyBase.Text = value
             End Set
         End Property
+        ''' <summary>
+        ''' A click raises Click before the box toggles, as the CheckEdit does. A box that the Click
+        ''' handler opens (a message loop of its own) takes the rest of the click: the box then keeps
+        ''' what the handler left.
+        ''' </summary>
+        Private bBox As Boolean
+        Protected Overrides Sub OnClick(ByVal e As EventArgs)
+            Dim bAuto As Boolean = AutoCheck
+            Dim myIdle As EventHandler = Sub(s, a) bBox = True
+            bBox = False
+            AddHandler System.Windows.Forms.Application.Idle, myIdle
+            AutoCheck = False
+            MyBase.OnClick(e)
+            AutoCheck = bAuto
+            RemoveHandler System.Windows.Forms.Application.Idle, myIdle
+            If bAuto AndAlso Not bBox Then Checked = Not Checked
+        End Sub
     End Class
 
     ''' <summary>A combo box whose list drops down; ClosePopup closes it.</summary>
