@@ -57,7 +57,7 @@ Namespace DevExpress.XtraEditors
                 Return _value
             End Get
             Set(ByVal value As Object)
-                If TypeOf value Is String Then value = If(IsDate(value), CDate(value), Nothing)
+                If TypeOf value Is String Then value = If(IsDate(value), CObj(CDate(value)), Nothing)
                 If IsDBNull(value) Then value = Nothing
                 _value = value
                 _setting = True
@@ -87,7 +87,7 @@ Namespace DevExpress.XtraEditors
         Private Sub TakeTyped()
             If Not _typed Then Exit Sub
             _typed = False
-            Dim myValue As Object = If(IsDate(Text), CDate(Text), Nothing)
+            Dim myValue As Object = If(IsDate(Text), CObj(CDate(Text)), Nothing)
             If Not Equals(myValue, _value) Then EditValue = myValue
         End Sub
         Protected Overrides Sub OnLostFocus(ByVal e As EventArgs)
