@@ -39,12 +39,6 @@ Public Class HRStaffTests
         Return myList.tabStaff.SelectedTabPage.Controls(0)
     End Function
 
-    ''' <summary>The user leaves the box (tabs on).</summary>
-    Private Shared Sub Leave(ByVal myBox As Control)
-        GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(myBox, {EventArgs.Empty})
-        UI.Pump()
-    End Sub
-
     <Fact>
     Public Sub OpensARecordAndSavesTheGeneralTabWithTheAuditStamp()
         NewData()
@@ -198,12 +192,16 @@ Public Class HRStaffTests
         Dim myRecord As frmHRStaffDetail = OpenRecord(OpenList(myMain), "T1")
         myRecord.tabStaffDetail.SelectedTabPage = myRecord.tabpageTrainingAndDevelopment
         UI.Pump()
-        myRecord.scrollEducation.Controls("txtNewLocation").Text = "Town School"
-        Leave(myRecord.scrollEducation.Controls("txtNewLocation"))
-        Assert.Equal("Town School", Db.Scalar("SELECT slocation FROM aghrstafftandd WHERE sstaffid = 'T1' AND stype = 'Education'"))
-        myRecord.scrollProfessional.Controls("txtQualNew").Text = "First Aid"
-        Leave(myRecord.scrollProfessional.Controls("txtQualNew"))
-        Assert.Equal("First Aid", Db.Scalar("SELECT ssubject FROM aghrstafftandd WHERE stype = 'Professional'"))
+        UI.Type(myRecord.scrollEducation.Controls("txtNewLocation"), "Town School", Keys.Tab)
+        UI.Type(myRecord.scrollEducation.Controls("txtSubjectTown School"), "English", Keys.Tab)
+        UI.Type(myRecord.scrollEducation.Controls("txtLevelTown School"), "A", Keys.Tab)
+        UI.Type(myRecord.scrollEducation.Controls("dateAttainTown School"), "01/07/2010", Keys.Tab)
+        Dim myRows As DataTable = Db.Rows("SELECT slocation, ssubject, slevel, ddateattained FROM aghrstafftandd WHERE sstaffid = 'T1' AND stype = 'Education'")
+        Assert.Equal(1, myRows.Rows.Count)
+        Assert.Equal("Town School / English / A / 01/07/2010", String.Join(" / ", myRows.Rows(0)(0), myRows.Rows(0)(1), myRows.Rows(0)(2), Format(myRows.Rows(0)(3), "dd/MM/yyyy")))
+        UI.Type(myRecord.scrollProfessional.Controls("txtQualNew"), "First Aid", Keys.Tab)
+        UI.Type(myRecord.scrollProfessional.Controls("txtLevelFirst Aid"), "Level 3", Keys.Tab)
+        Assert.Equal("First Aid / Level 3", Db.Scalar("SELECT ssubject || ' / ' || slevel FROM aghrstafftandd WHERE stype = 'Professional'"))
         CType(myRecord.scrollEducation.Controls("bttnRemoveTown School"), Button).PerformClick()
         UI.Pump()
         Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM aghrstafftandd WHERE stype = 'Education'"))

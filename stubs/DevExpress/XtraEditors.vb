@@ -90,8 +90,21 @@ Namespace DevExpress.XtraEditors
             Dim myValue As Object = If(IsDate(Text), CObj(CDate(Text)), Nothing)
             If Not Equals(myValue, _value) Then EditValue = myValue
         End Sub
+        ''' <summary>Mono raises Leave while the editor still has focus (.NET once focus moved on): typed text is taken on Leave, before its handlers, and Focused reads False from then on.</summary>
+        Private _leaving As Boolean
+        Public Shadows ReadOnly Property Focused As Boolean
+            Get
+                Return MyBase.Focused AndAlso Not _leaving
+            End Get
+        End Property
+        Protected Overrides Sub OnLeave(ByVal e As EventArgs)
+            _leaving = True
+            TakeTyped()
+            MyBase.OnLeave(e)
+        End Sub
         Protected Overrides Sub OnLostFocus(ByVal e As EventArgs)
             TakeTyped()
+            _leaving = False
             MyBase.OnLostFocus(e)
         End Sub
         Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
