@@ -161,6 +161,16 @@ Public Class HelpDeskTests
         myCombo.SelectedIndex = myCombo.Items.IndexOf(sText)
     End Sub
 
+    ''' <summary>Empties a ribbon combo as the user does: selects its text and presses Backspace.</summary>
+    Private Sub Empty(ByVal myItem As DevExpress.XtraBars.BarEditItem)
+        Dim myCombo As ComboBox = myItem.Editor
+        myCombo.Focus()
+        myCombo.SelectAll()
+        UI.Key(myCombo, &H100, Keys.Back)
+        UI.Key(myCombo, &H102, 8)
+        UI.Pump()
+    End Sub
+
     <Fact>
     Public Sub FiltersNarrowTheListAndResetRestoresIt()
         MakeDesk()
@@ -172,10 +182,21 @@ Public Class HelpDeskTests
         Assert.Equal("1", JobNos(myJobs))
         f.bttnClearFilters.PerformClick()
         Assert.Equal("5,2,1", JobNos(myJobs))
+        ' The same item chosen again after Reset Filters, and after the user emptied the combo, filters again.
+        Choose(f, f.rpgFilter.ItemLinks.OfType(Of DevExpress.XtraBars.BarEditItemLink)().First(Function(l) l.Item.Name = "CustomComboProblem").Item, "Printer")
+        f.bttnFilterJobs.PerformClick()
+        Assert.Equal("1", JobNos(myJobs))
+        f.bttnClearFilters.PerformClick()
         Choose(f, f.comboBoxRibbonCust, "Acme Ltd")
         f.bttnFilterJobs.PerformClick()
         Assert.Equal("2", JobNos(myJobs))
-        f.comboBoxRibbonCust.EditValue = Nothing
+        Empty(f.comboBoxRibbonCust)
+        f.bttnFilterJobs.PerformClick()
+        Assert.Equal("5,2,1", JobNos(myJobs))
+        Choose(f, f.comboBoxRibbonCust, "Acme Ltd")
+        f.bttnFilterJobs.PerformClick()
+        Assert.Equal("2", JobNos(myJobs))
+        Empty(f.comboBoxRibbonCust)
         Choose(f, f.comboBoxRibbonStaff, "Bob Baker")
         f.bttnFilterJobs.PerformClick()
         Assert.Equal("1", JobNos(myJobs))

@@ -221,6 +221,8 @@ Namespace DevExpress.XtraBars
                     Else
                         AddHandler myEditor.TextChanged, AddressOf EditorChanged
                     End If
+                    ' A combo's item chosen from its list: Mono may leave TextChanged unraised when it shows that item's text again.
+                    If TypeOf myEditor Is DevExpress.XtraEditors.ComboBoxEdit Then AddHandler CType(myEditor, DevExpress.XtraEditors.ComboBoxEdit).EditValueChanged, AddressOf EditorChanged
                     If TypeOf myEditor Is System.Windows.Forms.CheckBox Then AddHandler CType(myEditor, System.Windows.Forms.CheckBox).CheckedChanged, AddressOf EditorChanged
                     AddHandler myEditor.Enter, AddressOf EditorEnter
                 End If
