@@ -177,13 +177,14 @@ Public Class HelpDeskTests
         Dim myMain As frmBellerophon = UI.StartMain()
         Dim f As frmCustServ = OpenDesk(myMain)
         Dim myJobs As frmCustServJobs = Jobs(f)
-        Choose(f, f.rpgFilter.ItemLinks.OfType(Of DevExpress.XtraBars.BarEditItemLink)().First(Function(l) l.Item.Name = "CustomComboProblem").Item, "Printer")
+        Dim myProblem As DevExpress.XtraBars.BarItem = f.rpgFilter.ItemLinks.OfType(Of DevExpress.XtraBars.BarEditItemLink)().First(Function(l) l.Item.Name = "CustomComboProblem").Item
+        Choose(f, myProblem, "Printer")
         f.bttnFilterJobs.PerformClick()
         Assert.Equal("1", JobNos(myJobs))
         f.bttnClearFilters.PerformClick()
         Assert.Equal("5,2,1", JobNos(myJobs))
         ' The same item chosen again after Reset Filters, and after the user emptied the combo, filters again.
-        Choose(f, f.rpgFilter.ItemLinks.OfType(Of DevExpress.XtraBars.BarEditItemLink)().First(Function(l) l.Item.Name = "CustomComboProblem").Item, "Printer")
+        Choose(f, myProblem, "Printer")
         f.bttnFilterJobs.PerformClick()
         Assert.Equal("1", JobNos(myJobs))
         f.bttnClearFilters.PerformClick()
