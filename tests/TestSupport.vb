@@ -174,14 +174,20 @@ Public Module UI
 
     ''' <summary>
     ''' Presses the button with this text on the next modal box that opens, and keeps the box's
-    ''' message in Answered.
+    ''' message in Answered. A box is pressed only on a tick after the one that found it open, so
+    ''' it is shown and waiting first, as a user sees it.
     ''' </summary>
     Public Sub AnswerBox(ByVal sButton As String)
         Dim myTimer As New Timer
+        Dim mySeen As New List(Of Form)
         myTimer.Interval = 50
         AddHandler myTimer.Tick, Sub()
                                      For Each myForm As Form In Application.OpenForms
                                          If Not myForm.Modal Then Continue For
+                                         If Not mySeen.Contains(myForm) Then
+                                             mySeen.Add(myForm)
+                                             Continue For
+                                         End If
                                          For Each myControl As Control In myForm.Controls
                                              If TypeOf myControl Is Button AndAlso myControl.Text = sButton Then
                                                  myTimer.Stop()
