@@ -54,9 +54,14 @@ Public Class frmCustRole
 
         myRS.ActiveConnection = myDad.myConnection
         myRS.Open(sSQL)
-        If (myRS.EOF) Then Return 0
+        If (myRS.EOF) Then
+            myRS.Close()
+            Return 0
+        End If
         myRS.MoveFirst()
-        Return myRS.Fields(idField).Value
+        Dim result As Integer = myRS.Fields(idField).Value
+        myRS.Close()
+        Return result
 
     End Function
 
@@ -79,7 +84,7 @@ Public Class frmCustRole
         ssql &= " order by surname, forename"
         myRS.ActiveConnection = myDad.myConnection
         myRS.Open(ssql)
-        myRS.MoveFirst()
+        If Not myRS.EOF Then myRS.MoveFirst()
         While Not myRS.EOF
             ' The same "forename surname" text feeds all three combos. getID later matches it
             ' against forename + ' ' + surname to get the staff id, so the text format must stay
@@ -118,7 +123,7 @@ Public Class frmCustRole
 
         CustRS1.Open("Select Description from s3CustomerTypes Order by Description")
 
-        CustRS1.MoveFirst()
+        If Not CustRS1.EOF Then CustRS1.MoveFirst()
         While Not CustRS1.EOF
             lbCustType.Items.Add(CustRS1.Fields("Description").Value)
             CustRS1.MoveNext()
@@ -131,7 +136,9 @@ Public Class frmCustRole
 
         ' lsbCustID is a hidden list kept index-aligned with lsbCustName. Both must be filled in
         ' the same order. "No matches found." adds a name with no matching ID.
-        lsbCustID.SelectedIndex = lsbCustName.SelectedIndex
+        If lsbCustName.SelectedIndex < lsbCustID.Items.Count Then
+            lsbCustID.SelectedIndex = lsbCustName.SelectedIndex
+        End If
 
     End Sub
 
@@ -387,9 +394,8 @@ Public Class frmCustRole
             cbRoles.EditValue = myRow("Job Role")
             cbEscStaff.EditValue = myRow("Escalation Staff Member")
             Dim custType As Long = getID("s3CUSTOMERTYPES", "DESCRIPTION", FixNull(myRow("Customer Type")), "SYSID")
-            ' The area list is looked up by staff member and customer type only, not by role. TOP
-            ' 1 takes the first such row.
-            Dim myArea As String = GetDataField("agCUSTSTAFFDEFAULT", "sAREA", "STAFFID=" & rowStaff(0).ToString & " AND iCustType=" & custType.ToString)
+            ' The area list is looked up by staff member, customer type and role.
+            Dim myArea As String = GetDataField("agCUSTSTAFFDEFAULT", "sAREA", "STAFFID=" & rowStaff(0).ToString & " AND iCustType=" & custType.ToString & " AND iROLEID=" & getID("agJobRoles", "sJobRole", FixNull(myRow("Job Role")), "sysJobRoles").ToString)
             ' GetDataField returns Nothing when no row matches. In that case the area checks are
             ' left as they are.
             If Not myArea Is Nothing Then
@@ -438,8 +444,9 @@ Public Class frmCustRole
         Dim myRow As DataRow
         myRow = gridviewRoles.GetDataRow(gridviewRoles.FocusedRowHandle)
         Dim custType As Long = getID("s3CUSTOMERTYPES", "DESCRIPTION", myRow("Customer Type"), "SYSID")
-        ' Removes every default for this staff member and customer type, whatever the role.
-        Dim mySql As String = "DELETE FROM agCUSTSTAFFDEFAULT WHERE STAFFID=" & rowStaff(0).ToString & " AND iCUSTTYPE=" & custType.ToString
+        Dim roleID As Long = getID("agJobRoles", "sJobRole", FixNull(myRow("Job Role")), "sysJobRoles")
+        ' Removes the default for this staff member, customer type and role.
+        Dim mySql As String = "DELETE FROM agCUSTSTAFFDEFAULT WHERE STAFFID=" & rowStaff(0).ToString & " AND iCUSTTYPE=" & custType.ToString & " AND iROLEID=" & roleID.ToString
         myExec.CommandText = mySql
         myExec.Connection = myDad.myOleConnection
 
@@ -524,6 +531,8 @@ Public Class frmCustRole
             ' The count uses the same name and delivery filter as the list query below. It decides
             ' between listing rows and showing "No matches found."
             Dim myNumFound As Integer = numFound("s3Customer, s3CustomerAddresses", "Name", "Name Like '%" & searchText & "%' AND Delivery = 'Y' and s3CUSTOMER.SYSID = s3CUSTOMERADDRESSES.CUSTOMERID")
+            lsbCustName.Items.Clear()
+            lsbCustID.Items.Clear()
 
             ssql = "SELECT AccountNo, Name, s3CUSTOMER.SysID, Address1, Address2, Address3, PostCode FROM s3CUSTOMER "
             ssql &= "INNER JOIN s3CUSTOMERADDRESSES ON s3CUSTOMER.SYSID = s3CUSTOMERADDRESSES.CUSTOMERID"

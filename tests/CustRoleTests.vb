@@ -178,10 +178,10 @@ Public Class CustRoleTests
         f.bttnEditRole.PerformClick()
         Assert.Equal("Designer:Bob Baker:Builder", f.cbRoles.Text & ":" & f.cbEscStaff.Text & ":" & f.lbCustType.SelectedItem)
         Assert.Equal("BD|LS", Texts(f.chklstArea.CheckedItems))
-        ' Remove takes all of Ann's Builder defaults, whatever the role; her Retail one stays.
+        ' Remove takes Ann's Designer default for Builders; her Fitter defaults stay.
         f.bttnRemoveRole.PerformClick()
-        Assert.Equal("73", String.Join("|", Db.Rows("SELECT sysid FROM agcuststaffdefault WHERE staffid = 51").Rows.Cast(Of DataRow).Select(Function(r) r(0))))
-        Assert.Equal("Fitter:Retail", Column(f.gridviewRoles, "Job Role") & ":" & Column(f.gridviewRoles, "Customer Type"))
+        Assert.Equal("72|73", String.Join("|", Db.Rows("SELECT sysid FROM agcuststaffdefault WHERE staffid = 51 ORDER BY sysid").Rows.Cast(Of DataRow).Select(Function(r) r(0))))
+        Assert.Equal("Fitter|Fitter", Column(f.gridviewRoles, "Job Role"))
         UI.CloseMain(myMain)
     End Sub
 
