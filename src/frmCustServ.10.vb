@@ -18,7 +18,7 @@ Partial Public Class frmCustServ
                     ' and year of tomorrow's date.
                     myFilter = " AND " & mySQLDate & ">='" & Now.Month.ToString & "/01/" & Now.Year.ToString & "' AND " & mySQLDate & "<'" & Now.AddDays(1).Month.ToString & "/" & Date.DaysInMonth(Now.AddDays(1).Year, Now.AddDays(1).Month).ToString & "/" & Now.AddDays(1).Year.ToString & "'"
                 Case 1 'Previous Month
-                    myFilter = " AND " & mySQLDate & ">='" & Now.AddMonths(-1).Month.ToString & "/01/" & Now.AddMonths(-1).Year.ToString & "' AND " & mySQLDate & "<'" & Now.AddDays(1).AddMonths(-1).Month.ToString & "/" & Date.DaysInMonth(Now.AddDays(1).AddMonths(-1).Year, Now.AddDays(1).AddMonths(-1).Month).ToString & "/" & Now.AddDays(1).AddMonths(-1).Year.ToString & "'"
+                    myFilter = " AND " & mySQLDate & ">='" & Now.AddMonths(-1).Month.ToString & "/01/" & Now.AddMonths(-1).Year.ToString & "' AND " & mySQLDate & "<'" & Now.Month.ToString & "/01/" & Now.Year.ToString & "'"
                 Case 2 'This Year
                     ' Half-open range, from 01/01 of this year up to but not including 01/01 of
                     ' next year.
@@ -60,7 +60,7 @@ Partial Public Class frmCustServ
             Me.gaugeUsers.Text = myCount
 
             'users logged in
-            mySQL = "SELECT COUNT(SYSHELPDESKUSERS) AS MYCOUNT FROM agHELPDESKUSERS WHERE ((SELECT TOP (1) s3USERMOVEMENTS.STATUS FROM s3USERMOVEMENTS LEFT OUTER JOIN agHELPDESKUSERS AS agHELPDESKUSERS_1 ON s3USERMOVEMENTS.USERID = agHELPDESKUSERS_1.iUSERID WHERE(agHELPDESKUSERS.SYSHELPDESKUSERS = agHELPDESKUSERS_1.SYSHELPDESKUSERS) ORDER BY s3USERMOVEMENTS.SYSID DESC) = 'LOGIN')"
+            mySQL = "SELECT COUNT(SYSHELPDESKUSERS) AS MYCOUNT FROM agHELPDESKUSERS WHERE ((SELECT TOP (1) s3USERMOVEMENTS.STATUS FROM s3USERMOVEMENTS LEFT OUTER JOIN agHELPDESKUSERS AS agHELPDESKUSERS_1 ON s3USERMOVEMENTS.USERID = agHELPDESKUSERS_1.iUSERID WHERE(agHELPDESKUSERS.SYSHELPDESKUSERS = agHELPDESKUSERS_1.SYSHELPDESKUSERS) ORDER BY s3USERMOVEMENTS.SYSID DESC) = 'LOGIN') AND agHELPDESKUSERS.iDEPTID=" & Me.myDeptID.ToString
             myExec.CommandText = mySQL
             myExec.Connection = myDad.myOleConnection
             myCount = myExec.ExecuteScalar
@@ -147,6 +147,7 @@ Partial Public Class frmCustServ
     Private Sub comboboxTypeItem_ShowingEditor(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemCancelEventArgs) Handles comboboxTypeItem.ShowingEditor
         Try
             Dim RS As New ADODB.Recordset
+            repositorySubItem.Items.Clear()
 
             ' Lists sub-types for the department's main type held in myType.
             mySQLString = "SELECT     agHELPDESKSUB.sDESC AS SUBTYPE FROM agHELPDESKSUB LEFT OUTER JOIN agHELPDESKMAIN ON agHELPDESKSUB.iMAINID = agHELPDESKMAIN.SYSHELPDESKMAIN WHERE agHELPDESKMAIN.iDEPTID = " & myDeptID.ToString & " AND agHELPDESKMAIN.SYSHELPDESKMAIN=" & myType.ToString
@@ -156,8 +157,8 @@ Partial Public Class frmCustServ
                 If .RecordCount > 0 Then
                     .MoveFirst()
                     Do Until .EOF
-                        ' Skips names already in the list. The list is not cleared here, so
-                        ' entries added for earlier types remain.
+                        ' Skips names already in the list. The list is cleared before the query,
+                        ' so only entries for the current type remain.
                         If Not repositorySubItem.Items.Contains(.Fields("SUBTYPE").Value) Then
                             repositorySubItem.Items.Add(.Fields("SUBTYPE").Value)
                         End If
@@ -168,7 +169,7 @@ Partial Public Class frmCustServ
             End With
 
         Catch ex As Exception
-
+            cMsgBoxOK("OK", "There was an error loading the sub-types.", "Error", False, False)
         End Try
     End Sub
 
