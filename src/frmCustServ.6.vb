@@ -26,6 +26,8 @@ Partial Public Class frmCustServ
     Inherits DevExpress.XtraEditors.XtraForm
 
     Private Sub PopulateFilters()
+        Dim myCon As New ADODB.Recordset
+        Dim myCon2 As ADODB.Recordset = Nothing
         Try
             'setup any filter features
             'clear repository combos so that they are nice and clean, and teh list is empty for use.
@@ -68,7 +70,6 @@ Partial Public Class frmCustServ
             frmCust.comboboxStatus.Properties.Items.Clear()
             frmCust.memoexAdd.EditValue = ""
             'repopulate Request From (as Contact) from Staff Table
-            Dim myCon As New ADODB.Recordset
             mySQLString = "SELECT s3STAFF.SYSID, s3STAFF.FORENAME, s3STAFF.SURNAME, " _
             & "s3STAFF.ENABLED, s3STAFF.USERID, s3STAFF.DEPARTMENT FROM s3STAFF WHERE ENABLED='True' " _
             & "ORDER BY s3STAFF.SURNAME, s3STAFF.FORENAME"
@@ -221,7 +222,7 @@ Partial Public Class frmCustServ
                              "FROM agHELPDESKMAIN RIGHT OUTER JOIN " & _
                              "agHELPDESKSUB ON agHELPDESKMAIN.SYSHELPDESKMAIN = agHELPDESKSUB.iMAINID " & _
                              "WHERE SYSHELPDESKMAIN=" & myCon.Fields("SYSHELPDESKMAIN").Value.ToString
-                        Dim myCon2 As New ADODB.Recordset
+                        myCon2 = New ADODB.Recordset
                         myCon2.Open(strSQL, myDad.myConnection, ADODB.CursorTypeEnum.adOpenKeyset)
                         If myCon2.RecordCount > 0 Then
                             myCon2.MoveFirst()
@@ -241,11 +242,14 @@ Partial Public Class frmCustServ
         Catch ex As Exception
             ' An error stops the rebuild where it is, so the lists cleared above may be left
             ' partly filled.
+            If (CInt(myCon.State) And CInt(ADODB.ObjectStateEnum.adStateOpen)) <> 0 Then myCon.Close()
+            If myCon2 IsNot Nothing AndAlso (CInt(myCon2.State) And CInt(ADODB.ObjectStateEnum.adStateOpen)) <> 0 Then myCon2.Close()
             cMsgBoxOK("OK", "There was an error populating the filters.", "Error", False, False)
         End Try
     End Sub
 
     Private Sub GetDoNotIncludeID()
+        Dim Tempset As ADODB.Recordset = Nothing
         Try
             ' Starts as a single space so callers can append the clause to a query unchanged when
             ' nothing is excluded.
@@ -253,7 +257,7 @@ Partial Public Class frmCustServ
             ' When cancelled jobs are to be shown, the clause stays blank and no status is
             ' filtered out.
             If ChkShowCancelled.EditValue = False Then
-                Dim Tempset As New ADODB.Recordset
+                Tempset = New ADODB.Recordset
                 Dim SQLSTR As String = "select SYSHELPDESKSTATUS from agHELPDESKSTATUS where DONOTINCLUDE = 'True'"
                 Tempset.ActiveConnection = myDad.myConnection
                 Tempset.Open(SQLSTR)
@@ -272,6 +276,7 @@ Partial Public Class frmCustServ
             ' Throws away any partly built clause, so on failure every job is shown, including
             ' cancelled ones.
             DoNotIncludeSQLStr = " "
+            If Tempset IsNot Nothing AndAlso (CInt(Tempset.State) And CInt(ADODB.ObjectStateEnum.adStateOpen)) <> 0 Then Tempset.Close()
         End Try
     End Sub
 
