@@ -182,17 +182,17 @@ Partial Public Class frmCustServ
                             For K = 0 To myGrid.Columns.Count - 1
                                 If K = myGrid.Columns.Count - 1 Then
                                     Try
-                                        ' The value is read from the DataRow at the column's
-                                        ' VisibleIndex. A hidden column has -1, and a DBNull
-                                        ' cannot be trimmed. Both cases throw and are written as "
-                                        ' -- ", so one bad cell does not stop the row.
-                                        sColumns = sColumns + Trim(myRow(myGrid.Columns(K).VisibleIndex))
+                                        ' The value is read from the DataRow by the column's
+                                        ' FieldName. A DBNull cannot be trimmed, so it throws
+                                        ' and is written as " -- ", so one bad cell does not
+                                        ' stop the row.
+                                        sColumns = sColumns + RtfEscape(Trim(myRow(myGrid.Columns(K).FieldName)))
                                     Catch x5 As Exception
                                         sColumns = sColumns + " -- "
                                     End Try
                                 Else
                                     Try
-                                        sColumns = sColumns + Trim(myRow(myGrid.Columns(K).VisibleIndex)) + ", "
+                                        sColumns = sColumns + RtfEscape(Trim(myRow(myGrid.Columns(K).FieldName))) + ", "
                                     Catch x6 As Exception
                                         sColumns = sColumns + " -- , "
                                     End Try
@@ -218,7 +218,7 @@ Partial Public Class frmCustServ
 
                             ' Line breaks in the notes become \par so they show as separate lines
                             ' in the file.
-                            myNoteOut = myNotes.Replace(Environment.NewLine, RTFLINEBREAK)
+                            myNoteOut = RtfEscape(myNotes).Replace(Environment.NewLine, RTFLINEBREAK)
                             myNoteOut = myNoteOut + RTFLINEBREAK + RTFLINEBREAK
 
                             RTF = RTF + myNoteOut
@@ -242,6 +242,10 @@ Partial Public Class frmCustServ
             End Try
         End If
     End Sub
+
+    Private Function RtfEscape(ByVal sText As String) As String
+        Return sText.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}")
+    End Function
 #End Region
 #Region "Repository Search functions"
     Private Sub RepoCloseUp(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.CloseUpEventArgs)
@@ -346,10 +350,10 @@ Partial Public Class frmCustServ
                         iRow1 = 0
                         iRow2 = 0
                         myData2 = New DataTable("Comparison Job")
-                        ' The comparison set is every job except the current id. The score added
-                        ' for this id therefore counts the subject job's matches against all the
-                        ' other jobs, and this costs one query per job.
-                        Dim sCompareSQL As String = "SELECT agHELPDESKMAIN.sDESC AS DESCMAIN, agHELPDESKMAIN.sTYPE, agHELPDESKSUB.sDESC AS DESCSUB, agHELPDESKJOBS.*, agHELPDESKJOBINFO.sTEXT FROM agHELPDESKJOBINFO RIGHT OUTER JOIN agHELPDESKSUB ON agHELPDESKJOBINFO.iTYPEID = agHELPDESKSUB.SYSHELPDESKSUB RIGHT OUTER JOIN agHELPDESKJOBS ON agHELPDESKJOBINFO.iJOBINFOID = agHELPDESKJOBS.iJOBINFOID LEFT OUTER JOIN agHELPDESKMAIN ON agHELPDESKSUB.iMAINID = agHELPDESKMAIN.SYSHELPDESKMAIN WHERE agHELPDESKJOBS.SYSHELPDESKJOBS <>" + myRs.Fields("SYSHELPDESKJOBS").Value.ToString
+                        ' The comparison set is the job with the current id. The score added
+                        ' for this id therefore counts the subject job's matches against that
+                        ' job, and this costs one query per job.
+                        Dim sCompareSQL As String = "SELECT agHELPDESKMAIN.sDESC AS DESCMAIN, agHELPDESKMAIN.sTYPE, agHELPDESKSUB.sDESC AS DESCSUB, agHELPDESKJOBS.*, agHELPDESKJOBINFO.sTEXT FROM agHELPDESKJOBINFO RIGHT OUTER JOIN agHELPDESKSUB ON agHELPDESKJOBINFO.iTYPEID = agHELPDESKSUB.SYSHELPDESKSUB RIGHT OUTER JOIN agHELPDESKJOBS ON agHELPDESKJOBINFO.iJOBINFOID = agHELPDESKJOBS.iJOBINFOID LEFT OUTER JOIN agHELPDESKMAIN ON agHELPDESKSUB.iMAINID = agHELPDESKMAIN.SYSHELPDESKMAIN WHERE agHELPDESKJOBS.SYSHELPDESKJOBS =" + myRs.Fields("SYSHELPDESKJOBS").Value.ToString
                         myData3 = New OleDb.OleDbDataAdapter(sCompareSQL, myDad.myOleConnection)
                         myData3.Fill(myData2)
                         For iRow1 = 0 To myData.Rows.Count - 1
@@ -359,7 +363,7 @@ Partial Public Class frmCustServ
                                 ' A pair scores one point for the same main type. When the
                                 ' subject's type is "Text", the free text must also match;
                                 ' otherwise the sub-type description must match.
-                                If dRow1("DESCMAIN") = FixNull(dRow2("DESCMAIN")) Then
+                                If FixNull(dRow1("DESCMAIN")) = FixNull(dRow2("DESCMAIN")) Then
                                     If FixNull(dRow1("sTYPE")) = "Text" Then
                                         If FixNull(dRow1("sTEXT")) = FixNull(dRow2("sTEXT")) Then
                                             iCounter = iCounter + 1
@@ -411,7 +415,8 @@ Partial Public Class frmCustServ
                     End If
                 Next
                 ' The list is appended with "and", so filters already set on the jobs form still
-                ' apply and repeated use narrows the list.
+                ' apply and repeated use narrows the list. With no similar job the list is empty.
+                If sFilterString = "" Then sFilterString = " (1=0) "
                 myForm.myJobsFilter = myForm.myJobsFilter + " and  " + sFilterString + "  "
                 myForm.frmCustServJobs_Load()
                 myForm.gridJobs.RefreshDataSource()

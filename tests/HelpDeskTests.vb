@@ -234,6 +234,13 @@ Public Class HelpDeskTests
         Assert.Equal("2", JobNos(myJobs))
         f.bttnFilterJobs.PerformClick()
         Assert.Equal("5,2,1", JobNos(myJobs))
+        ' Find Similar keeps the jobs like the focused one: job 5 has no category and is like
+        ' itself alone.
+        myJobs.gridviewJobs.FocusedRowHandle = 0
+        Dim iUnexpected As Integer = UI.Unexpected.Count
+        f.bttnFindSimilar.PerformClick()
+        Assert.Equal("5", JobNos(myJobs))
+        Assert.Equal(iUnexpected, UI.Unexpected.Count)
         UI.CloseMain(myMain)
     End Sub
 
