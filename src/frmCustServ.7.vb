@@ -340,27 +340,24 @@ Partial Public Class frmCustServ
     Private Sub bttnThisMonth_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bttnThisMonth.ItemClick
         Cursor.Current = Cursors.WaitCursor
         blnDateClick = True
-        ' The text is day/month/year, so it parses as intended only where the current culture
-        ' reads the day first. DaysInMonth supplies the last day, for example 28 or 29 for
-        ' February.
-        dateToNotNull.EditValue = System.DateTime.DaysInMonth(Now.Year, (Now.Month)).ToString & "/" & (Now.Month).ToString & "/" & Now.Year.ToString
+        ' DaysInMonth supplies the last day, for example 28 or 29 for February.
+        dateToNotNull.EditValue = New System.DateTime(Now.Year, Now.Month, System.DateTime.DaysInMonth(Now.Year, Now.Month))
         blnDateClick = False
-        dateFromNotNull.EditValue = "01" & "/" & Now.Month.ToString & "/" & Now.Year.ToString
+        dateFromNotNull.EditValue = New System.DateTime(Now.Year, Now.Month, 1)
     End Sub
 
     Private Sub bttnThisYear_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bttnThisYear.ItemClick
         blnDateClick = True
-        ' December always has 31 days, so this yields 31.
-        dateToNotNull.EditValue = System.DateTime.DaysInMonth(Now.Year, 12).ToString & "/12/" & Now.Year.ToString
+        dateToNotNull.EditValue = New System.DateTime(Now.Year, 12, 31)
         blnDateClick = False
-        dateFromNotNull.EditValue = "01" & "/01/" & Now.Year.ToString
+        dateFromNotNull.EditValue = New System.DateTime(Now.Year, 1, 1)
     End Sub
 
     Private Sub bttnLastYear_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bttnLastYear.ItemClick
         blnDateClick = True
-        dateToNotNull.EditValue = System.DateTime.DaysInMonth(Now.Year, 12).ToString & "/12/" & Now.AddYears(-1).Year.ToString
+        dateToNotNull.EditValue = New System.DateTime(Now.Year - 1, 12, 31)
         blnDateClick = False
-        dateFromNotNull.EditValue = "01" & "/01/" & Now.AddYears(-1).Year.ToString
+        dateFromNotNull.EditValue = New System.DateTime(Now.Year - 1, 1, 1)
 
     End Sub
 

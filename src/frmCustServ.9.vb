@@ -22,7 +22,7 @@ Partial Public Class frmCustServ
                 comboBoxRibbonCust.EditValue = Nothing
                 dateEditFrom.EditValue = Nothing
                 dateEditTo.EditValue = Nothing
-                frmCustServJobs.memoNotes.Text = ""
+                If tpJobs.Controls.Count > 0 Then CType(tpJobs.Controls(0), frmCustServJobs).memoNotes.Text = ""
                 blnbttnGiven.Caption = "Given To"
                 myGivenOp = "="
                 blnbttnStatus.Caption = "Status is not"
@@ -171,11 +171,11 @@ Partial Public Class frmCustServ
                         frmManage.myMum = Me
                         frmManage.myDeptID = myDeptID
                         frmManage.myChartType = "Line"
-                        ' Both dates are day/month/year strings with the month unpadded. In
-                        ' February 2024 these give "29/2/2024" and "01/2/2024": DaysInMonth
-                        ' supplies the last day, and the first day is written as "01".
-                        dateToNotNull.EditValue = System.DateTime.DaysInMonth(Now.Year, Now.Month).ToString & "/" & Now.Month.ToString & "/" & Now.Year.ToString
-                        dateFromNotNull.EditValue = "01/" & Now.Month.ToString & "/" & Now.Year.ToString
+                        ' Both dates are Date values in the current month. In February 2024
+                        ' these give 29 Feb 2024 and 1 Feb 2024: DaysInMonth supplies the
+                        ' last day, and the first day is day 1.
+                        dateToNotNull.EditValue = New System.DateTime(Now.Year, Now.Month, System.DateTime.DaysInMonth(Now.Year, Now.Month))
+                        dateFromNotNull.EditValue = New System.DateTime(Now.Year, Now.Month, 1)
                         ' The management dates are set only when the page is first built. Later
                         ' visits call Reload and keep whatever dates are then held.
                         frmManage.myDateFrom = dateFromNotNull.EditValue
