@@ -283,9 +283,9 @@ Public Class frmCustServManagement
     ''' MoveFirst raises, and the Catch leaves a single space so the concatenation still works.
     ''' </summary>
     Private Sub GetDoNotIncludeID()
+        Dim myRec As New ADODB.Recordset
         Try
             DoNotIncludeSQLStr = " "
-            Dim myRec As New ADODB.Recordset
             Dim mySql As String
             mySql = "select SYSHELPDESKSTATUS from agHELPDESKSTATUS where DONOTINCLUDE = 'True'"
             myRec.ActiveConnection = myDad.myConnection
@@ -300,6 +300,7 @@ Public Class frmCustServManagement
         Catch ex As Exception
             DoNotIncludeSQLStr = " "
         Finally
+            If myRec.State <> ADODB.ObjectStateEnum.adStateClosed Then myRec.Close()
 
 
         End Try
@@ -366,10 +367,10 @@ Public Class frmCustServManagement
                     ' overdue of 8 gives 25, shown as "025.00%".
                     myOver = (myTotalOver / myTotal) * 100
                 End If
-                ' This query bounds the range with <= myDateTo, not with < myDateTo plus one day
-                ' as the queries above do. Its count is divided by myTotalComp, which used the
-                ' wider bound.
-                mySqlString = "SELECT * FROM agHELPDESKJOBS WHERE iASSIGNEDTO=" & arrDeptUsers(iAloop).SYSID.ToString & " AND iSTATUS=" & myCompSYSID.ToString & " AND " & strDate & " >='" & Format(myDateFrom, "MM/dd/yyyy") & "' AND " & strDate & " <='" & Format(myDateTo, "MM/dd/yyyy") & "' AND sNOTES LIKE '%Changed the EST COMP DATE%' AND iDEPTID=" & myDeptID.ToString & DoNotIncludeSQLStr
+                ' This query bounds the range with < myDateTo plus one day, as the queries
+                ' above do. Its count is divided by myTotalComp, which used the
+                ' same bound.
+                mySqlString = "SELECT * FROM agHELPDESKJOBS WHERE iASSIGNEDTO=" & arrDeptUsers(iAloop).SYSID.ToString & " AND iSTATUS=" & myCompSYSID.ToString & " AND " & strDate & " >='" & Format(myDateFrom, "MM/dd/yyyy") & "' AND " & strDate & " <'" & Format(myDate, "MM/dd/yyyy") & "' AND sNOTES LIKE '%Changed the EST COMP DATE%' AND iDEPTID=" & myDeptID.ToString & DoNotIncludeSQLStr
                 myRec.Open(mySqlString, myDad.myConnection, 1, -1)
 
                 If myTotalComp = 0 Then
@@ -888,6 +889,7 @@ Public Class frmCustServManagement
                         myRecSet.MoveNext()
                     End While
                 End If
+                myRecSet.Close()
 
             End If
 
