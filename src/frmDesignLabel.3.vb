@@ -30,6 +30,10 @@ Partial Public Class frmDesignLabel
             TextBox1 = sender
 
             TextBox1.Multiline = True
+            RemoveHandler TextBox1.KeyDown, AddressOf myTextBox_KeyDown
+            RemoveHandler TextBox1.KeyUp, AddressOf myTextBox_KeyUp
+            RemoveHandler TextBox1.MouseMove, AddressOf myTextBox_MouseMove2
+            RemoveHandler TextBox1.MouseDown, AddressOf myTextBox_MouseDown
             AddHandler TextBox1.KeyDown, AddressOf myTextBox_KeyDown
             AddHandler TextBox1.KeyUp, AddressOf myTextBox_KeyUp
             AddHandler TextBox1.MouseMove, AddressOf myTextBox_MouseMove2
@@ -43,10 +47,9 @@ Partial Public Class frmDesignLabel
                 pnlLabel.Controls.Add(TextBox1)
                 TextBox1.Location = New Point(iX, iY)
             Else
-                ' On an empty canvas the box starts 5 px inside the panel's own Location, not at
-                ' the panel origin.
-                Dim iX As Integer = pnlLabel.Location.X + 5
-                Dim iY As Integer = pnlLabel.Location.Y + 5
+                ' On an empty canvas the box starts 5 px in from the panel's top-left corner.
+                Dim iX As Integer = 5
+                Dim iY As Integer = 5
                 pnlLabel.Controls.Add(TextBox1)
                 TextBox1.Location = New Point(iX, iY)
             End If
@@ -189,6 +192,8 @@ Partial Public Class frmDesignLabel
         Do While dbReader.Read()
             cbLabels.Properties.Items.Add(dbReader("SLABELNAME"))
         Loop
+        dbReader.Close()
+        dbComm.Dispose()
         cbLabels.Text = ""
         cbLabels.SelectedIndex = 0
         getLabelTables()
@@ -223,6 +228,7 @@ Partial Public Class frmDesignLabel
                 End If
 
                 myTextBox.Location = New Point(s3GBCode.FixNullInt(dbReader("iXPos")), s3GBCode.FixNullInt(dbReader("iYPos")))
+                myTextBox.Size = New Size(s3GBCode.FixNullInt(dbReader("iWidth")), s3GBCode.FixNullInt(dbReader("iHeight")))
                 pnlLabel.Controls.Add(myTextBox)
                 AddHandler myTextBox.MouseMove, AddressOf myTextBox_MouseMove2
                 AddHandler myTextBox.KeyDown, AddressOf myTextBox_KeyDown
@@ -242,7 +248,8 @@ Partial Public Class frmDesignLabel
                     BarCodeBox.SizeMode = PictureBoxSizeMode.Zoom
 
                     BarCodeBox.Image = BarCodeImage
-                    BarCodeBox.Width = 400
+                    BarCodeBox.Width = s3GBCode.FixNullInt(dbReader("iWidth"))
+                    BarCodeBox.Height = s3GBCode.FixNullInt(dbReader("iHeight"))
 
                     BarCodeBox.Location = New Point(s3GBCode.FixNullInt(dbReader("iXPos")), s3GBCode.FixNullInt(dbReader("iYPos")))
 
