@@ -20,7 +20,7 @@ Partial Public Class frmDesignLabel
             ' the splitter position, the panel offset and the control's own position. For example,
             ' 500 - (150 + 200 + 10 + 40) gives a width of 100.
             sender.width = MousePosition.X - (myDAD.nbcMain.Width + splCLabel.SplitterPosition + pnlLabel.Location.X + sender.location.x)
-            sender.height = MousePosition.Y - (myDAD.ribsMain.Height - myDAD.PanelControl1.Location.Y + pnlLabel.Location.Y + sender.location.y)
+            sender.height = MousePosition.Y - (myDAD.ribsMain.Height + myDAD.PanelControl1.Location.Y + pnlLabel.Location.Y + sender.location.y)
         ElseIf e.Button = Windows.Forms.MouseButtons.Left Then
             sender.top = MousePosition.Y - myDAD.ribsMain.Height - myDAD.PanelControl1.Location.Y - pnlLabel.Location.Y
             sender.left = MousePosition.X - (myDAD.nbcMain.Width + splCLabel.SplitterPosition + pnlLabel.Location.X)
@@ -35,7 +35,7 @@ Partial Public Class frmDesignLabel
         ' Dragging without Shift moves it.
         If resizeKey = True And e.Button = Windows.Forms.MouseButtons.Left Then
             sender.width = MousePosition.X - (myDAD.nbcMain.Width + splCLabel.SplitterPosition + pnlLabel.Location.X + sender.location.x)
-            sender.height = MousePosition.Y - (myDAD.ribsMain.Height - myDAD.PanelControl1.Location.Y + pnlLabel.Location.Y + sender.location.y)
+            sender.height = MousePosition.Y - (myDAD.ribsMain.Height + myDAD.PanelControl1.Location.Y + pnlLabel.Location.Y + sender.location.y)
         ElseIf e.Button = Windows.Forms.MouseButtons.Left Then
             sender.top = MousePosition.Y - myDAD.ribsMain.Height - myDAD.PanelControl1.Location.Y - pnlLabel.Location.Y
             sender.left = MousePosition.X - (myDAD.nbcMain.Width + splCLabel.SplitterPosition + pnlLabel.Location.X)
@@ -115,7 +115,7 @@ Partial Public Class frmDesignLabel
 
     ''' <summary>
     ''' Draws a preview of label labelID onto grfx. Static captions and stored field values come
-    ''' first, then route and work details, then barcodes. The two flat-field queries only run when
+    ''' first, then route and work details, then barcodes. The flat-field data query only runs when
     ''' at least one stored field is defined.
     ''' </summary>
     Public Sub generatePreview(ByVal grfx As Graphics, ByRef labelID As Integer)
@@ -145,7 +145,9 @@ Partial Public Class frmDesignLabel
 
         Dim myStockLabelFont As Font
 
-        myStockLabelFont = New Font(New Font("Tahoma", 15.75, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte)), FontStyle.Bold)
+        Dim myBaseFont As New Font("Tahoma", 15.75, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
+        myStockLabelFont = New Font(myBaseFont, FontStyle.Bold)
+        myBaseFont.Dispose()
 
         While myStockLabelReader.Read()
 
@@ -196,7 +198,7 @@ Partial Public Class frmDesignLabel
                     myLabel.BackColor = Color.Transparent
                     fromArray = fieldArray(1).ToString.Split("."c)
 
-                    myLabel.Text = myStockLabelReader(idx)
+                    myLabel.Text = myStockLabelReader(idx).ToString
 
                     grfx.DrawString(myLabel.Text, myStockLabelFont, Brushes.Black, CInt(fieldArray(6)), CInt(fieldArray(5)))
                     myLabel.Width = myLabel.Text.Length * 3
@@ -207,6 +209,7 @@ Partial Public Class frmDesignLabel
             End While
 
             myStockLabelReader.Close()
+        End If
 
             ' Picks up the four tables excluded from the first query. s3ROUTESTAGES fields feed
             ' the routing text, and the rest feed the work text.
@@ -217,13 +220,18 @@ Partial Public Class frmDesignLabel
 
             Dim routeFields As String = ""
             Dim procFields As String = ""
+            Dim workX As Integer = 0, workY As Integer = 0, routeX As Integer = 0, routeY As Integer = 0
 
             While myStockLabelReader.Read()
                 If s3GBCode.FixNullBool(myStockLabelReader("bLabel")) = False Then
                     If s3GBCode.FixNull(myStockLabelReader("sTabName")) <> "S3ROUTESTAGES" Then
                         routeFields = routeFields & myStockLabelReader("sFieldName") & ","
+                        workX = CInt(myStockLabelReader("iXPos"))
+                        workY = CInt(myStockLabelReader("iYPos"))
                     Else
                         procFields = procFields & myStockLabelReader("sFieldName") & ","
+                        routeX = CInt(myStockLabelReader("iXPos"))
+                        routeY = CInt(myStockLabelReader("iYPos"))
                     End If
                 End If
 
@@ -239,8 +247,8 @@ Partial Public Class frmDesignLabel
 
                 workString = getWorkString(sourceCode, routeFields)
 
-                ' Uses whatever position fieldArray holds after the last column of the data loop.
-                grfx.DrawString(workString, myStockLabelFont, Brushes.Black, CInt(fieldArray(6)), CInt(fieldArray(5)))
+                ' Drawn at the position saved for the work fields.
+                grfx.DrawString(workString, myStockLabelFont, Brushes.Black, workX, workY)
 
             End If
 
@@ -249,14 +257,12 @@ Partial Public Class frmDesignLabel
 
                 Dim routingString As String = getRoutingString(sourceCode, procFields)
 
-                grfx.DrawString(routingString, myStockLabelFont, Brushes.Black, CInt(fieldArray(6)), CInt(fieldArray(5)))
+                grfx.DrawString(routingString, myStockLabelFont, Brushes.Black, routeX, routeY)
 
             End If
 
-        End If
-
         ' Barcodes are drawn whether or not any stored fields exist.
-        sqlCommand = "SELECT * FROM AGSTOCKLABEL WHERE BBARCODE = 'TRUE'"
+        sqlCommand = "SELECT * FROM AGSTOCKLABEL WHERE BBARCODE = 'TRUE' AND SYSLABELTABLES = " & labelID
         myStockLabelCommand.CommandText = sqlCommand
         myStockLabelReader = myStockLabelCommand.ExecuteReader
         While myStockLabelReader.Read()
@@ -268,6 +274,9 @@ Partial Public Class frmDesignLabel
             grfx.DrawImage(barCodeImage, CInt(fieldArray(6)), CInt(fieldArray(5)))
 
         End While
+
+        myStockLabelReader.Close()
+        myStockLabelFont.Dispose()
 
     End Sub
 
@@ -302,6 +311,8 @@ Partial Public Class frmDesignLabel
 
 
         End While
+
+        myStockRouteReader.Close()
 
         If myReturn <> "" Then
             ' Removes the final ", ", so "Cut, Weld, " becomes "Cut, Weld".
