@@ -61,38 +61,38 @@ Partial Public Class frmDesignLabel
                     ' sY. Only the first matching branch appends, and a cut that matches none adds
                     ' nothing.
                     If myCSWReader.Item("startX") = 0 And _
-                        myCSWReader.Item("endX") = myReader.Item("sX") And _
+                        myCSWReader.Item("endX") = myCSWReader.Item("sX") And _
                         myCSWReader.Item("startY") = 0 And _
-                        myReader.Item("endY") = 0 Then
+                        myCSWReader.Item("endY") = 0 Then
                         workString = workString & " Top:" & myCSWReader.Item("sCode")
                     ElseIf myCSWReader.Item("startX") = 0 And _
-                         myCSWReader.Item("endX") = myReader.Item("sX") And _
-                         myCSWReader.Item("startY") = myReader.Item("sY") And _
-                         myCSWReader.Item("endY") = myReader.Item("sY") Then
+                         myCSWReader.Item("endX") = myCSWReader.Item("sX") And _
+                         myCSWReader.Item("startY") = myCSWReader.Item("sY") And _
+                         myCSWReader.Item("endY") = myCSWReader.Item("sY") Then
                         workString = workString & " Bottom:" & myCSWReader.Item("sCode")
                     ElseIf myCSWReader.Item("startX") = 0 And _
                         myCSWReader.Item("endX") = 0 And _
                         myCSWReader.Item("startY") = 0 And _
-                        myCSWReader.Item("endY") = myReader.Item("sY") Then
+                        myCSWReader.Item("endY") = myCSWReader.Item("sY") Then
                         workString = workString & " Left:" & myCSWReader.Item("sCode")
-                    ElseIf myCSWReader.Item("startX") = myReader.Item("sX") And _
-                         myCSWReader.Item("endX") = myReader.Item("sX") And _
+                    ElseIf myCSWReader.Item("startX") = myCSWReader.Item("sX") And _
+                         myCSWReader.Item("endX") = myCSWReader.Item("sX") And _
                          myCSWReader.Item("startY") = 0 And _
-                         myCSWReader.Item("endY") = myReader.Item("sY") Then
+                         myCSWReader.Item("endY") = myCSWReader.Item("sY") Then
                         workString = workString & " Right:" & myCSWReader.Item("sCode")
                     ElseIf myCSWReader.Item("startX") = 0 And _
-                         myCSWReader.Item("endX") = myReader.Item("sX") And _
+                         myCSWReader.Item("endX") = myCSWReader.Item("sX") And _
                          myCSWReader.Item("startY") > 0 And _
-                         myCSWReader.Item("startY") < myReader.Item("sY") And _
+                         myCSWReader.Item("startY") < myCSWReader.Item("sY") And _
                          myCSWReader.Item("endY") = myCSWReader.Item("startY") Then
                         ' A horizontal cut across the full width. With startY = endY = 200 and
                         ' sCode "K", this adds " T:200:K".
                         workString = workString & " T:" & myCSWReader.Item("startY") & ":" & myCSWReader.Item("sCode")
                     ElseIf myCSWReader.Item("startX") > 0 And _
-                         myCSWReader.Item("startX") < myReader.Item("sX") And _
+                         myCSWReader.Item("startX") < myCSWReader.Item("sX") And _
                          myCSWReader.Item("endX") = myCSWReader.Item("startX") And _
                          myCSWReader.Item("startY") = 0 And _
-                         myCSWReader.Item("endY") = myReader.Item("sY") Then
+                         myCSWReader.Item("endY") = myCSWReader.Item("sY") Then
                         ' A vertical cut across the full height. With startX = endX = 300 and
                         ' sCode "K", this adds " L:300:K".
                         workString = workString & " L:" & myCSWReader.Item("startX") & ":" & myCSWReader.Item("sCode")
@@ -103,6 +103,7 @@ Partial Public Class frmDesignLabel
                     Next
                 End If
             End While
+            myCSWReader.Close()
         End While
         myReader.Close()
         Return workString
@@ -183,6 +184,7 @@ Partial Public Class frmDesignLabel
                     sBString = sBString & myDARFL.Item(g)
                 Next
             End While
+            myDARFL.Close()
             myBarC.DataToEncode = sBString
             bcPicture = myBarC.Picture
         End While
@@ -242,6 +244,7 @@ Partial Public Class frmDesignLabel
                 Dim bah As String = fInfo(fCount)
             Next
         End While
+        myFDReader.Close()
         Return fInfo
 
     End Function
@@ -250,6 +253,7 @@ Partial Public Class frmDesignLabel
         Dim labelID As Integer = s3GBCode.GetID("SYSLABELTABLES", "AGLABELTABLES", "SLABELNAME = '" & cbLabels.Text.Replace("'", "''") & "'", myDAD)
         Dim myGraphics As Graphics = sender.CreateGraphics()
         generatePreview(myGraphics, labelID)
+        myGraphics.Dispose()
     End Sub
 
     Private Sub rdGrpBCAdd_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdGrpBCAdd.SelectedIndexChanged
@@ -301,12 +305,12 @@ Partial Public Class frmDesignLabel
     End Sub
     Private Sub btnAddToBC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddToBC.Click
         Select Case rdGrpBCAdd.SelectedIndex
-            Case 0 And txtBarCodeText.Text <> ""
+            Case 0
                 ' Spaces are refused because saving splits the formula on spaces, so one piece of
                 ' text with a space would become two parts.
                 If txtBarCodeText.Text.Contains(" ") Then
                     s3GBCode.cMsgBoxOK("OK", "Please remove any spaces you have in the text.", "No Spaces Allowed", True, True)
-                Else
+                ElseIf txtBarCodeText.Text <> "" Then
                     txtBCFormula.Visible = True
                     btnSaveBC.Enabled = True
                     txtBCFormula.Text = txtBCFormula.Text & " " & s3GBCode.CheckString(txtBarCodeText.Text)
@@ -341,9 +345,9 @@ Partial Public Class frmDesignLabel
             Next
             If bString.Length > 0 Then bString = bString.Substring(0, bString.Length - 1)
             If bString <> "" Then
-                ' Update mode is chosen from the button caption, which lbBarCodes_Click sets. The
-                ' row to update is found by the name selected in the list.
-                If btnSaveBC.Text = "Update Bar Code" Then
+                ' Update mode is chosen from the button caption, which lbBarCodes_Click sets, while a
+                ' barcode is selected in the list. The row to update is found by the selected name.
+                If btnSaveBC.Text = "Update Bar Code" And lbBarCodes.SelectedIndex > -1 Then
                     myBCCmd.CommandText = "UPDATE AGSTOCKLABELBARCODE SET SBCNAME = ?, SBCFORMULA = ? WHERE SBCNAME = ?"
                     myBCCmd.Parameters.AddWithValue("@SBCNAME", txtBCName.Text)
                     myBCCmd.Parameters.AddWithValue("@SBCFORMULA", bString)
@@ -405,6 +409,7 @@ Partial Public Class frmDesignLabel
                 txtBCFormula.Visible = True
                 btnSaveBC.Text = "Update Bar Code"
             End While
+            myBCDR.Close()
         End If
     End Sub
 End Class
