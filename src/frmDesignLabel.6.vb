@@ -35,9 +35,9 @@ Partial Public Class frmDesignLabel
             ' gap.
             newY = myCont.location.y + myCont.height + 15
         Else
-            ' For the first box, the panel's own Location plus 5 is used as the starting point.
-            newX = pnlLabel.Location.X + 5
-            newY = pnlLabel.Location.Y + 5
+            ' For the first box, 5 pixels in from the panel's top-left corner is used as the starting point.
+            newX = 5
+            newY = 5
         End If
 
         pnlLabel.Controls.Add(myTxt)
@@ -73,6 +73,7 @@ Partial Public Class frmDesignLabel
                     If tmpArr(I).ToString <> "" Then chLBTables.Items.Add(tmpArr(I).ToString, CheckState.Unchecked)
                 Next
             Loop
+            sRdr.Close()
             getTableFields()
             txtLabName.Text = cbLabels.Text
             loadLabel(cbLabels.Text)
@@ -140,6 +141,7 @@ Partial Public Class frmDesignLabel
             Catch excpt As Exception
                 MsgBox(excpt.ToString)
             End Try
+            sRdr.Close()
         End If
     End Sub
 
@@ -284,6 +286,7 @@ Partial Public Class frmDesignLabel
                 End If
             Next
         Loop
+        sRdr.Close()
     End Sub
 
     Private Sub btnDelTable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelTable.Click
@@ -354,12 +357,12 @@ Partial Public Class frmDesignLabel
     Private Sub btnCreateLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreateLabel.Click
         Dim saveStr As String
         saveStr = "INSERT INTO AGLABELTABLES(SYSLABELTABLES,SLABELNAME,ILABELWIDTH,ILABELHEIGHT) "
-        ' Width and height must be numeric text, because CInt runs before the Try.
-        saveStr = saveStr + " VALUES (" & GetNewSeed(myDAD) & ",?," & CInt(txtLabelWidth.Text) & "," & CInt(txtLabelHeight.Text) & ")"
-
-        Dim sCmd As New OleDbCommand(saveStr, myDAD.myOleConnection)
-        sCmd.Parameters.AddWithValue("@SLABELNAME", txtLabName.Text)
         Try
+            ' Width and height must be numeric text, or CInt throws.
+            saveStr = saveStr + " VALUES (" & GetNewSeed(myDAD) & ",?," & CInt(txtLabelWidth.Text) & "," & CInt(txtLabelHeight.Text) & ")"
+
+            Dim sCmd As New OleDbCommand(saveStr, myDAD.myOleConnection)
+            sCmd.Parameters.AddWithValue("@SLABELNAME", txtLabName.Text)
             sCmd.CommandText = saveStr
             sCmd.ExecuteScalar()
             getLabels()

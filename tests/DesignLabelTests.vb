@@ -39,6 +39,13 @@ Public Class DesignLabelTests
         Dim f As frmDesignLabel = Open(myMain)
         Assert.Equal(New String() {""}, f.cbLabels.Properties.Items.Cast(Of Object).Select(Function(i) i.ToString).ToArray)
         f.txtLabName.Text = "Door label"
+        ' With the width cleared the label is refused with a message.
+        f.txtLabelWidth.Text = ""
+        UI.Answered.Clear()
+        UI.AnswerBox("OK")
+        f.btnCreateLabel.PerformClick()
+        Assert.Equal("Error creating new label.", String.Join("|", UI.Answered))
+        Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM aglabeltables"))
         f.txtLabelWidth.Text = "320"
         f.txtLabelHeight.Text = "180"
         f.btnCreateLabel.PerformClick()
