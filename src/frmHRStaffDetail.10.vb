@@ -53,8 +53,8 @@ Partial Public Class frmHRStaffDetail
             iWeekToShow = (iWeekCount / 7) + 1
 
             ' Wraps the week number into the pattern, for example with 3 pattern weeks, week 5
-            ' gives round(1.67)=2, then -6+3+5 = week 2.
-            dRetDate = Math.Round(iWeekToShow / iWeeks, 0, MidpointRounding.AwayFromZero)
+            ' gives floor((5-1)/3)+1=2, then -6+3+5 = week 2.
+            dRetDate = Math.Floor((iWeekToShow - 1) / iWeeks) + 1
             Return (-(dRetDate) * iWeeks) + iWeeks + iWeekToShow
         Else
             Return 1
@@ -115,7 +115,7 @@ Partial Public Class frmHRStaffDetail
                         'if the last updated (e.g. the past date) was done in the first quarter
                         'of the year and now is within the first quarter of the year.
                         If CDate(oLast).Month < 5 Then
-                            dFromDate = CDate("01/05/" & CDate(oLast).Year.ToString)
+                            dFromDate = CDate("01/05/" & CDate(oLast).AddYears(1).Year.ToString)
                         Else
                             dFromDate = CDate("01/05/" & CDate(oLast).AddYears(1).Year.ToString)
                         End If
@@ -179,10 +179,10 @@ Partial Public Class frmHRStaffDetail
             dDaysSinceStart = DateDiff(DateInterval.Day, dAnnLeft, Now)
             ' Under a year of service, a new starter's share is worked out instead.
             If dDaysSinceStart < DateDiff(DateInterval.Day, Now.AddYears(-1), Now) Then
-                ' When the start month equals the current month, no branch matches and this amount
-                ' stays 0.
-                Select Case dAnnLeft.Month
-                    Case Is < Now.Month
+                ' When the start month equals the current month, a start this year is worked out
+                ' with the earlier months and a start last year with the later ones.
+                Select Case If(dAnnLeft.Year < Now.Year, dAnnLeft.Month + 12, dAnnLeft.Month)
+                    Case Is <= Now.Month
                         If Now.Month >= 5 And dAnnLeft.Month < 5 Then
                             dEntitlement = 20
                         Else
