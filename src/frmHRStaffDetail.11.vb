@@ -63,6 +63,9 @@ Partial Public Class frmHRStaffDetail
                                 cMsgBoxOK("Ok", "Finishing time cannot be before start time.", "Error", False, False)
                             Else
 
+                                'Update StaffHour Field
+                                UpdateField("agHRSTAFFHOURS", "d" & UCase(Mid(sender.name, 10, 3)) & "START", "'" & Format(sender.EditValue, "HH:mm") & "'", "sSTAFFID='" & Replace(myStaffID, "'", "''") & "' AND iWEEK=" & comboWeek.SelectedItem.ToString)
+
                                 'timeLunchStart
                                 'get associated timeLunchStart
                                 timeLunch = pnlTimes.Controls("timeLunchStart" & Mid(sender.name, 10))
@@ -71,12 +74,11 @@ Partial Public Class frmHRStaffDetail
                                     'if it is before, make lunchStart equal start
                                     timeLunch.EditValue = sender.editvalue
                                 End If
-                                'Update StaffHour Field
-                                UpdateField("agHRSTAFFHOURS", "d" & UCase(Mid(sender.name, 10, 3)) & "START", "'" & Format(sender.EditValue, "HH:mm") & "'", "sSTAFFID='" & Replace(myStaffID, "'", "''") & "' AND iWEEK=" & comboWeek.SelectedItem.ToString)
                             End If
                         ' For timeFinMonday the day starts at position 8. Setting timeLunchFin's
-                        ' EditValue raises its own EditValueChanged, which checks and saves that
-                        ' editor through this handler before this save runs.
+                        ' EditValue raises its own
+                        ' EditValueChanged, which checks and saves that
+                        ' editor through this handler after this save runs.
                         Case "Fin"
                             'get associated timeStart
                             timeStart = pnlTimes.Controls("timeStart" & Mid(sender.name, 8))
@@ -85,6 +87,8 @@ Partial Public Class frmHRStaffDetail
                                 'if it is after, give error.
                                 cMsgBoxOK("Ok", "Start time cannot be after finishing time.", "Error", False, False)
                             Else
+                                'Update StaffHour Field
+                                UpdateField("agHRSTAFFHOURS", "d" & UCase(Mid(sender.name, 8, 3)) & "FIN", "'" & Format(sender.EditValue, "HH:mm") & "'", "sSTAFFID='" & Replace(myStaffID, "'", "''") & "' AND iWEEK=" & comboWeek.SelectedItem.ToString)
                                 'get associated Lunchfin
                                 timeLunchFin = pnlTimes.Controls("timeLunchFin" & Mid(sender.name, 8))
                                 'check time of timeLunchFin (must not be after finish)
@@ -92,8 +96,6 @@ Partial Public Class frmHRStaffDetail
                                     'if it is after, make timeLunchFin equal finish
                                     timeLunchFin.EditValue = sender.editvalue
                                 End If
-                                'Update StaffHour Field
-                                UpdateField("agHRSTAFFHOURS", "d" & UCase(Mid(sender.name, 8, 3)) & "FIN", "'" & Format(sender.EditValue, "HH:mm") & "'", "sSTAFFID='" & Replace(myStaffID, "'", "''") & "' AND iWEEK=" & comboWeek.SelectedItem.ToString)
                             End If
                         ' In timeLunchStartMonday the day starts at 15, and in timeLunchFinMonday
                         ' at 13. Characters 10 to 12 tell the two apart.
@@ -202,15 +204,16 @@ Partial Public Class frmHRStaffDetail
     End Sub
 
     Private Sub bttnViewUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnViewUpdate.Click
+        Dim drvGrid As DataRowView
+        ' A row must be focused. With none, GetRow gives Nothing and the handler returns
+        ' before the edit panel opens in update mode.
+        drvGrid = gridviewStaffAttendance.GetRow(gridviewStaffAttendance.FocusedRowHandle)
+        If drvGrid Is Nothing Then Exit Sub
         ' Set only here, and this button does not reset it.
         blnUpdateAttendance = True
         scrollView.Visible = False
         scrollEdit.Visible = True
 
-        Dim drvGrid As DataRowView
-        ' A row must be focused. With none, GetRow gives Nothing and the reads below throw,
-        ' because this handler has no Try.
-        drvGrid = gridviewStaffAttendance.GetRow(gridviewStaffAttendance.FocusedRowHandle)
         comboType.EditValue = drvGrid("Type")
         comboDateStart.EditValue = drvGrid("Start Date")
         comboDateEnd.EditValue = drvGrid("End Date")
