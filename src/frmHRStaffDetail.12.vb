@@ -33,7 +33,7 @@ Partial Public Class frmHRStaffDetail
             If lblEntitleLeft.Text = "0" Then
                 cMsgBoxOK("OK", "Staff Member Does Not Have Any More Leave Entitlement", "Error", False, False)
                 myError = True
-            ElseIf DateDiff(DateInterval.Day, CDate(comboDateStart.EditValue), CDate(comboDateEnd.EditValue)) > lblEntitleLeft.Text Then
+            ElseIf DateDiff(DateInterval.Day, CDate(comboDateStart.EditValue), CDate(comboDateEnd.EditValue)) + 1 > lblEntitleLeft.Text Then
                 cMsgBoxOK("OK", "Staff Member Does Not Have Enough Leave Entitlement", "Error", False, False)
                 myError = True
             End If
@@ -169,7 +169,7 @@ Partial Public Class frmHRStaffDetail
 
                 i = myRS.Fields("dSTART").Value
 
-                While i < mydate2 And i < Now()
+                While i.Date <= mydate2.Date And i < Now()
                     mydayname = Mid(i.DayOfWeek.ToString, 1, 3)
                     iWeek = GetStaffWeek(myStaffID, i)
 
@@ -199,9 +199,9 @@ Partial Public Class frmHRStaffDetail
 
             End While
 
-            myRS.Close()
-
         End If
+
+        myRS.Close()
 
         If iEntitlementUsed(0) < 0 Then
             iEntitlementUsed(0) = 0
@@ -397,7 +397,7 @@ Partial Public Class frmHRStaffDetail
 
         Try
 
-            myDept = GetDataDouble("s3STAFF", "DEPARTMENT", "STAFFID='" & myStaffID & "'")
+            myDept = Val(GetDataFieldWithValues("s3STAFF", "DEPARTMENT", "STAFFID=?", If(myStaffID, "")))
             myTrainingEvents = New Recordset
 
             mySQLString = "SELECT agHRTRAININGEVENTS.SYSHRTRAININGEVENTS, agHRTRAININGCOURSES.iPREREQ, agHRTRAININGEVENTS.iCOURSEID, agHRTRAININGCOURSES.sCOURSENAME AS [Course Name], " &
@@ -405,7 +405,7 @@ Partial Public Class frmHRStaffDetail
 "agHRTRAININGCOURSES ON " &
 "agHRTRAININGDEPTS.iTRAININGDEPTID = agHRTRAININGCOURSES.iDEPARTMENTS RIGHT OUTER JOIN " &
 "agHRTRAININGEVENTS ON agHRTRAININGCOURSES.SYSHRTRAININGCOURSES = agHRTRAININGEVENTS.iCOURSEID WHERE " &
-"(agHRTRAININGEVENTS.iPLANID IS NULL) AND agHRTRAININGEVENTS.dSTART IS NOT NULL AND agHRTRAININGEVENTS.dEND IS NOT NULL AND agHRTRAININGDEPTS.iSTAFFDEPTID = " & myDept.ToString & " OR agHRTRAININGDEPTS.iSTAFFDEPTID = 0 "
+"(agHRTRAININGEVENTS.iPLANID IS NULL) AND agHRTRAININGEVENTS.dSTART IS NOT NULL AND agHRTRAININGEVENTS.dEND IS NOT NULL AND (agHRTRAININGDEPTS.iSTAFFDEPTID = " & myDept.ToString & " OR agHRTRAININGDEPTS.iSTAFFDEPTID = 0) "
 
             arrayTrainingCourses.Clear()
             myTrainingEvents.Open(mySQLString, myDad.myConnection, CursorTypeEnum.adOpenStatic)
