@@ -85,13 +85,13 @@ Partial Public Class frmHRStaffDetail
                     pblnRecordChanged = True
                 End If
                 If txtHomePhone.Text <> "" Then
-                    If myStaffInfo.HomePhone <> CType(txtHomePhone.Text, Double) Then
+                    If Not IsNumeric(txtHomePhone.Text) OrElse myStaffInfo.HomePhone <> CType(txtHomePhone.Text, Double) Then
                         UpdateField("agHRSTAFFDETAIL", "sHOMEPHONE", "'" & txtHomePhone.Text.ToString.Replace("'", "''") & "'", "sSTAFFID='" & myStaffID.ToString & "'")
                         pblnRecordChanged = True
                     End If
                 End If
                 If txtMobilePhone.Text <> "" Then
-                    If myStaffInfo.MobilePhone <> CType(txtMobilePhone.Text, Double) Then
+                    If Not IsNumeric(txtMobilePhone.Text) OrElse myStaffInfo.MobilePhone <> CType(txtMobilePhone.Text, Double) Then
                         UpdateField("agHRSTAFFDETAIL", "sMOBILEPHONE", "'" & txtMobilePhone.Text.ToString.Replace("'", "''") & "'", "sSTAFFID='" & myStaffID.ToString & "'")
                         pblnRecordChanged = True
                     End If
@@ -239,9 +239,12 @@ Partial Public Class frmHRStaffDetail
                         myExec.CommandText = mySQLString
                         myExec.Connection = myDad.myOleConnection
                         myExec.ExecuteNonQuery()
-                        If txtDOB.EditValue Is Nothing Then
+                        If Not IsDate(txtDOB.Text) Then
                         Else
-                            mySQLString = "UPDATE agHRSTAFFDETAIL SET dDATEOFBIRTH='" & Format(txtDOB.Text, "MM/dd/yyyy") & "' WHERE sSTAFFID='" & lngStaffDetailSeed.ToString & "'"
+                            mySQLString = "UPDATE agHRSTAFFDETAIL SET dDATEOFBIRTH='" & Format(CType(txtDOB.Text, Date), "MM/dd/yyyy") & "' WHERE sSTAFFID='" & lngStaffDetailSeed.ToString & "'"
+                            myExec.CommandText = mySQLString
+                            myExec.Connection = myDad.myOleConnection
+                            myExec.ExecuteNonQuery()
                         End If
                         Dim lngNewSeed2 As Long = GetNewSeed(myDad)
                         mySQLString = "INSERT INTO agHRSTAFFHOURS (SYSHRSTAFFHOURS, sSTAFFID,iWEEK) VALUES (" & lngNewSeed2.ToString & ",'" & lngStaffDetailSeed.ToString & "',1)"

@@ -84,6 +84,17 @@ Public Class HRStaffTests
         Assert.Equal(sID, myList.tabStaff.SelectedTabPage.Name)
         Assert.Equal(1, myList.myStaffTable.Select("StaffID = '" & sID & "'").Length)
         Assert.True(myRecord.tabpageJobRole.PageEnabled)
+        ' A second member with a date of birth has it saved.
+        myList.bttnNew.PerformClick()
+        UI.Pump()
+        myRecord = myList.tabStaff.SelectedTabPage.Controls(0)
+        myRecord.txtForename.Text = "Al"
+        myRecord.txtSurname.Text = "Ames"
+        myRecord.txtDOB.Text = "15/06/1990"
+        myRecord.comboDeptGen.SelectedIndex = 1
+        myRecord.bttnApplyGeneral.PerformClick()
+        UI.Pump()
+        Assert.Equal("15/06/1990", Format(Db.Scalar("SELECT d.ddateofbirth FROM aghrstaffdetail d JOIN s3staff s ON s.staffid = d.sstaffid WHERE s.surname = 'Ames'"), "dd/MM/yyyy"))
         UI.CloseMain(myMain)
     End Sub
 
@@ -143,6 +154,9 @@ Public Class HRStaffTests
         Dim myRecord As frmHRStaffDetail = OpenRecord(OpenList(myMain), "T1")
         myRecord.tabStaffDetail.SelectedTabPage = myRecord.tabpageSicknessAndHolidays
         UI.Pump()
+        ' Update with no absence listed opens nothing; Add then saves a new one.
+        myRecord.bttnViewUpdate.PerformClick()
+        Assert.False(myRecord.scrollEdit.Visible)
         myRecord.bttnViewAdd.PerformClick()
         myRecord.comboType.EditValue = "Illness"
         myRecord.comboDateStart.EditValue = New Date(2024, 3, 4)
@@ -178,6 +192,7 @@ Public Class HRStaffTests
         UI.AnswerBox("OK")
         myRecord.bttnSaveJobRole.PerformClick()
         UI.Pump()
+        Assert.Equal(2, myRecord.gridviewSalesOutlets.RowCount)
         Dim myRow As DataRow = Db.Rows("SELECT s.role, s.division, s.cansell, d.sEMPTYPE, d.isalary, d.dstartrole, s.retailoutlet FROM s3staff s JOIN aghrstaffdetail d ON d.sstaffid = s.staffid WHERE s.staffid = 'T1'").Rows(0)
         Assert.Equal("Manager|South|True|Contract|26000|" & Format(Today, "dd/MM/yyyy"), myRow(0) & "|" & myRow(1) & "|" & myRow(2) & "|" & myRow(3) & "|" & myRow(4) & "|" & Format(myRow(5), "dd/MM/yyyy"))
         Assert.Equal("True|False", String.Join("|", Db.Rows("SELECT sdefault FROM s3staffoutlets WHERE sstaffoutletid = 50 ORDER BY soutletid").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString)))
@@ -202,6 +217,11 @@ Public Class HRStaffTests
         UI.Type(myRecord.scrollProfessional.Controls("txtQualNew"), "First Aid", Keys.Tab)
         UI.Type(myRecord.scrollProfessional.Controls("txtLevelFirst Aid"), "Level 3", Keys.Tab)
         Assert.Equal("First Aid / Level 3", Db.Scalar("SELECT ssubject || ' / ' || slevel FROM aghrstafftandd WHERE stype = 'Professional'"))
+        ' A click on the date box leaves the level box, whose rows are rebuilt under the click.
+        UI.Type(myRecord.scrollProfessional.Controls("txtLevelFirst Aid"), "Level 2", Keys.None)
+        UI.Click(myRecord.scrollProfessional.Controls("dateeditAttainFirst Aid"))
+        UI.Type(myRecord.scrollProfessional.Controls("dateeditAttainFirst Aid"), "25/12/2019", Keys.Tab)
+        Assert.Equal("Level 2 25/12/2019", Db.Scalar("SELECT slevel || ' ' || to_char(ddateattained, 'DD/MM/YYYY') FROM aghrstafftandd WHERE stype = 'Professional'"))
         CType(myRecord.scrollEducation.Controls("bttnRemoveTown School"), Button).PerformClick()
         UI.Pump()
         Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM aghrstafftandd WHERE stype = 'Education'"))
