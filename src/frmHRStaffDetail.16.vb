@@ -72,7 +72,9 @@ Partial Public Class frmHRStaffDetail
         ' The capture is scaled to the picture box size for display only; the template comes from
         ' the raw image.
         Dim bmp As New Drawing.Bitmap(myPrint, Me.picPrint.Width, Me.picPrint.Height)
+        Dim oldImage As Drawing.Image = Me.picPrint.Image
         Me.picPrint.Image = bmp
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
         Me.picPrint.Update()
 
@@ -86,7 +88,7 @@ Partial Public Class frmHRStaffDetail
         Dim lSize As Short
         Dim arr() As Byte
         Dim strTemp As String
-        Dim RS As ADODB.Recordset
+        Dim RS As ADODB.Recordset = Nothing
 
         Try
             ' ReDim arr(size) makes size+1 elements but only size-1 bytes are copied, so the last
@@ -115,6 +117,11 @@ Partial Public Class frmHRStaffDetail
             RS.Close()
         Catch ex As Exception
             cMsgBoxOK("Ok", "There was an Error Saving the File.", "Error", False, False)
+        Finally
+            If RS IsNot Nothing AndAlso (RS.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+                If RS.EditMode <> ADODB.EditModeEnum.adEditNone Then RS.CancelUpdate()
+                RS.Close()
+            End If
         End Try
 
     End Sub
@@ -146,9 +153,10 @@ Partial Public Class frmHRStaffDetail
     End Sub
 
     Private Sub bttnBarcode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnBarcode.Click
+        Dim myReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             bttnBarcode.Enabled = False
-            Dim myReport As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            myReport = New CrystalDecisions.CrystalReports.Engine.ReportDocument
             myReport.Load("\\reportserver.example\Reports\StaffLoginCard.rpt")
 
 
@@ -177,11 +185,16 @@ Partial Public Class frmHRStaffDetail
             myView.crRPT.RefreshReport()
             ' One copy, collated, with page numbers 0 and 0 meaning all pages.
             myReport.PrintToPrinter(1, True, 0, 0)
-            bttnBarcode.Enabled = True
         Catch ex As Exception
             cMsgBoxOK("OK", "There Was An Error Printing The Sign-In Barcode", "Error", False, False)
 
 
+        Finally
+            bttnBarcode.Enabled = True
+            If myReport IsNot Nothing Then
+                myReport.Close()
+                myReport.Dispose()
+            End If
         End Try
 
     End Sub
@@ -228,9 +241,9 @@ Partial Public Class frmHRStaffDetail
     End Sub
 
     Private Sub comboDateStart_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles comboDateStart.EditValueChanged
-        ' Only the day of the month is compared, so 3 January and 3 February also count as the
-        ' same day and show radioDay.
-        If CDate(comboDateStart.EditValue).Day = CDate(comboDateEnd.EditValue).Day Then
+        ' The calendar dates are compared, so radioDay shows only when both dates fall on the
+        ' same day.
+        If CDate(comboDateStart.EditValue).Date = CDate(comboDateEnd.EditValue).Date Then
             Me.radioDay.Visible = True
         Else
             Me.radioDay.Visible = False
@@ -238,7 +251,7 @@ Partial Public Class frmHRStaffDetail
     End Sub
 
     Private Sub comboDateEnd_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles comboDateEnd.EditValueChanged
-        If CDate(comboDateStart.EditValue).Day = CDate(comboDateEnd.EditValue).Day Then
+        If CDate(comboDateStart.EditValue).Date = CDate(comboDateEnd.EditValue).Date Then
             Me.radioDay.Visible = True
         Else
             Me.radioDay.Visible = False
@@ -246,9 +259,9 @@ Partial Public Class frmHRStaffDetail
     End Sub
 
     Private Sub bttnRemovePhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnRemovePhone.Click
-        ' The grid row handle is used as the table row index, so this relies on the grid listing
-        ' myPhoneTable rows in table order.
-        myPhoneTable.Rows(gridviewEPhone.FocusedRowHandle).Delete()
+        ' The focused grid row is resolved to its own data row, so sorting and deleted rows do
+        ' not shift which myPhoneTable row is removed.
+        gridviewEPhone.GetDataRow(gridviewEPhone.FocusedRowHandle).Delete()
         blnEPhoneChanged = True
     End Sub
 
@@ -382,8 +395,8 @@ Partial Public Class frmHRStaffDetail
             ' record for the staff member.
             If Me.comboWeek.Properties.Items.Count + 1 = 1 Then
                 Dim DaytoAdd As Integer = 0
-                ' The offset counts days from Monday, so Monday adds 0 and Sunday adds 6. On a
-                ' Wednesday the default start is the Friday two days later.
+                ' The offset counts days since Monday, so Monday is 0 and Sunday is 6. On a
+                ' Wednesday the default start is the Monday two days earlier.
                 Select Case Now.DayOfWeek
 
                     Case DayOfWeek.Monday
@@ -401,7 +414,7 @@ Partial Public Class frmHRStaffDetail
                     Case DayOfWeek.Sunday
                         DaytoAdd = 6
                 End Select
-                Dim myDate = Now.AddDays(DaytoAdd)
+                Dim myDate = Now.AddDays(-DaytoAdd)
                 ' A date chosen in dateWeek replaces the computed default.
                 If Not Me.dateWeek.EditValue Is Nothing Then
                     myDate = dateWeek.DateTime
@@ -411,7 +424,7 @@ Partial Public Class frmHRStaffDetail
                 myExec.Connection = myDad.myOleConnection
                 myExec.ExecuteNonQuery()
 
-                myExecString = "INSERT INTO agHRINOUT (SYSHRINOUT, sSTAFFID, bSTATUS, dTIME, dDATE) VALUES (" & GetNewSeed(myDad).ToString & ",'" & Replace(myStaffID, "'", "''") & "','OUT','" & Format(Now, "HH:mm:dd") & "','" & Format(Now, "MM/dd/yyyy") & "')"
+                myExecString = "INSERT INTO agHRINOUT (SYSHRINOUT, sSTAFFID, bSTATUS, dTIME, dDATE) VALUES (" & GetNewSeed(myDad).ToString & ",'" & Replace(myStaffID, "'", "''") & "','OUT','" & Format(Now, "HH:mm:ss") & "','" & Format(Now, "MM/dd/yyyy") & "')"
                 myExec.CommandText = myExecString
                 myExec.Connection = myDad.myOleConnection
                 myExec.ExecuteNonQuery()

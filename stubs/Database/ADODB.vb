@@ -30,6 +30,11 @@ Namespace Global.ADODB
         adStateOpen = 1
     End Enum
 
+    Public Enum EditModeEnum
+        adEditNone = 0
+        adEditInProgress = 1
+    End Enum
+
     Public Enum PositionEnum
         adPosUnknown = -1
         adPosBOF = -2
@@ -107,8 +112,8 @@ Namespace Global.ADODB
                 Return rs.CurrentRow()(ix)
             End Get
             Set(ByVal v As Object)
+                If Not rs.Changed.ContainsKey(ix) Then rs.Changed(ix) = rs.CurrentRow()(ix)
                 rs.CurrentRow()(ix) = If(v, DBNull.Value)
-                rs.Changed.Add(ix)
             End Set
         End Property
         Public Overrides Function ToString() As String
@@ -144,7 +149,7 @@ Namespace Global.ADODB
     Public Class Recordset
         Friend Result As New TSqlResult()
         Friend Hidden As Integer          ' 1 when column 0 holds the row's ctid (updatable recordsets)
-        Friend Changed As New HashSet(Of Integer)
+        Friend Changed As New Dictionary(Of Integer, Object)   ' each field set since the last Update, with its value before
         Private pos As Integer
         Private isOpen As Boolean
         Private table As String
@@ -206,6 +211,18 @@ Namespace Global.ADODB
                 Return If(isOpen, 1, 0)
             End Get
         End Property
+        Public ReadOnly Property EditMode As EditModeEnum
+            Get
+                Return If(Changed.Count > 0, EditModeEnum.adEditInProgress, EditModeEnum.adEditNone)
+            End Get
+        End Property
+        ''' <summary>Puts back the values of the fields set since the last Update.</summary>
+        Public Sub CancelUpdate()
+            For Each kv As KeyValuePair(Of Integer, Object) In Changed
+                CurrentRow()(kv.Key) = kv.Value
+            Next
+            Changed.Clear()
+        End Sub
         Public ReadOnly Property RecordCount As Integer
             Get
                 Return If(isOpen, Result.Rows.Count, -1)
@@ -252,7 +269,7 @@ Namespace Global.ADODB
             If table Is Nothing Then Throw New InvalidOperationException("The recordset is not updatable (open a single-table SELECT with adLockOptimistic).")
             Dim row As Object() = CurrentRow()
             Dim sets As New List(Of String), values As New List(Of Object)
-            For Each i As Integer In Changed
+            For Each i As Integer In Changed.Keys
                 sets.Add("""" & Result.Names(i) & """ = ?")
                 values.Add(row(i))
             Next

@@ -3,6 +3,7 @@
 Namespace Global.CrystalDecisions.CrystalReports.Engine
 
     Public Class ReportDocument
+        Implements IDisposable
         Public ReadOnly Property FileName As String = ""
         Public ReadOnly Property PrintOptions As New PrintOptions
         Public Property RecordSelectionFormula As String = ""
@@ -10,6 +11,13 @@ Namespace Global.CrystalDecisions.CrystalReports.Engine
             _FileName = filename
         End Sub
         Public Sub PrintToPrinter(ByVal nCopies As Integer, ByVal collated As Boolean, ByVal startPageN As Integer, ByVal endPageN As Integer)
+        End Sub
+        ''' <summary>Unloads the report: the document forgets its path.</summary>
+        Public Sub Close()
+            _FileName = ""
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Close()
         End Sub
     End Class
 
