@@ -154,9 +154,7 @@ Partial Public Class frmHRStaffDetail
             ' row 0 is the one going. Removing the last row leaves no default.
             If myDataRow.Item("Default") = "True" Then
                 If (myOutletTable.Rows.Count > 1) Then
-                    ' The grid row handle is used as an index into myOutletTable, which holds only
-                    ' while the grid shows the table's rows in their own order.
-                    If gridviewSalesOutlets.FocusedRowHandle <> 0 Then
+                    If myOutletTable.Rows(0) IsNot myDataRow Then
                         myOutletTable.Rows(0).Item("Default") = "True"
                     Else
                         myOutletTable.Rows(1).Item("Default") = "True"
@@ -181,13 +179,13 @@ Partial Public Class frmHRStaffDetail
             If myOutletTable.Rows(iAloop).Item("Default") = "True" Then myOutletTable.Rows(iAloop).Item("Default") = "False"
         Next
 
-        myOutletTable.Rows(gridviewSalesOutlets.FocusedRowHandle).Item("Default") = "True"
+        gridviewSalesOutlets.GetDataRow(gridviewSalesOutlets.FocusedRowHandle).Item("Default") = "True"
         gridSalesOutlets.DataSource = myOutletTable
         blnOutletsChanged = True
     End Sub
 
     Private Sub chkCodeReq_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCodeReq.CheckedChanged
-        myOutletTable.Rows(gridviewSalesOutlets.FocusedRowHandle).Item("Code Req") = chkCodeReq.Checked.ToString
+        gridviewSalesOutlets.GetDataRow(gridviewSalesOutlets.FocusedRowHandle).Item("Code Req") = chkCodeReq.Checked.ToString
         gridSalesOutlets.DataSource = myOutletTable
         blnOutletsChanged = True
     End Sub

@@ -307,7 +307,7 @@ Partial Public Class frmHRStaffDetail
 
     Private Sub bttnUpdateLevel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnUpdateLevel.Click
         Dim myrowview As DataRow = gridviewTraining.GetDataRow(gridviewTraining.FocusedRowHandle)
-        If comboCurrLvl.SelectedText <> "" Then
+        If comboCurrLvl.Text <> "" Then
             Try
                 ' A zero or null training key means there is no booked record to update.
                 If s3GBCode.FixNullDbl(myrowview("SYSHRSTAFFTRAINING")) <> 0 Then

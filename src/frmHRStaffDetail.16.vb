@@ -350,7 +350,7 @@ Partial Public Class frmHRStaffDetail
         If pnlTemplateHour.Visible Then
             ' Templates are stored as hour rows with sSTAFFID '-1' and are told apart by sDESC.
             ' iWEEK is 1-based, so it is SelectedIndex+1.
-            GetStaffTimes("sSTAFFID='-1' AND iWEEK=" & (comboWeek.SelectedIndex + 1).ToString & " AND sDESC='" & Replace(comboTemplates.SelectedText, "'", "''") & "'")
+            GetStaffTimes("sSTAFFID='-1' AND iWEEK=" & (comboWeek.SelectedIndex + 1).ToString & " AND sDESC='" & Replace(comboTemplates.Text, "'", "''") & "'")
         Else
             ' With no week selected, clear and lock the day checks so no hours can be entered
             ' against a week that does not exist.
@@ -442,7 +442,7 @@ Partial Public Class frmHRStaffDetail
             If Me.comboWeek.Properties.Items.Count <> 1 Then
                 If cMsgBox("Yes", "No", "Remove Selected Week?", "Remove Week", False, False) = 1 Then
                     ' Week 1 can never be removed while it is the only week.
-                    myExecString = "DELETE FROM agHRSTAFFHOURS WHERE sSTAFFID='" & Replace(myStaffID, "'", "''") & "' AND iWEEK=" & CInt(Me.comboWeek.SelectedText)
+                    myExecString = "DELETE FROM agHRSTAFFHOURS WHERE sSTAFFID='" & Replace(myStaffID, "'", "''") & "' AND iWEEK=" & CInt(Me.comboWeek.Text)
                     myExec.CommandText = myExecString
                     myExec.Connection = myDad.myOleConnection
                     myExec.ExecuteNonQuery()
@@ -504,8 +504,8 @@ Partial Public Class frmHRStaffDetail
     Private Sub comboTemplates_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles comboTemplates.SelectedValueChanged
         ' Rebuild the week list for the chosen template before loading that template's hours for
         ' the selected week.
-        PopWeekCombo("sSTAFFID='-1' AND sDESC='" & Replace(comboTemplates.SelectedText.ToString, "'", "''") & "'")
-        GetStaffTimes("sSTAFFID='-1' AND iWEEK=" & (comboWeek.SelectedIndex + 1).ToString & " AND sDESC='" & Replace(comboTemplates.SelectedText.ToString, "'", "''") & "'")
+        PopWeekCombo("sSTAFFID='-1' AND sDESC='" & Replace(comboTemplates.Text, "'", "''") & "'")
+        GetStaffTimes("sSTAFFID='-1' AND iWEEK=" & (comboWeek.SelectedIndex + 1).ToString & " AND sDESC='" & Replace(comboTemplates.Text, "'", "''") & "'")
     End Sub
 
 End Class

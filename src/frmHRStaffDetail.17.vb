@@ -24,13 +24,14 @@ Partial Public Class frmHRStaffDetail
 
                 ' Template rows are the rows stored under staff ID -1, picked out by their sDESC.
                 mySQLString = "SELECT  * FROM agHRSTAFFHOURS WHERE sSTAFFID='-1' " & _
-                            "AND sDESC='" & Replace(comboTemplates.SelectedText, "'", "''") & "'"
+                            "AND sDESC='" & Replace(comboTemplates.Text, "'", "''") & "'"
 
                 Dim myRst As New ADODB.Recordset
                 ' A keyset cursor is needed because RecordCount drives the loop below; a
                 ' forward-only ADODB cursor reports -1 for RecordCount, and the loop would not
                 ' run.
                 myRst.Open(mySQLString, myDad.myConnection, ADODB.CursorTypeEnum.adOpenKeyset)
+                Try
                 If myRst.RecordCount > 0 Then
 
                     myRst.MoveFirst()
@@ -149,6 +150,9 @@ Partial Public Class frmHRStaffDetail
                         myRst.MoveNext()
                     Next
                 End If
+                Finally
+                    myRst.Close()
+                End Try
 
                 ' Once the template is applied, the panels switch back to the hours view.
                 cMsgBoxOK("OK", "Template Applied Successfully", "Template Applied", False, False)
@@ -217,7 +221,6 @@ Partial Public Class frmHRStaffDetail
 
         ' Only the glyph button saves; the other buttons of the combo keep their normal behaviour.
         If e.Button.Kind = DevExpress.XtraEditors.Controls.ButtonPredefines.Glyph Then
-            Dim dt As DataTable
 
             ' The chosen level is stored in sNOTES of the Training attendance row whose name
             ' matches the focused grid row's course name.
@@ -231,10 +234,9 @@ Partial Public Class frmHRStaffDetail
             myExec.Connection = myDad.myOleConnection
             myExec.ExecuteNonQuery()
 
-            ' The grid's DataSource must be a DataTable; the level is copied into it so the grid
-            ' shows the saved value without reloading.
-            dt = gridTraining.DataSource
-            dt.Rows(gridviewTraining.FocusedRowHandle)("Level") = comboCurrLvl.Text
+            ' The level is copied into the focused row so the grid shows the saved value
+            ' without reloading.
+            gridviewTraining.GetDataRow(gridviewTraining.FocusedRowHandle)("Level") = comboCurrLvl.Text
 
         End If
     End Sub
@@ -272,10 +274,10 @@ Partial Public Class frmHRStaffDetail
     End Sub
 
     Private Sub date3rdStart_DateTimeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles date3rdStart.DateTimeChanged
-        ' The date part is formatted day-first and joined with the time, and CDate parses the
+        ' The date part is formatted year-first and joined with the time, and CDate parses the
         ' result using the current culture.
-        If CDate(Format(date3rdStart.EditValue, "dd/MM/yyyy") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")) > _
-                CDate(Format(date3rdEnd.EditValue, "dd/MM/yyyy") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss")) Then
+        If CDate(Format(date3rdStart.EditValue, "yyyy-MM-dd") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")) > _
+                CDate(Format(date3rdEnd.EditValue, "yyyy-MM-dd") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss")) Then
 
             ' Start may not pass end. A start moved later than the end is pulled back to the end.
             ' Setting these controls raises their own change handlers again.
@@ -287,8 +289,8 @@ Partial Public Class frmHRStaffDetail
         ' DateDiff by day counts calendar-day boundaries, not 24-hour spans. Start 23:00 and end
         ' 01:00 the next day gives 1, so the day choice shows; a span running onto a third day
         ' hides it.
-        If DateDiff(DateInterval.Day, CDate(Format(date3rdStart.EditValue, "dd/MM/yyyy") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")), _
-                CDate(Format(date3rdEnd.EditValue, "dd/MM/yyyy") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss"))) <= 1 Then
+        If DateDiff(DateInterval.Day, CDate(Format(date3rdStart.EditValue, "yyyy-MM-dd") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")), _
+                CDate(Format(date3rdEnd.EditValue, "yyyy-MM-dd") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss"))) <= 1 Then
             radio3rdDay.Visible = True
         Else
             radio3rdDay.Visible = False
@@ -297,8 +299,8 @@ Partial Public Class frmHRStaffDetail
     End Sub
 
     Private Sub date3rdEnd_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles date3rdEnd.EditValueChanged
-        If CDate(Format(date3rdStart.EditValue, "dd/MM/yyyy") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")) > _
-                CDate(Format(date3rdEnd.EditValue, "dd/MM/yyyy") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss")) Then
+        If CDate(Format(date3rdStart.EditValue, "yyyy-MM-dd") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")) > _
+                CDate(Format(date3rdEnd.EditValue, "yyyy-MM-dd") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss")) Then
 
             ' Here the end gives way: an end set earlier than the start is pushed forward to the
             ' start.
@@ -307,8 +309,8 @@ Partial Public Class frmHRStaffDetail
 
         End If
 
-        If DateDiff(DateInterval.Day, CDate(Format(date3rdStart.EditValue, "dd/MM/yyyy") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")), _
-               CDate(Format(date3rdEnd.EditValue, "dd/MM/yyyy") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss"))) <= 1 Then
+        If DateDiff(DateInterval.Day, CDate(Format(date3rdStart.EditValue, "yyyy-MM-dd") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")), _
+               CDate(Format(date3rdEnd.EditValue, "yyyy-MM-dd") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss"))) <= 1 Then
             radio3rdDay.Visible = True
         Else
             radio3rdDay.Visible = False
@@ -319,16 +321,16 @@ Partial Public Class frmHRStaffDetail
     Private Sub time3rdStart_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles time3rdStart.EditValueChanged
         ' A start time that takes the start past the end is pulled back to the end, as the start
         ' date handler does.
-        If CDate(Format(date3rdStart.EditValue, "dd/MM/yyyy") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")) > _
-                CDate(Format(date3rdEnd.EditValue, "dd/MM/yyyy") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss")) Then
+        If CDate(Format(date3rdStart.EditValue, "yyyy-MM-dd") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")) > _
+                CDate(Format(date3rdEnd.EditValue, "yyyy-MM-dd") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss")) Then
 
             date3rdStart.DateTime = date3rdEnd.DateTime
             time3rdStart.Time = time3rdEnd.Time
 
         End If
 
-        If DateDiff(DateInterval.Day, CDate(Format(date3rdStart.EditValue, "dd/MM/yyyy") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")), _
-          CDate(Format(date3rdEnd.EditValue, "dd/MM/yyyy") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss"))) <= 1 Then
+        If DateDiff(DateInterval.Day, CDate(Format(date3rdStart.EditValue, "yyyy-MM-dd") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")), _
+          CDate(Format(date3rdEnd.EditValue, "yyyy-MM-dd") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss"))) <= 1 Then
             radio3rdDay.Visible = True
         Else
             radio3rdDay.Visible = False

@@ -96,14 +96,14 @@ Partial Public Class frmHRStaffDetail
     Private Sub time3rdEnd_EditValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles time3rdEnd.EditValueChanged
         ' If the combined end is earlier than the combined start, the end date and time are reset
         ' to the start, so the end is never left before the start.
-        If CDate(Format(date3rdStart.EditValue, "dd/MM/yyyy") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")) > CDate(Format(date3rdEnd.EditValue, "dd/MM/yyyy") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss")) Then
+        If CDate(Format(date3rdStart.EditValue, "yyyy-MM-dd") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")) > CDate(Format(date3rdEnd.EditValue, "yyyy-MM-dd") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss")) Then
             date3rdEnd.DateTime = date3rdStart.DateTime
             time3rdEnd.Time = time3rdStart.Time
         End If
         ' DateDiff by day counts calendar-day boundaries crossed, not 24-hour spans, so a span
         ' ending on the same or the next day shows the radio, and a span reaching two days later
         ' hides it.
-        If DateDiff(DateInterval.Day, CDate(Format(date3rdStart.EditValue, "dd/MM/yyyy") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")), CDate(Format(date3rdEnd.EditValue, "dd/MM/yyyy") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss"))) <= 1 Then
+        If DateDiff(DateInterval.Day, CDate(Format(date3rdStart.EditValue, "yyyy-MM-dd") & " " & Format(time3rdStart.EditValue, "HH:mm:ss")), CDate(Format(date3rdEnd.EditValue, "yyyy-MM-dd") & " " & Format(time3rdEnd.EditValue, "HH:mm:ss"))) <= 1 Then
             'its a half day, so show the day parameter stuff
             radio3rdDay.Visible = True
         Else
