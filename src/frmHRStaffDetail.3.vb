@@ -37,7 +37,16 @@ Partial Public Class frmHRStaffDetail
         Try
 
             ' Clearing first stops a rebuild from stacking new boxes on top of old ones.
+            Dim myOldControls(myGroup.Controls.Count - 1) As System.Windows.Forms.Control
+            myGroup.Controls.CopyTo(myOldControls, 0)
             myGroup.Controls.Clear()
+            ' The rebuild runs inside a Leave of one of these boxes, while focus is still moving to
+            ' another: they are disposed once that has finished.
+            If Me.IsHandleCreated Then
+                Me.BeginInvoke(New Action(Of System.Windows.Forms.Control())(AddressOf DisposeControls), New Object() {myOldControls})
+            Else
+                DisposeControls(myOldControls)
+            End If
 
             'Qualification Type
             Dim myQualType As String = Mid(myGroup.Name, 7)
@@ -216,6 +225,8 @@ Partial Public Class frmHRStaffDetail
                 'Update record
                 Dim MyUpdateField As String = Mid(Sender.name.ToString, 4, 4)
                 Dim mySubject As String
+                Dim myValue As Object = CStr(Sender.TEXT)
+                Dim myAttained As Date
 
                 If MyUpdateField = "Qual" Then
                     ' Rows are matched by subject, staff and type, so every row with the same
@@ -228,13 +239,16 @@ Partial Public Class frmHRStaffDetail
                 Else
                     mySQLString = "UPDATE agHRSTAFFTANDD SET dDATEATTAINED=? WHERE sSUBJECT =? AND sSTAFFID=? AND sTYPE=?"
                     mySubject = Mid(Sender.NAME, 15)
+                    If Date.TryParseExact(CStr(myValue), New String() {"dd/MM/yyyy", "d/M/yyyy"}, System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, myAttained) Then
+                        myValue = myAttained
+                    End If
                 End If
                 myExec.CommandText = mySQLString
                 myExec.Connection = myDad.myOleConnection
                 myExec.Parameters.Clear()
                 ' Parameters bind by position: the new value first, then the three WHERE values in
                 ' order.
-                myExec.Parameters.AddWithValue("@VALUE", CStr(Sender.TEXT))
+                myExec.Parameters.AddWithValue("@VALUE", myValue)
                 myExec.Parameters.AddWithValue("@sSUBJECT", mySubject)
                 myExec.Parameters.AddWithValue("@sSTAFFID", myStaffID)
                 myExec.Parameters.AddWithValue("@sTYPE", CStr(Sender.TAG))
