@@ -20,7 +20,14 @@ Partial Public Class frmHRStaffDetail
 
             ' Old rows are removed first, so each rebuild starts from an empty panel and nothing
             ' stacks on earlier rows.
+            Dim oldControls(scrollEducation.Controls.Count - 1) As System.Windows.Forms.Control
+            scrollEducation.Controls.CopyTo(oldControls, 0)
             scrollEducation.Controls.Clear()
+            If Me.IsHandleCreated Then
+                Me.BeginInvoke(New Action(Of System.Windows.Forms.Control())(AddressOf DisposeControls), New Object() {oldControls})
+            Else
+                DisposeControls(oldControls)
+            End If
 
             Dim lblLabel As New DevExpress.XtraEditors.LabelControl
 
@@ -352,6 +359,12 @@ Partial Public Class frmHRStaffDetail
 
         End Try
 
+    End Sub
+
+    Private Sub DisposeControls(ByVal oldControls As System.Windows.Forms.Control())
+        For Each ctl As System.Windows.Forms.Control In oldControls
+            ctl.Dispose()
+        Next
     End Sub
 
     'Remove TRAIN AND DEVELOP ENTRY
