@@ -164,11 +164,12 @@ Partial Public Class frmHRStaffDetail
                 myExec.Connection = myDad.myOleConnection
                 ' ExecuteScalar returns the first column of the first row, so only one role is
                 ' shown even when several are assigned.
-                lblRole.Text = myExec.ExecuteScalar
+                lblRole.Text = FixNull(myExec.ExecuteScalar)
             End If
             CalcEntitleMent(myStaffID)
 
         Catch ex As Exception
+            If myRecordSet IsNot Nothing AndAlso myRecordSet.State <> ObjectStateEnum.adStateClosed Then myRecordSet.Close()
             ' Any failure in any step ends up here with one generic message, and every step after
             ' it is skipped.
             cMsgBoxOK("OK", "There Was An Error Populating The Staff Member's Information", "Error", False, False)
@@ -186,6 +187,7 @@ Partial Public Class frmHRStaffDetail
         Dim SQL As String = "SELECT a.*,b.* FROM s3STAFF a INNER JOIN s3STAFFIMAGES b ON a.SYSID=b.STAFFID where a.STAFFID='" & Replace(StaffID.ToString, "'", "''") & "';"
         myRecord.Open(SQL, myMain.myConnection, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockUnspecified)
 
+        Try
         If myRecord.RecordCount > 0 Then
 
             With myStream
@@ -199,12 +201,16 @@ Partial Public Class frmHRStaffDetail
             End With
             myStream = Nothing
 
-            Dim fs As FileStream = New FileStream(cnstFILEPATH & "newtemp.jpg", FileMode.Open, FileAccess.Read)
-            myNewImage = Image.FromStream(fs)
-            fs.Close()
+            Using fs As FileStream = New FileStream(cnstFILEPATH & "newtemp.jpg", FileMode.Open, FileAccess.Read)
+                Using tmpImage As Image = Image.FromStream(fs)
+                    myNewImage = New Bitmap(tmpImage)
+                End Using
+            End Using
 
         End If
-        myRecord.Close()
+        Finally
+            myRecord.Close()
+        End Try
         Return myNewImage
 
     End Function
@@ -217,6 +223,7 @@ Partial Public Class frmHRStaffDetail
         mySQLString = "SELECT s3STAFFOUTLETS.SYSID, s3STAFFOUTLETS.sSTAFFOUTLETID, s3STAFFOUTLETS.sOUTLETID, s3SALESOUTLETS.NAME as [Sales Outlet], s3STAFFOUTLETS.sCODEREQ as [Code Req], s3STAFFOUTLETS.sDEFAULT as [Default] FROM s3STAFFOUTLETS LEFT OUTER JOIN s3SALESOUTLETS ON s3STAFFOUTLETS.sOUTLETID = s3SALESOUTLETS.SYSID WHERE s3STAFFOUTLETS.sSTAFFOUTLETID =" & myRetID.ToString
 
         myAdaptie = New System.Data.OleDb.OleDbDataAdapter(mySQLString, myDad.myOleConnection)
+        myOutletTable.Clear()
         myAdaptie.Fill(myOutletTable)
         gridSalesOutlets.DataSource = myOutletTable
         gridviewSalesOutlets.Columns("SYSID").Visible = False

@@ -394,10 +394,11 @@ Public Class frmHRTimeAndAttendance
                 .SaveToFile("newtempPrint12345.jpg", SaveOptionsEnum.adSaveCreateOverWrite)
                 .Close()
             End With
-            Dim bytImage As FileStream = New FileStream("newtempPrint12345.jpg", FileMode.Open, FileAccess.Read)
-
-            g = System.Drawing.Image.FromStream(bytImage)
-            bytImage.Close()
+            Using bytImage As FileStream = New FileStream("newtempPrint12345.jpg", FileMode.Open, FileAccess.Read)
+                Using tmpImage As Image = System.Drawing.Image.FromStream(bytImage)
+                    g = New Bitmap(tmpImage)
+                End Using
+            End Using
         End If
         rec.Close()
 
