@@ -5,6 +5,7 @@ Partial Public Class frmHRStaffDetail
   Inherits DevExpress.XtraEditors.XtraForm
 
   Private Sub CreateAttendanceTableAndPopGrid()
+    Dim myRecordSet As New ADODB.Recordset
     Try
       Dim col As DataColumn
       Dim newRow As DataRow
@@ -71,7 +72,6 @@ Partial Public Class frmHRStaffDetail
       col.Unique = False
       myStaffAttendanceTable.Columns.Add(col)
 
-      Dim myRecordSet As New ADODB.Recordset
 
       ' Single quotes in the staff ID are doubled so an apostrophe cannot end the SQL string
       ' literal early.
@@ -160,6 +160,7 @@ Partial Public Class frmHRStaffDetail
       lblTotUnauth.Text = aryTotDays(0).ToString
 
     Catch ex As Exception
+      If (myRecordSet.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then myRecordSet.Close()
       ' Any failure shows one generic message, and the grid and calendar may be left partly
       ' filled.
       cMsgBoxOK("OK", "There Was An Error Populating The Staff Member's Attendance", "Error", False, False)
@@ -334,7 +335,9 @@ Partial Public Class frmHRStaffDetail
 
 		' The background is a flat BackColor fill, since both gradient colours are the same, inset
 		' 2 pixels from the header bounds.
-		e.Cache.FillRectangle(New LinearGradientBrush(e.Bounds, BackColor, BackColor, LinearGradientMode.Vertical), newRect)
+		Using headerBrush As New LinearGradientBrush(e.Bounds, BackColor, BackColor, LinearGradientMode.Vertical)
+			e.Cache.FillRectangle(headerBrush, newRect)
+		End Using
 
 		' For any other caption, Handled stays False and the default header is drawn over the
 		' fill.
