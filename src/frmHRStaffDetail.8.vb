@@ -120,6 +120,7 @@ Partial Public Class frmHRStaffDetail
                 blnLoading = False
 
             Catch ex As Exception
+                blnLoading = False
                 cMsgBoxOK("OK", "There Was An Error Updating Staff Hours", "Error", False, False)
             End Try
             CalcRateOfPay()
