@@ -14,6 +14,7 @@ Partial Public Class frmHRStaffDetail
     ''' doubled. Only the first matching row is read.
     ''' </summary>
     Private Sub GetStaffTimes(ByVal myWhere As String)
+        Dim AdoRs As New ADODB.Recordset
 
         Try
 
@@ -27,7 +28,6 @@ Partial Public Class frmHRStaffDetail
 
             mySQLString = "SELECT * FROM agHRSTAFFHOURS WHERE " & myWhere
 
-            Dim AdoRs As New ADODB.Recordset
             Dim myStartMon, myStartTue, myStartWed, myStartThu, myStartFri, myStartSat, myStartSun As Appointment
             Dim myEndMon, myEndTue, myEndWed, myEndThu, myEndFri, myEndSat, myEndSun As Appointment
 
@@ -284,6 +284,7 @@ Partial Public Class frmHRStaffDetail
             cMsgBoxOK("OK", "There Was An Error Populating The Times", "Error", False, False)
 
         Finally
+            If (AdoRs.State And ObjectStateEnum.adStateOpen) <> 0 Then AdoRs.Close()
             blnLoading = False
         End Try
 
