@@ -84,6 +84,7 @@ Partial Public Class frmMachineProcessList
             End While
 
         End If
+        rst.Close()
 
         ' Selecting the first machine raises SelectedIndexChanged when the index changes, which
         ' moves the hidden list to match.
@@ -123,6 +124,7 @@ Partial Public Class frmMachineProcessList
             End While
 
         End If
+        rst.Close()
         ' Selecting the first machine also triggers MachineRefreshDropdown_SelectedIndexChanged,
         ' which reloads the day plan and the cut list.
         planForSawDropDown.SelectedIndex = 0
@@ -288,6 +290,8 @@ Partial Public Class frmMachineProcessList
                 Debug.Print(ex.Message)
             End Try
 
+            If rs.State <> ObjectStateEnum.adStateClosed Then rs.Close()
+
             ' Reset outside the Try, so a failed load does not block later loads.
             loadin = False
 
@@ -342,7 +346,7 @@ Partial Public Class frmMachineProcessList
             Debug.Print(ex.Message)
         End Try
 
-        rs.Close()
+        If rs.State <> ObjectStateEnum.adStateClosed Then rs.Close()
         ' This change syncs cbmatsys, and cbmatsys then refreshes the cut list.
         Me.cbmattype.SelectedIndex = 0
     End Sub
