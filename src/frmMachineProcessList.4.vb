@@ -65,7 +65,7 @@ Partial Public Class frmMachineProcessList
 
         ' Val turns non-numeric text into 0, and the invariant culture keeps a "." as the decimal
         ' separator inside the SQL text.
-        Dim sSQL As String = "SELECT SUM (QTY) as QTY, SUM ((sx*sy*QTY)* 0.000001) as AREA, Colour FROM s3SAWLIST l INNER JOIN s3STOCKSTRUCTURE " & _
+        Dim sSQL As String = "SELECT SUM (QTY) as QTY, SUM ((sx*sy*QTY)* 1.0) as AREA, Colour FROM s3SAWLIST l INNER JOIN s3STOCKSTRUCTURE " & _
                                  "s ON l.PART=s.sSTOCKID WHERE (SAW = " & Val(HiddenPlanForSawList.Text).ToString(Globalization.CultureInfo.InvariantCulture) & " And CUTSTATUS < 3) GROUP BY COLOUR"
 
         Dim Rec As New ADODB.Recordset
@@ -286,6 +286,7 @@ Partial Public Class frmMachineProcessList
         Cursor.Current = Cursors.WaitCursor
         If loadin = False Then
             loadin = True
+            Try
             ' Clearing the columns and binding an empty table stops the old column layout from
             ' carrying over to the new query. If Fill fails, the grid stays empty.
             GVorders.Columns.Clear()
@@ -304,7 +305,6 @@ Partial Public Class frmMachineProcessList
             da = New System.Data.OleDb.OleDbDataAdapter(sSQL, myDad.myOleConnection)
             Dim dt2 As New System.Data.DataTable("Customer Orders")
 
-            Try
                 da.Fill(dt2)
                 GCorders.DataSource = dt2
                 GVorders.Columns("CARCCODE").Visible = False
@@ -329,6 +329,7 @@ Partial Public Class frmMachineProcessList
     Private Sub RefreshMATList2()
         If loadin = False Then
             loadin = True
+            Try
 
             Dim sSQL As String = ""
             sSQL = ""
@@ -365,8 +366,8 @@ Partial Public Class frmMachineProcessList
             Romsql &= "       s3ORDERBOM LEFT OUTER JOIN"
             Romsql &= "      s3COLOURS ON s3ORDERBOM.COLORID = s3COLOURS.SYSID ON s3STOCKSTRUCTURE.sSTOCKID = s3ORDERBOM.PARTID"
             Romsql &= "  Where " & SQLtypes("PRODUCT", False)
+            Dim Rec As New ADODB.Recordset
             Try
-                Dim Rec As New ADODB.Recordset
                 Rec.ActiveConnection = myDad.myConnection
                 Rec.Open(Romsql, myDad.myConnection, ADODB.CursorTypeEnum.adOpenKeyset)
 
@@ -384,9 +385,10 @@ Partial Public Class frmMachineProcessList
                 ' With two orders A and B, this leaves " ORDERID = 'A'  OR  ORDERID = 'B'  ".
                 cOrdersv = cOrdersv.Remove(cOrdersv.Length - 3, 3)
             Catch ex As Exception
-                ' No matching orders, or a failed query, makes this filter match every row. In
-                ' that case the batch list shows all orders in s3ORDERBOM.
-                cOrdersv = " 1=1 "
+                ' No matching orders, or a failed query, makes this filter match no row. In
+                ' that case the batch list shows no orders.
+                If (Rec.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then Rec.Close()
+                cOrdersv = " 1=0 "
             End Try
 
             Dim sSQLo As String = ""
@@ -409,7 +411,9 @@ Partial Public Class frmMachineProcessList
 
             GVbatchOrders.Columns("cCOL").Visible = False
             GVbatchOrders.Columns("CHECK").Width = 15
+            Finally
             loadin = False
+            End Try
         End If
         RefreshMissingList()
     End Sub

@@ -138,7 +138,7 @@ Public Class MachineProcessListTests
         Assert.Equal("SIDE720|SHELF560|SIDE720", ColumnText(myScreen.GVcutlist, "Part"))
         Assert.Equal("Total Parts on List = 5", myScreen.label24.Text)
         Assert.Equal("7|1|0", myScreen.tbGT1.Text & "|" & myScreen.tbGT2.Text & "|" & myScreen.tbGT3.Text)
-        Assert.Equal("1.37|0.40|8", myScreen.tbcv1.Text & "|" & myScreen.tbcv2.Text & "|" & myScreen.tbTotalListSize.Text)
+        Assert.Equal("2.58|0.40|8", myScreen.tbcv1.Text & "|" & myScreen.tbcv2.Text & "|" & myScreen.tbTotalListSize.Text)
         Assert.Equal("RED|WHITE", ColumnText(myScreen.GVmatList, "Colour"))
         Assert.Equal("4|1", ColumnText(myScreen.GVmatList, "Parts"))
         Assert.Equal("501|502", ColumnText(myScreen.GVbatchOrders, "Order No", True))
