@@ -225,7 +225,7 @@ Partial Public Class frmMachineProcessList
                 ' branch closes it inside its last AND term instead.
                 sSQL = sSQL & ")"
 
-                sSQL = sSQL & "     GROUP BY s3COLOURS.SYSID, s3COLOURS.cNAME, s3STOCKDESCRIPTION.sOURCODE, s3STOCKDESCRIPTION.sSTOCKID, s3STOCKSTRUCTURE.sX, "
+                sSQL = sSQL & "     GROUP BY s3COLOURS.SYSID, s3COLOURS.cNAME, s3COLOURS.cCOLOR, s3STOCKDESCRIPTION.sOURCODE, s3STOCKDESCRIPTION.sSTOCKID, s3STOCKSTRUCTURE.sX, "
                 sSQL = sSQL & "      s3STOCKSTRUCTURE.sY, s3STOCKSTRUCTURE.sZ, s3MATERIALTYPE.sDESCRIPTION, s3MATERIALTYPE.SYSID, "
                 ' Grouping by sORDERID gives one row per part, colour and range for each order,
                 ' not one total across orders.
