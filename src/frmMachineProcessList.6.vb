@@ -29,7 +29,7 @@ Partial Public Class frmMachineProcessList
                      " AND (s3ORDERTYPE.sLEVEL1=" & sTYPE & ") AND (s3ORDERTYPE.sLEVEL3=" & sORDTYPE & ")) "
 
                 sql = sql & " GROUP BY s3COLOURS.SYSID, s3COLOURS.cNAME, s3COLOURS.cCOLOR, s3STOCKDESCRIPTION.sOURCODE, s3STOCKDESCRIPTION.sSTOCKID, s3STOCKSTRUCTURE.sX, "
-                sql = sql & " s3STOCKSTRUCTURE.sY, s3STOCKSTRUCTURE.sZ, s3MATERIALTYPE.sDESCRIPTION, s3MATERIALTYPE.SYSID, " & _
+                sql = sql & " s3STOCKSTRUCTURE.sY, s3STOCKSTRUCTURE.sZ, s3MATERIALTYPE.sDESCRIPTION, s3MATERIALTYPE.SYSID " & _
                             " "
                 sql = sql & " " & _
                             " "
@@ -90,7 +90,7 @@ Partial Public Class frmMachineProcessList
                 sql = sql & " WHERE (((s3ORDERINFO.sACTDATE)<'" & sDATES & "') AND (s3ORDERS.ORDPROGRESS>=" & s3GBCode.cnstAMENDOVER & ") AND (s3ORDERS.ORDSTATUS=" & s3GBCode.cnstLIVEORDER & ") " & _
                     " AND (s3ORDERTYPE.sLEVEL1=" & sTYPE & ")) "
 
-                sql = sql & " GROUP BY s3COLOURS.SYSID, s3COLOURS.cNAME, s3COLOURS.cCOLOR, s3STOCKDESCRIPTION.sOURCODE, s3STOCKDESCRIPTION.sSTOCKID, s3STOCKSTRUCTURE.sX, "
+                sql = sql & " GROUP BY s3STOCKDESCRIPTION.sOURCODE, s3STOCKDESCRIPTION.sSTOCKID, s3STOCKSTRUCTURE.sX, "
                 sql = sql & " s3STOCKSTRUCTURE.sY, s3STOCKSTRUCTURE.sZ, s3MATERIALTYPE.sDESCRIPTION, s3MATERIALTYPE.SYSID"
                 sql = sql & " HAVING "
                 sql = sql & " "
@@ -217,6 +217,8 @@ Partial Public Class frmMachineProcessList
 
         sql = sql & " WHERE ('" & Format(Now(), "MM/dd/yyyy HH:mm:ss") & "' > sSTARTDATE) AND  ('" & Format(Now(), "MM/dd/yyyy HH:mm:ss") & "' < sENDDATE ) AND (sTYPE = 'DOWN') AND (sSYSMACHINES = '" & hiddenSawToSendList.Text.ToString & "')"
         rs.Open(sql, myDad.myConnection, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockUnspecified)
+        Dim failedRows As New System.Collections.Generic.List(Of Long)
+        Try
 
 
         If rs.RecordCount = 0 Then
@@ -251,6 +253,7 @@ Partial Public Class frmMachineProcessList
                         CMD.ExecuteScalar()
 
                     Catch ex As Exception
+                        failedRows.Add(i)
                         Try
                             t = s3GBCode.GetText("sOURCODE", "s3STOCKDESCRIPTION", "sSTOCKID=" & GVcutlist.GetRowCellValue(i, "PARTID").ToString, myDad)
                             s = s3GBCode.GetText("cNAME", "s3COLOURS", "SYSID=" & GVcutlist.GetRowCellValue(i, "COLORID").ToString, myDad)
@@ -280,6 +283,7 @@ Partial Public Class frmMachineProcessList
                         CMD.ExecuteScalar()
 
                     Catch ex As Exception
+                        failedRows.Add(i)
                         Try
                             t = s3GBCode.GetText("sOURCODE", "s3STOCKDESCRIPTION", "sSTOCKID=" & GVcutlist.GetRowCellValue(i, "PARTID").ToString, myDad)
                             s = s3GBCode.GetText("cNAME", "s3COLOURS", "SYSID=" & GVcutlist.GetRowCellValue(i, "COLORID").ToString, myDad)
@@ -296,6 +300,7 @@ Partial Public Class frmMachineProcessList
 
             Next
             For i = 0 To GVcutlist.RowCount - 1 'to do all the selected rows
+                If failedRows.Contains(i) Then Continue For
 
                 'adjust the quantities in the order bom removing the value sent this needs to go to the FIRST stage or more improvement needed.
                 'first get the right colorid then work out if you can remove the quantity or need to remove the row
@@ -318,7 +323,7 @@ Partial Public Class frmMachineProcessList
                     colorid = "-1"
                 End If
                 'first insert into batches.
-                a = "INSERT INTO s3ORDERBATCH SELECT DISTINCT ORDERID," & batchseed.ToString & "," & GVcutlist.GetRowCellValue(i, "QTY").ToString & ",0 FROM s3ORDERBOM WHERE COLORID=" & colorid & " AND PARTID=" & GVcutlist.GetRowCellValue(i, "PARTID").ToString
+                a = "INSERT INTO s3ORDERBATCH SELECT DISTINCT ORDERID," & batchseed.ToString & "," & GVcutlist.GetRowCellValue(i, "QTY").ToString & ",0 FROM s3ORDERBOM WHERE " & If(cbbatchall.Checked, "", "COLORID=" & colorid & " AND ") & "PARTID=" & GVcutlist.GetRowCellValue(i, "PARTID").ToString
 
 
                 CMD.CommandText = a
@@ -358,6 +363,7 @@ Partial Public Class frmMachineProcessList
                     Try
                         CMD.ExecuteScalar()
                     Catch ex As Exception
+                        s3GBCode.cMsgBoxOK("Ok", "Error Removing ORDER BOM data.", "Error", False, False)
 
                     End Try
                 Else
@@ -366,6 +372,7 @@ Partial Public Class frmMachineProcessList
                     Try
                         CMD.ExecuteScalar()
                     Catch ex As Exception
+                        s3GBCode.cMsgBoxOK("Ok", "Error Removing ORDER BOM data.", "Error", False, False)
 
                     End Try
                 End If
@@ -374,13 +381,15 @@ Partial Public Class frmMachineProcessList
         Else
             s3GBCode.cMsgBoxOK("Ok", "The machine is not active in the desired time frame, please send to another", "Machine Downtime", False, False)
         End If
-        rs.Close()
+        Finally
+            rs.Close()
+            Cursor.Current = Cursors.Default
+            tbsendtosaw.Enabled = True
+        End Try
         RefreshList()
 
 
         RefreshCutList()
-        Cursor.Current = Cursors.Default
-        tbsendtosaw.Enabled = True
 
 
     End Sub
