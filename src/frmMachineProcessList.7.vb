@@ -375,6 +375,7 @@ Partial Public Class frmMachineProcessList
             Dim sSQL As String
             cmSend.Connection = myDad.myOleConnection
             Dim c As Long = 0
+            Dim failedRows As New List(Of Long)
             For c = 0 To GVmissing.RowCount - 1
                 If GVmissing.GetRowCellValue(c, "CHECK") = True Then
                     sSQL = "INSERT INTO s3SAWLIST (SYSID,SAW,COLOUR,PART,MATERIAL,QTY,CUTSTATUS,DATEADDED,TIMEADDED,USERADDED,BATCHNO,BATCHSEQ,MISSING) VALUES"
@@ -393,12 +394,13 @@ Partial Public Class frmMachineProcessList
                     Try
                         cmSend.ExecuteScalar()
                     Catch ex As Exception
+                        failedRows.Add(c)
                     End Try
                 End If
             Next
             ' The deletes run as a separate pass after all inserts.
             For c = 0 To GVmissing.RowCount - 1
-                If GVmissing.GetRowCellValue(c, "CHECK") = True Then
+                If GVmissing.GetRowCellValue(c, "CHECK") = True AndAlso Not failedRows.Contains(c) Then
                     ' This removes every missing row with the same colour and part, not only the
                     ' ticked one.
                     Dim ss As String = "DELETE FROM s3ORDERMISSING WHERE COLORID=? AND PARTID=?"
@@ -414,7 +416,11 @@ Partial Public Class frmMachineProcessList
             Next
             RefreshList()
             RefreshCutList()
+            RefreshMissingList()
             btsendmissing.Enabled = True
+            If failedRows.Count > 0 Then
+                cMsgBoxOK("Ok", "Some Missing Items could not be sent and were kept.", "Send Ticked Missing", False, False)
+            End If
         Else
             cMsgBoxOK("Ok", "There are no Missing Items Ticked to Send.", "Send Ticked Missing", False, False)
         End If
