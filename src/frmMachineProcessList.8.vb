@@ -361,9 +361,8 @@ ordercont:
         If s3GBCode.CanUserAccess(myDad, Me.Name, sender.name, myDad.UserId.ToString, False) = False Then Exit Sub
 
         If s3GBCode.cMsgBox("Yes", "No", "Are you sure", "Remove order from batch", True, False) = DialogResult.OK Then
-            ' Nothing runs unless tbremove has text, even though the order numbers come from the
-            ' rows where CHECK is True.
-            If tbremove.Text <> "" Then
+            ' The order numbers come from the rows where CHECK is True.
+            If GVbatchOrders.RowCount > 0 Then
 
                 ' need to read the orderstock and place items back in stock that
                 ' have been taken with this order
@@ -440,8 +439,8 @@ ordercont:
                                 oCmd.ExecuteScalar()
                             Catch [eRROR] As Exception
                             End Try
-                            ' Clearing tbremove here does not stop the loop, because it was tested
-                            ' only once before the loop began.
+                            ' Clearing tbremove here does not stop the loop, because the loop
+                            ' does not depend on it.
                             tbremove.Text = ""
                         Else
                             tbremove.Text = ""

@@ -197,6 +197,22 @@ Public Class MachineProcessListTests
     End Sub
 
     <Fact>
+    Public Sub SendWithBatchAllBatchesEachOrder()
+        NewData()
+        AddBom()
+        Dim myMain As frmBellerophon = UI.StartMain()
+        Dim myScreen As frmMachineProcessList = OpenScreen(myMain)
+        myScreen.XtraTabControl1.SelectedTabPage = myScreen.XtraTabPage3
+        UI.AnswerBox("YES")
+        UI.Click(myScreen.cbbatchall)
+        myScreen.tbsendtosaw.PerformClick()
+        UI.Pump()
+        Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM s3orderbom"))
+        Assert.Equal("501,501,502", Db.Scalar("SELECT string_agg(orderid::text, ',' ORDER BY orderid) FROM s3orderbatch"))
+        UI.CloseMain(myMain)
+    End Sub
+
+    <Fact>
     Public Sub SendToAMachineThatIsDownIsRefused()
         NewData()
         AddBom()
@@ -290,7 +306,8 @@ Public Class MachineProcessListTests
         For i As Integer = 0 To myView.RowCount - 1
             myView.SetRowCellValue(i, "CHECK", True)
         Next
-        myScreen.tbremove.Text = "501"
+        ' An earlier removal left tbremove empty; the ticked rows still name the orders.
+        myScreen.tbremove.Text = ""
         myScreen.RemChecked.PerformClick()
         Assert.Equal(3L, Db.Scalar("SELECT COUNT(*) FROM s3orderbom"))
         AllowRemove()
