@@ -5,8 +5,8 @@ Partial Public Class frmMachineProcessList
     Private Sub btnExplodeOrders_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExplodeOrders.Click
         Dim strSQL As String
         Dim tmpMyComm As OleDbCommand
-        ' The timer stays off for the whole run and is switched back on only after the loop, so it
-        ' cannot fire while orders are being exploded.
+        ' The timer stays off for the whole run and is switched back on after the loop (or at once
+        ' when there are no orders), so it cannot fire while orders are being exploded.
         Timer1.Enabled = False
         Cursor.Current = Cursors.WaitCursor
         btnExplodeOrders.Enabled = False
@@ -20,7 +20,9 @@ Partial Public Class frmMachineProcessList
 
         If GVorders.RowCount = 0 Then
             s3GBCode.cMsgBoxOK("OK", "No orders to explode", "Explode", False, True)
-            btnExplodeOrders.Enabled = False
+            Cursor.Current = Cursors.Default
+            Timer1.Enabled = True
+            btnExplodeOrders.Enabled = True
             Exit Sub
         End If
 
