@@ -166,8 +166,8 @@ Public Class HelpDeskTests
         Dim myCombo As ComboBox = myItem.Editor
         myCombo.Focus()
         myCombo.SelectAll()
-        UI.Key(myCombo, &H100, Keys.Back)
-        UI.Key(myCombo, &H102, 8)
+        UI.SendMessage(myCombo, &H100, Keys.Back)
+        UI.SendMessage(myCombo, &H102, 8)
         UI.Pump()
     End Sub
 

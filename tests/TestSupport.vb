@@ -62,7 +62,7 @@ Public Module Db
         Dim myMain As frmBellerophon = Nothing
         ' The first call of a run makes the database anew, so it has the schema of this build.
         If Not bMadeAnew Then DropDatabase() : bMadeAnew = True
-        If CInt(Scalar0("SELECT COUNT(*) FROM pg_database WHERE datname = '" & DbName & "'")) = 0 Then
+        If CInt(ServerScalar("SELECT COUNT(*) FROM pg_database WHERE datname = '" & DbName & "'")) = 0 Then
             UI.AnswerBox("OK")
             myMain = UI.StartMain()
             UI.CloseMain(myMain)
@@ -72,7 +72,7 @@ Public Module Db
         End If
     End Sub
 
-    Private Function Scalar0(ByVal sql As String) As Object
+    Private Function ServerScalar(ByVal sql As String) As Object
         Using myConn As New NpgsqlConnection("Host=127.0.0.1;Database=postgres;Username=s3ms;Password=s3ms;Pooling=false")
             myConn.Open()
             Return New NpgsqlCommand(sql, myConn).ExecuteScalar()
@@ -125,11 +125,12 @@ Public Module UI
     End Function
 
     ''' <summary>
-    ''' Sends a key message as the message loop does: first to PreProcessControlMessage (where Tab,
-    ''' Enter and the other dialog keys are taken), then, unless taken there, to the window procedure.
+    ''' Sends a key or mouse message as the message loop does: first to PreProcessControlMessage
+    ''' (where Tab, Enter and the other dialog keys are taken), then, unless taken there, to the
+    ''' window procedure.
     ''' </summary>
-    Public Sub Key(ByVal myControl As Control, ByVal iMsg As Integer, ByVal iKey As Integer, Optional ByVal iParam As Integer = 0)
-        Dim myMessage As Message = Message.Create(myControl.Handle, iMsg, New IntPtr(iKey), New IntPtr(iParam))
+    Public Sub SendMessage(ByVal myControl As Control, ByVal iMsg As Integer, ByVal iWParam As Integer, Optional ByVal iLParam As Integer = 0)
+        Dim myMessage As Message = Message.Create(myControl.Handle, iMsg, New IntPtr(iWParam), New IntPtr(iLParam))
         If myControl.PreProcessControlMessage(myMessage) = PreProcessControlState.MessageProcessed Then Exit Sub
         GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(myControl, {myMessage})
     End Sub
@@ -140,17 +141,17 @@ Public Module UI
         myBox.SelectAll()
         Pump()
         For Each c As Char In sText
-            Key(myBox, &H102, AscW(c))
+            SendMessage(myBox, &H102, AscW(c))
         Next
-        Key(myBox, &H100, myKey)
+        SendMessage(myBox, &H100, myKey)
         Pump()
     End Sub
 
     ''' <summary>Clicks the middle of the control with the left mouse button (button down and up messages).</summary>
     Public Sub Click(ByVal myControl As Control)
         Dim iPoint As Integer = (myControl.Height \ 2) << 16 Or (myControl.Width \ 2)
-        Key(myControl, &H201, 1, iPoint)
-        Key(myControl, &H202, 0, iPoint)
+        SendMessage(myControl, &H201, 1, iPoint)
+        SendMessage(myControl, &H202, 0, iPoint)
         Pump()
     End Sub
 

@@ -66,9 +66,9 @@ Namespace Global.TSqlBridge
             If pwd IsNot Nothing Then b.Password = pwd
             Dim conn As New NpgsqlConnection(b.ConnectionString)
             conn.Open()
-            Dim key2 As String = host & ":" & port & "/" & db
+            Dim appliedKey As String = host & ":" & port & "/" & db
             SyncLock Applied
-                If db <> "postgres" AndAlso Not Applied.Contains(key2) Then
+                If db <> "postgres" AndAlso Not Applied.Contains(appliedKey) Then
                     Using cmd As New NpgsqlCommand("SELECT pg_advisory_lock(7431001)", conn)
                         cmd.ExecuteNonQuery()
                         cmd.CommandText = ReadScript()
@@ -77,7 +77,7 @@ Namespace Global.TSqlBridge
                         cmd.ExecuteNonQuery()
                     End Using
                     conn.ReloadTypes()
-                    Applied.Add(key2)
+                    Applied.Add(appliedKey)
                 End If
             End SyncLock
             Using cmd As New NpgsqlCommand("SET DateStyle = 'ISO, MDY'", conn)
@@ -182,7 +182,7 @@ Namespace Global.TSqlBridge
             Sub New(ByVal k As Char, ByVal t As String)
                 Kind = k : Text = t
             End Sub
-            Function Is_(ByVal ParamArray words() As String) As Boolean
+            Function IsAny(ByVal ParamArray words() As String) As Boolean
                 If Kind <> "w"c AndAlso Kind <> "p"c Then Return False
                 For Each w As String In words
                     If String.Equals(Text, w, StringComparison.OrdinalIgnoreCase) Then Return True
@@ -254,17 +254,17 @@ Namespace Global.TSqlBridge
         End Function
 
         ' Index of the next / previous significant token (not space or comment), or -1.
-        Private Shared Function Nx(ByVal t As List(Of Tok), ByVal i As Integer) As Integer
+        Private Shared Function NextToken(ByVal t As List(Of Tok), ByVal i As Integer) As Integer
             i += 1
             While i < t.Count AndAlso (t(i).Kind = "_"c OrElse t(i).Kind = "c"c) : i += 1 : End While
             Return If(i < t.Count, i, -1)
         End Function
-        Private Shared Function Pv(ByVal t As List(Of Tok), ByVal i As Integer) As Integer
+        Private Shared Function PreviousToken(ByVal t As List(Of Tok), ByVal i As Integer) As Integer
             i -= 1
             While i >= 0 AndAlso (t(i).Kind = "_"c OrElse t(i).Kind = "c"c) : i -= 1 : End While
             Return i
         End Function
-        Private Shared Function Tk(ByVal t As List(Of Tok), ByVal i As Integer) As Tok
+        Private Shared Function TokenAt(ByVal t As List(Of Tok), ByVal i As Integer) As Tok
             Return If(i >= 0 AndAlso i < t.Count, t(i), New Tok("x"c, ""))
         End Function
         ' Blanks tokens a..b (inclusive).
@@ -277,8 +277,8 @@ Namespace Global.TSqlBridge
         Private Shared Function CloseOf(ByVal t As List(Of Tok), ByVal i As Integer) As Integer
             Dim d As Integer = 0
             For k As Integer = i To t.Count - 1
-                If t(k).Is_("(") Then d += 1
-                If t(k).Is_(")") Then d -= 1 : If d = 0 Then Return k
+                If t(k).IsAny("(") Then d += 1
+                If t(k).IsAny(")") Then d -= 1 : If d = 0 Then Return k
             Next
             Return t.Count - 1
         End Function
@@ -295,42 +295,42 @@ Namespace Global.TSqlBridge
         Public Shared Function Translate(ByVal sql As String, Optional ByVal conn As NpgsqlConnection = Nothing) As List(Of String)
             Dim t As List(Of Tok) = Tokenize(Regex.Replace(If(sql, ""), "^\s*GO\s*;?\s*$", ";", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
             Dim dateCols As HashSet(Of String) = Nothing
-            Dim pn As Integer = 0
+            Dim paramNumber As Integer = 0
 
             ' Rules that look at single tokens and their neighbours.
             For i As Integer = 0 To t.Count - 1
                 Dim a As Tok = t(i)
                 ' N'...' -> '...'
-                If a.Kind = "w"c AndAlso a.Text.ToUpperInvariant() = "N" AndAlso Tk(t, i + 1).Kind = "s"c Then Blank(t, i, i) : a.Kind = "_"c
+                If a.Kind = "w"c AndAlso a.Text.ToUpperInvariant() = "N" AndAlso TokenAt(t, i + 1).Kind = "s"c Then Blank(t, i, i) : a.Kind = "_"c
                 If a.Kind = "w"c Then
                     Dim w As String = a.Text.ToLowerInvariant()
-                    If w = "dbo" AndAlso Tk(t, i + 1).Text = "." Then
+                    If w = "dbo" AndAlso TokenAt(t, i + 1).Text = "." Then
                         Blank(t, i, i + 1)
-                        If Tk(t, i - 1).Text = "." AndAlso Tk(t, i - 2).Kind = "w"c Then Blank(t, i - 2, i - 1) ' s3ms.dbo.x
-                    ElseIf w = "information_schema" AndAlso Tk(t, i + 1).Text = "." Then
+                        If TokenAt(t, i - 1).Text = "." AndAlso TokenAt(t, i - 2).Kind = "w"c Then Blank(t, i - 2, i - 1) ' s3ms.dbo.x
+                    ElseIf w = "information_schema" AndAlso TokenAt(t, i + 1).Text = "." Then
                         t(i) = New Tok("w"c, "tsql_information_schema")
                     ElseIf w = "@@identity" Then
                         t(i) = New Tok("w"c, "lastval()")
                     ElseIf w = "scope_identity" Then
                         t(i) = New Tok("w"c, "lastval")
-                    ElseIf w = "with" AndAlso Tk(t, Nx(t, i)).Is_("(") AndAlso Tk(t, Nx(t, Nx(t, i))).Is_("nolock") Then
-                        Blank(t, i, CloseOf(t, Nx(t, i)))
-                    ElseIf (w = "datename" OrElse w = "datepart" OrElse w = "dateadd" OrElse w = "datediff") AndAlso Tk(t, Nx(t, i)).Is_("(") Then
-                        Dim k As Integer = Nx(t, Nx(t, i))
-                        If Tk(t, k).Kind = "w"c Then t(k) = New Tok("s"c, "'" & t(k).Text.ToLowerInvariant() & "'")
-                    ElseIf w = "as" AndAlso Tk(t, Nx(t, i)).Kind = "s"c Then
+                    ElseIf w = "with" AndAlso TokenAt(t, NextToken(t, i)).IsAny("(") AndAlso TokenAt(t, NextToken(t, NextToken(t, i))).IsAny("nolock") Then
+                        Blank(t, i, CloseOf(t, NextToken(t, i)))
+                    ElseIf (w = "datename" OrElse w = "datepart" OrElse w = "dateadd" OrElse w = "datediff") AndAlso TokenAt(t, NextToken(t, i)).IsAny("(") Then
+                        Dim k As Integer = NextToken(t, NextToken(t, i))
+                        If TokenAt(t, k).Kind = "w"c Then t(k) = New Tok("s"c, "'" & t(k).Text.ToLowerInvariant() & "'")
+                    ElseIf w = "as" AndAlso TokenAt(t, NextToken(t, i)).Kind = "s"c Then
                         ' AS 'alias' -> AS alias
-                        Dim k As Integer = Nx(t, i)
+                        Dim k As Integer = NextToken(t, i)
                         t(k) = New Tok("w"c, Ident(t(k).Text.Substring(1, t(k).Text.Length - 2).Replace("''", "'")))
-                    ElseIf w = "as" AndAlso TypeMap.ContainsKey(Tk(t, Nx(t, i)).Text) Then
+                    ElseIf w = "as" AndAlso TypeMap.ContainsKey(TokenAt(t, NextToken(t, i)).Text) Then
                         ' CAST(x AS type) -> CAST(x AS pgtype)
-                        Dim k As Integer = Nx(t, i), e As Integer = k
-                        If Tk(t, Nx(t, k)).Is_("(") Then e = CloseOf(t, Nx(t, k))
-                        If Tk(t, Nx(t, e)).Is_(")") Then MapType(t, k)
+                        Dim k As Integer = NextToken(t, i), e As Integer = k
+                        If TokenAt(t, NextToken(t, k)).IsAny("(") Then e = CloseOf(t, NextToken(t, k))
+                        If TokenAt(t, NextToken(t, e)).IsAny(")") Then MapType(t, k)
                     End If
                 ElseIf a.Kind = "p"c AndAlso a.Text = "?" Then
-                    pn += 1
-                    t(i) = New Tok("w"c, "@p" & pn)
+                    paramNumber += 1
+                    t(i) = New Tok("w"c, "@p" & paramNumber)
                 ElseIf a.Kind = "s"c AndAlso IsOrderByItem(t, i) Then
                     t(i) = New Tok("w"c, Ident(a.Text.Substring(1, a.Text.Length - 2).Replace("''", "'")))
                 End If
@@ -341,9 +341,9 @@ Namespace Global.TSqlBridge
             While i2 + 1 < t.Count
                 i2 += 1
                 Dim i As Integer = i2
-                If Not t(i).Is_("top") OrElse Not Tk(t, Pv(t, i)).Is_("select", "distinct", "all") Then Continue While
-                Dim k As Integer = Nx(t, i), count As String, last As Integer
-                If Tk(t, k).Is_("(") Then
+                If Not t(i).IsAny("top") OrElse Not TokenAt(t, PreviousToken(t, i)).IsAny("select", "distinct", "all") Then Continue While
+                Dim k As Integer = NextToken(t, i), count As String, last As Integer
+                If TokenAt(t, k).IsAny("(") Then
                     last = CloseOf(t, k)
                     Dim sb As New StringBuilder()
                     For m As Integer = k + 1 To last - 1 : sb.Append(t(m).Text) : Next
@@ -351,16 +351,16 @@ Namespace Global.TSqlBridge
                 Else
                     count = t(k).Text : last = k
                 End If
-                If Tk(t, Nx(t, last)).Is_("percent") Then
-                    Blank(t, i, Nx(t, last))
+                If TokenAt(t, NextToken(t, last)).IsAny("percent") Then
+                    Blank(t, i, NextToken(t, last))
                     Continue While
                 End If
                 Blank(t, i, last)
                 Dim d As Integer = 0, at As Integer = t.Count
                 For m As Integer = last + 1 To t.Count - 1
-                    If t(m).Is_("(") Then d += 1
-                    If t(m).Is_(")") Then d -= 1
-                    If d < 0 OrElse (d = 0 AndAlso t(m).Is_(";")) Then at = m : Exit For
+                    If t(m).IsAny("(") Then d += 1
+                    If t(m).IsAny(")") Then d -= 1
+                    If d < 0 OrElse (d = 0 AndAlso t(m).IsAny(";")) Then at = m : Exit For
                 Next
                 t.Insert(at, New Tok("w"c, " LIMIT " & count & " "))
             End While
@@ -368,14 +368,14 @@ Namespace Global.TSqlBridge
             ' Split into statements at top-level ";" and finish each one.
             Dim stmts As New List(Of String), cur As New List(Of Tok), depth As Integer = 0
             For i As Integer = 0 To t.Count
-                If i = t.Count OrElse (depth = 0 AndAlso t(i).Is_(";")) Then
+                If i = t.Count OrElse (depth = 0 AndAlso t(i).IsAny(";")) Then
                     Dim s As String = FinishStatement(cur, conn, dateCols)
                     If s.Trim().Length > 0 Then stmts.Add(s)
                     cur = New List(Of Tok)
                     Continue For
                 End If
-                If t(i).Is_("(") Then depth += 1
-                If t(i).Is_(")") Then depth = Math.Max(0, depth - 1)
+                If t(i).IsAny("(") Then depth += 1
+                If t(i).IsAny(")") Then depth = Math.Max(0, depth - 1)
                 cur.Add(t(i))
             Next
             Return stmts
@@ -383,21 +383,21 @@ Namespace Global.TSqlBridge
 
         ' A string in an ORDER BY list (ORDER BY 'Parts' DESC) names a column alias.
         Private Shared Function IsOrderByItem(ByVal t As List(Of Tok), ByVal i As Integer) As Boolean
-            Dim p As Integer = Pv(t, i)
-            If Not Tk(t, p).Is_("by", ",") Then Return False
-            If Not (Nx(t, i) < 0 OrElse Tk(t, Nx(t, i)).Is_("asc", "desc", ",", ")", ";")) Then Return False
+            Dim p As Integer = PreviousToken(t, i)
+            If Not TokenAt(t, p).IsAny("by", ",") Then Return False
+            If Not (NextToken(t, i) < 0 OrElse TokenAt(t, NextToken(t, i)).IsAny("asc", "desc", ",", ")", ";")) Then Return False
             Dim d As Integer = 0
             While p >= 0
-                If t(p).Is_(")") Then d += 1
-                If t(p).Is_("(") Then
+                If t(p).IsAny(")") Then d += 1
+                If t(p).IsAny("(") Then
                     If d = 0 Then Return False
                     d -= 1
                 End If
                 If d = 0 Then
-                    If t(p).Is_("by") Then Return Tk(t, Pv(t, p)).Is_("order")
-                    If t(p).Is_("select", "from", "where", "values", "set", "having", "on") Then Return False
+                    If t(p).IsAny("by") Then Return TokenAt(t, PreviousToken(t, p)).IsAny("order")
+                    If t(p).IsAny("select", "from", "where", "values", "set", "having", "on") Then Return False
                 End If
-                p = Pv(t, p)
+                p = PreviousToken(t, p)
             End While
             Return False
         End Function
@@ -407,11 +407,11 @@ Namespace Global.TSqlBridge
             t(k) = New Tok("w"c, pg)
             ' Lengths are dropped where the PostgreSQL type takes none (citext, bytea, ...).
             If "citext bytea float8 boolean timestamp integer smallint bigint uuid real".Contains(pg) AndAlso Not pg.Contains("(") Then
-                Dim o As Integer = Nx(t, k)
-                If Tk(t, o).Is_("(") Then Blank(t, o, CloseOf(t, o))
+                Dim o As Integer = NextToken(t, k)
+                If TokenAt(t, o).IsAny("(") Then Blank(t, o, CloseOf(t, o))
             ElseIf pg.Contains("(") Then
-                Dim o As Integer = Nx(t, k)
-                If Tk(t, o).Is_("(") Then Blank(t, o, CloseOf(t, o))
+                Dim o As Integer = NextToken(t, k)
+                If TokenAt(t, o).IsAny("(") Then Blank(t, o, CloseOf(t, o))
             End If
         End Sub
 
@@ -419,20 +419,20 @@ Namespace Global.TSqlBridge
         Private Shared ReadOnly TimeThenDate As New Regex("^'\s*(\d{1,2}:\d{2}(:\d{2}(\.\d+)?)?)\s+(\d{1,2}/\d{1,2}/\d{2,4})\s*'$")
 
         Private Shared Function FinishStatement(ByVal t As List(Of Tok), ByVal conn As NpgsqlConnection, ByRef dateCols As HashSet(Of String)) As String
-            Dim f As Integer = Nx(t, -1)
+            Dim f As Integer = NextToken(t, -1)
             If f < 0 Then Return ""
-            Dim first As Tok = t(f), second As Tok = Tk(t, Nx(t, f))
+            Dim first As Tok = t(f), second As Tok = TokenAt(t, NextToken(t, f))
             ' SET ANSI_NULLS ON, SET NOCOUNT ON, SET DATEFORMAT mdy, USE db: session settings of SQL Server.
-            If first.Is_("use") Then Return ""
-            If first.Is_("set") AndAlso Not Tk(t, Nx(t, Nx(t, f))).Is_("=") Then Return ""
+            If first.IsAny("use") Then Return ""
+            If first.IsAny("set") AndAlso Not TokenAt(t, NextToken(t, NextToken(t, f))).IsAny("=") Then Return ""
 
-            If first.Is_("create", "drop") AndAlso second.Is_("database") Then
-                Dim k As Integer = Nx(t, Nx(t, f))
-                If first.Is_("drop") Then Return "DROP DATABASE IF EXISTS " & Ident(t(k).Text.Trim(""""c))
+            If first.IsAny("create", "drop") AndAlso second.IsAny("database") Then
+                Dim k As Integer = NextToken(t, NextToken(t, f))
+                If first.IsAny("drop") Then Return "DROP DATABASE IF EXISTS " & Ident(t(k).Text.Trim(""""c))
                 Return "CREATE DATABASE " & Ident(t(k).Text.Trim(""""c))
             End If
 
-            If first.Is_("create", "alter") AndAlso second.Is_("table") Then
+            If first.IsAny("create", "alter") AndAlso second.IsAny("table") Then
                 TableDdl(t)
             ElseIf conn IsNot Nothing Then
                 DateTimeLiterals(t, conn, dateCols)
@@ -458,24 +458,24 @@ Namespace Global.TSqlBridge
                 i += 1
                 Dim a As Tok = t(i)
                 If a.Kind <> "w"c Then Continue While
-                Dim p As Tok = Tk(t, Pv(t, i))
-                If TypeMap.ContainsKey(a.Text) AndAlso p.Kind = "w"c AndAlso Not p.Is_("table", "constraint", "key", "null", "not", "add", "column", "default") Then
-                    If p.Is_("alter") Then Continue While
-                    If Tk(t, Pv(t, Pv(t, i))).Is_("column") AndAlso Tk(t, Pv(t, Pv(t, Pv(t, i)))).Is_("alter") Then
+                Dim p As Tok = TokenAt(t, PreviousToken(t, i))
+                If TypeMap.ContainsKey(a.Text) AndAlso p.Kind = "w"c AndAlso Not p.IsAny("table", "constraint", "key", "null", "not", "add", "column", "default") Then
+                    If p.IsAny("alter") Then Continue While
+                    If TokenAt(t, PreviousToken(t, PreviousToken(t, i))).IsAny("column") AndAlso TokenAt(t, PreviousToken(t, PreviousToken(t, PreviousToken(t, i)))).IsAny("alter") Then
                         t.Insert(i, New Tok("w"c, "TYPE ")) : Continue While
                     End If
                     MapType(t, i)
-                ElseIf a.Is_("identity") Then
+                ElseIf a.IsAny("identity") Then
                     Dim e As Integer = i
-                    If Tk(t, Nx(t, i)).Is_("(") Then e = CloseOf(t, Nx(t, i))
+                    If TokenAt(t, NextToken(t, i)).IsAny("(") Then e = CloseOf(t, NextToken(t, i))
                     Blank(t, i, e)
                     t(i) = New Tok("w"c, " GENERATED BY DEFAULT AS IDENTITY ")
-                ElseIf a.Is_("clustered", "nonclustered", "asc", "desc") Then
+                ElseIf a.IsAny("clustered", "nonclustered", "asc", "desc") Then
                     Blank(t, i, i)
-                ElseIf a.Is_("textimage_on", "collate") OrElse (a.Is_("on") AndAlso Tk(t, Nx(t, i)).Text.Trim(""""c).ToLowerInvariant() = "primary") Then
-                    Blank(t, i, Nx(t, i))
-                ElseIf a.Is_("with") AndAlso Tk(t, Nx(t, i)).Is_("(") Then
-                    Blank(t, i, CloseOf(t, Nx(t, i)))
+                ElseIf a.IsAny("textimage_on", "collate") OrElse (a.IsAny("on") AndAlso TokenAt(t, NextToken(t, i)).Text.Trim(""""c).ToLowerInvariant() = "primary") Then
+                    Blank(t, i, NextToken(t, i))
+                ElseIf a.IsAny("with") AndAlso TokenAt(t, NextToken(t, i)).IsAny("(") Then
+                    Blank(t, i, CloseOf(t, NextToken(t, i)))
                 End If
             End While
         End Sub
@@ -492,23 +492,23 @@ Namespace Global.TSqlBridge
             If dateCols Is Nothing Then dateCols = TimestampColumns(conn)
             Dim cols As HashSet(Of String) = dateCols
             Dim isDateCol = Function(k As Integer) As Boolean
-                                Dim x As Tok = Tk(t, k)
+                                Dim x As Tok = TokenAt(t, k)
                                 Return x.Kind = "w"c AndAlso cols.Contains(x.Text.Trim(""""c).ToLowerInvariant())
                             End Function
             Dim insertCols As List(Of String) = Nothing
             For i As Integer = 0 To t.Count - 1
                 Dim a As Tok = t(i)
                 If a.Kind <> "s"c Then Continue For
-                Dim p As Integer = Pv(t, i), n As Integer = Nx(t, i)
+                Dim p As Integer = PreviousToken(t, i), n As Integer = NextToken(t, i)
                 Dim m As Match = TimeThenDate.Match(a.Text)
-                If m.Success AndAlso Tk(t, p).Is_(cmpOps) Then
+                If m.Success AndAlso TokenAt(t, p).IsAny(cmpOps) Then
                     t(i) = New Tok("s"c, "'" & m.Groups(4).Value & " " & m.Groups(1).Value & "'")
                 ElseIf TimeOnly.IsMatch(a.Text) Then
-                    Dim hit As Boolean = (Tk(t, p).Is_(cmpOps) AndAlso isDateCol(Pv(t, p))) OrElse
-                                         (Tk(t, n).Is_(cmpOps) AndAlso isDateCol(Nx(t, n))) OrElse
+                    Dim hit As Boolean = (TokenAt(t, p).IsAny(cmpOps) AndAlso isDateCol(PreviousToken(t, p))) OrElse
+                                         (TokenAt(t, n).IsAny(cmpOps) AndAlso isDateCol(NextToken(t, n))) OrElse
                                          cols.Contains(InsertColumnFor(t, i, conn, insertCols))
                     If hit Then t(i) = New Tok("w"c, "('1900-01-01 ' || " & a.Text & ")::timestamp")
-                ElseIf a.Text = "' '" AndAlso Tk(t, p).Is_("+") AndAlso Tk(t, n).Is_("+") AndAlso isDateCol(Pv(t, p)) Then
+                ElseIf a.Text = "' '" AndAlso TokenAt(t, p).IsAny("+") AndAlso TokenAt(t, n).IsAny("+") AndAlso isDateCol(PreviousToken(t, p)) Then
                     Blank(t, i, n)
                 End If
             Next
@@ -516,20 +516,20 @@ Namespace Global.TSqlBridge
 
         ' For a value in INSERT INTO x [(c1, c2)] VALUES (v1, v2), the name of its column (lower case).
         Private Shared Function InsertColumnFor(ByVal t As List(Of Tok), ByVal i As Integer, ByVal conn As NpgsqlConnection, ByRef cols As List(Of String)) As String
-            Dim k As Integer = Nx(t, -1)
-            If Not Tk(t, k).Is_("insert") Then Return ""
-            k = Nx(t, k)
-            If Tk(t, k).Is_("into") Then k = Nx(t, k)
-            Dim table As String = Tk(t, k).Text.Trim(""""c).ToLowerInvariant()
-            k = Nx(t, k)
-            Dim listed As Boolean = Tk(t, k).Is_("(")
+            Dim k As Integer = NextToken(t, -1)
+            If Not TokenAt(t, k).IsAny("insert") Then Return ""
+            k = NextToken(t, k)
+            If TokenAt(t, k).IsAny("into") Then k = NextToken(t, k)
+            Dim table As String = TokenAt(t, k).Text.Trim(""""c).ToLowerInvariant()
+            k = NextToken(t, k)
+            Dim listed As Boolean = TokenAt(t, k).IsAny("(")
             If cols Is Nothing Then
                 cols = New List(Of String)
                 If listed Then
                     Dim m As Integer = k
-                    While m >= 0 AndAlso Not t(m).Is_(")")
+                    While m >= 0 AndAlso Not t(m).IsAny(")")
                         If t(m).Kind = "w"c Then cols.Add(t(m).Text.Trim(""""c).ToLowerInvariant())
-                        m = Nx(t, m)
+                        m = NextToken(t, m)
                     End While
                 Else
                     Using cmd As New NpgsqlCommand("SELECT lower(column_name) FROM information_schema.columns WHERE table_schema = 'public' " &
@@ -541,14 +541,14 @@ Namespace Global.TSqlBridge
                     End Using
                 End If
             End If
-            If listed Then k = Nx(t, CloseOf(t, k))
-            If Not Tk(t, k).Is_("values") Then Return ""
+            If listed Then k = NextToken(t, CloseOf(t, k))
+            If Not TokenAt(t, k).IsAny("values") Then Return ""
             ' Position of token i among the top-level values of its tuple.
             Dim d As Integer = 0, idx As Integer = 0
-            For m As Integer = Nx(t, k) To i
-                If t(m).Is_("(") Then d += 1 : If d = 1 Then idx = 0
-                If t(m).Is_(")") Then d -= 1
-                If d = 1 AndAlso t(m).Is_(",") Then idx += 1
+            For m As Integer = NextToken(t, k) To i
+                If t(m).IsAny("(") Then d += 1 : If d = 1 Then idx = 0
+                If t(m).IsAny(")") Then d -= 1
+                If d = 1 AndAlso t(m).IsAny(",") Then idx += 1
             Next
             Return If(d = 1 AndAlso idx < cols.Count, cols(idx), "")
         End Function
