@@ -51,11 +51,11 @@ Public Class frmBellerophon
         Try
             myOleConnection.Open()
         Catch ex As Exception
-            Dim myMaster As New System.Data.Common.DbConnectionStringBuilder
-            myMaster.ConnectionString = sConn
-            Dim myServer As New OleDbConnection("Provider=SQLOLEDB;" & Replace(sConn, myMaster("Initial Catalog"), "master"))
+            Dim myBuilder As New System.Data.Common.DbConnectionStringBuilder
+            myBuilder.ConnectionString = sConn
+            Dim myServer As New OleDbConnection("Provider=SQLOLEDB;" & Replace(sConn, myBuilder("Initial Catalog"), "master"))
             myServer.Open()
-            Call New OleDbCommand(String.Format(My.Resources.CreateDB, myMaster("Initial Catalog")), myServer).ExecuteNonQuery()
+            Call New OleDbCommand(String.Format(My.Resources.CreateDB, myBuilder("Initial Catalog")), myServer).ExecuteNonQuery()
             myServer.Close()
             myOleConnection.Open()
         End Try

@@ -25,10 +25,10 @@ Public Class frmHRCalendar
         For Each myPage As DevExpress.XtraTab.XtraTabPage In tabStaff.TabPages
             If myPage.Name = sPage Then tabStaff.SelectedTabPage = myPage : Exit Sub
         Next
-        Dim myPage2 As New DevExpress.XtraTab.XtraTabPage
-        myPage2.Name = sPage
-        myPage2.Text = sName
-        tabStaff.TabPages.Add(myPage2)
+        Dim myNewPage As New DevExpress.XtraTab.XtraTabPage
+        myNewPage.Name = sPage
+        myNewPage.Text = sName
+        tabStaff.TabPages.Add(myNewPage)
         Dim myRecord As New frmHRStaffDetail
         myRecord.myDad = myDad
         myRecord.myMum = Me
@@ -37,9 +37,9 @@ Public Class frmHRCalendar
         myRecord.TopLevel = False
         myRecord.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         myRecord.Dock = DockStyle.Fill
-        myPage2.Controls.Add(myRecord)
+        myNewPage.Controls.Add(myRecord)
         myRecord.Show()
-        tabStaff.SelectedTabPage = myPage2
+        tabStaff.SelectedTabPage = myNewPage
     End Sub
 
     Private Sub bttnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnNew.Click
