@@ -242,8 +242,8 @@ Partial Public Class frmCustServ
         Catch ex As Exception
             ' An error stops the rebuild where it is, so the lists cleared above may be left
             ' partly filled.
-            If (CInt(myCon.State) And CInt(ADODB.ObjectStateEnum.adStateOpen)) <> 0 Then myCon.Close()
-            If myCon2 IsNot Nothing AndAlso (CInt(myCon2.State) And CInt(ADODB.ObjectStateEnum.adStateOpen)) <> 0 Then myCon2.Close()
+            If (myCon.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then myCon.Close()
+            If myCon2 IsNot Nothing AndAlso (myCon2.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then myCon2.Close()
             cMsgBoxOK("OK", "There was an error populating the filters.", "Error", False, False)
         End Try
     End Sub
@@ -276,7 +276,7 @@ Partial Public Class frmCustServ
             ' Throws away any partly built clause, so on failure every job is shown, including
             ' cancelled ones.
             DoNotIncludeSQLStr = " "
-            If Tempset IsNot Nothing AndAlso (CInt(Tempset.State) And CInt(ADODB.ObjectStateEnum.adStateOpen)) <> 0 Then Tempset.Close()
+            If Tempset IsNot Nothing AndAlso (Tempset.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then Tempset.Close()
         End Try
     End Sub
 

@@ -524,7 +524,7 @@ Public Class frmHRTimeAndAttendance
                 "AND dSTART <'" & Format(Now, "MM/dd/yyyy HH:mm:ss") & "' AND dEND >'" & Format(Now, "MM/dd/yyyy HH:mm:ss") & "' ORDER BY sSTAFFID"
                     myExec.CommandText = mySQLString
                     myExec.Connection = myDad.myOleConnection
-                    Dim strExpectedIN As String = FixNull(myExec.ExecuteScalar).ToString
+                    Dim strExpectedIN As String = FixNull(myExec.ExecuteScalar)
                     If strExpectedIN <> "" Then
                         ' Zero-padded 24-hour HH:mm:ss strings sort in time order, so this text
                         ' comparison works as a time comparison. An expected start more than an

@@ -79,7 +79,7 @@ Namespace Global.ADODB
 
         Public ReadOnly Property State As Integer
             Get
-                Return If(Npgsql IsNot Nothing AndAlso Npgsql.State = System.Data.ConnectionState.Open, 1, 0)
+                Return If(Npgsql IsNot Nothing AndAlso Npgsql.State = System.Data.ConnectionState.Open, ObjectStateEnum.adStateOpen, ObjectStateEnum.adStateClosed)
             End Get
         End Property
 
@@ -208,7 +208,7 @@ Namespace Global.ADODB
 
         Public ReadOnly Property State As Integer
             Get
-                Return If(isOpen, 1, 0)
+                Return If(isOpen, ObjectStateEnum.adStateOpen, ObjectStateEnum.adStateClosed)
             End Get
         End Property
         Public ReadOnly Property EditMode As EditModeEnum
