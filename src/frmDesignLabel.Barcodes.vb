@@ -228,15 +228,16 @@ Partial Public Class frmDesignLabel
         myPublicImageView.Close()
     End Sub
 
-    Public Function getFieldInfo(ByVal fieldName As String) As String()
+    Public Function getFieldInfo(ByVal fieldName As String, ByVal labelID As Integer) As String()
         ' Holds fourteen slots, index 0 to 13. Slots past the row's columns stay Nothing, as do
         ' all of them when nothing matches.
         Dim fInfo(13) As String
-        ' The name is wrapped in % for a partial match, and only the first matching row is used. A
-        ' % or _ inside fieldName also acts as a wildcard.
-        Dim sSQL As String = "SELECT TOP(1)* FROM AGSTOCKLABEL WHERE SFIELDNAME LIKE ?"
+        ' The name is wrapped in % for a partial match, and only the label's first matching row is
+        ' used. A % or _ inside fieldName also acts as a wildcard.
+        Dim sSQL As String = "SELECT TOP(1)* FROM AGSTOCKLABEL WHERE SFIELDNAME LIKE ? AND SYSLABELTABLES = ?"
         Dim myFlCmd As OleDb.OleDbCommand = New OleDb.OleDbCommand(sSQL, myDAD.myOleConnection)
         myFlCmd.Parameters.AddWithValue("@SFIELDNAME", "%" & fieldName & "%")
+        myFlCmd.Parameters.AddWithValue("@SYSLABELTABLES", labelID)
         Dim myFDReader As OleDb.OleDbDataReader = myFlCmd.ExecuteReader
         While myFDReader.Read
             For fCount As Integer = 0 To myFDReader.FieldCount - 1

@@ -193,7 +193,7 @@ Partial Public Class frmDesignLabel
                 For idx = 0 To myStockLabelReader.FieldCount - 1
 
                     ' Each result column is looked up by name to find its saved position.
-                    fieldArray = getFieldInfo(myStockLabelReader.GetName(idx))
+                    fieldArray = getFieldInfo(myStockLabelReader.GetName(idx), labelID)
                     Dim myLabel As New Label
                     myLabel.BackColor = Color.Transparent
                     fromArray = fieldArray(1).ToString.Split("."c)
@@ -267,7 +267,7 @@ Partial Public Class frmDesignLabel
         myStockLabelReader = myStockLabelCommand.ExecuteReader
         While myStockLabelReader.Read()
 
-            fieldArray = getFieldInfo(myStockLabelReader("sFieldName"))
+            fieldArray = getFieldInfo(myStockLabelReader("sFieldName"), labelID)
 
             ' The barcode image is drawn at the sFieldName position, at its own size.
             Dim barCodeImage As System.Drawing.Imaging.Metafile = CType(getBarCode(myStockLabelReader("sysStockLabel"), stockSysID, sourceCode), System.Drawing.Imaging.Metafile)

@@ -202,6 +202,8 @@ Public Class DesignLabelTests
         Dim iLabel As Integer = MakeLabel("Preview label", "s3stockdescription")
         Db.Exec("INSERT INTO agstocklabelbarcode (sysstocklabelbarcode, sbcname, sbcformula) VALUES (50, 'Code bars', 'LBL,s3stockdescription.sourcode')")
         Db.Exec("INSERT INTO agstockstructure (sysid, sstockid) VALUES (1, 7)")
+        ' Another label's stock code sits elsewhere and is not drawn on this one.
+        Db.Exec("INSERT INTO agstocklabel (sysstocklabel, stabname, sfieldname, iwidth, iheight, iypos, ixpos, bbarcode, blabel, sbcformulaid, syslabeltables) VALUES (4, 'S3STOCKDESCRIPTION', 'SOURCODE', 100, 20, 150, 400, false, false, 0, 9002)")
         Db.Exec("INSERT INTO agstocklabel (sysstocklabel, stabname, sfieldname, iwidth, iheight, iypos, ixpos, bbarcode, blabel, sbcformulaid, syslabeltables) VALUES " &
                 "(1, 'Code:', 'Code:', 60, 20, 10, 10, false, true, 0, @p0), (2, 'S3STOCKDESCRIPTION', 'SOURCODE', 100, 20, 10, 200, false, false, 0, @p0), (3, 'Code bars', 'Code bars', 400, 60, 80, 10, true, false, 50, @p0)", iLabel)
         Dim myMain As frmBellerophon = UI.StartMain()
@@ -221,6 +223,7 @@ Public Class DesignLabelTests
         Assert.True(bInk(New Rectangle(200, 10, 60, 25)))
         Assert.False(bInk(New Rectangle(100, 10, 90, 25)))
         Assert.True(bInk(New Rectangle(100, 80, 100, 60)))
+        Assert.False(bInk(New Rectangle(400, 150, 100, 25)))
         ' Print Label: the PDF printer's page holds the caption and the stock code
         Dim sBefore() As String = Printer.Pdfs
         myView.Controls.OfType(Of Button).First(Function(b) b.Text = "Print Label").PerformClick()
