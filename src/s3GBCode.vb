@@ -62,7 +62,10 @@ Public Module s3GBCode
     ''' <summary>Shows a control's help, its caption, in the main window's message area.</summary>
     Public Sub ShowHelp(ByVal sForm As String, ByVal sControl As String, ByVal myDad As frmBellerophon, ByVal sText As String, ByVal myExtra As Object)
         If myDad Is Nothing Then Exit Sub
-        myDad.MyTopMenu1.pMessages.Controls.Clear()
+        ' The earlier help label is disposed, which also takes it out of the message area.
+        Do While myDad.MyTopMenu1.pMessages.Controls.Count > 0
+            myDad.MyTopMenu1.pMessages.Controls(0).Dispose()
+        Loop
         Dim myLabel As New Label
         myLabel.Dock = DockStyle.Fill
         myLabel.TextAlign = ContentAlignment.MiddleLeft
