@@ -76,8 +76,7 @@ Partial Public Class frmHRStaffDetail
                                 End If
                             End If
                         ' For timeFinMonday the day starts at position 8. Setting timeLunchFin's
-                        ' EditValue raises its own
-                        ' EditValueChanged, which checks and saves that
+                        ' EditValue raises its own EditValueChanged, which checks and saves that
                         ' editor through this handler after this save runs.
                         Case "Fin"
                             'get associated timeStart
