@@ -33,7 +33,7 @@ Partial Public Class frmHRStaffDetail
             If lblEntitleLeft.Text = "0" Then
                 cMsgBoxOK("OK", "Staff Member Does Not Have Any More Leave Entitlement", "Error", False, False)
                 myError = True
-            ElseIf DateDiff(DateInterval.Day, CDate(comboDateStart.EditValue), CDate(comboDateEnd.EditValue)) + 1 > lblEntitleLeft.Text Then
+            ElseIf DateDiff(DateInterval.Day, CDate(comboDateStart.EditValue), CDate(comboDateEnd.EditValue)) + If(radioDay.Visible AndAlso radioDay.SelectedIndex = 1, 0.5, 1) > lblEntitleLeft.Text Then
                 cMsgBoxOK("OK", "Staff Member Does Not Have Enough Leave Entitlement", "Error", False, False)
                 myError = True
             End If
