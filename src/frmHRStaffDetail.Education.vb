@@ -23,11 +23,7 @@ Partial Public Class frmHRStaffDetail
             Dim oldControls(scrollEducation.Controls.Count - 1) As System.Windows.Forms.Control
             scrollEducation.Controls.CopyTo(oldControls, 0)
             scrollEducation.Controls.Clear()
-            If Me.IsHandleCreated Then
-                Me.BeginInvoke(New Action(Of System.Windows.Forms.Control())(AddressOf DisposeControls), New Object() {oldControls})
-            Else
-                DisposeControls(oldControls)
-            End If
+            DisposeLater(oldControls)
 
             Dim lblLabel As New DevExpress.XtraEditors.LabelControl
 
@@ -359,6 +355,15 @@ Partial Public Class frmHRStaffDetail
 
         End Try
 
+    End Sub
+
+    ''' <summary>Disposes controls taken out of a panel once the event under way has finished.</summary>
+    Private Sub DisposeLater(ByVal oldControls As System.Windows.Forms.Control())
+        If Me.IsHandleCreated Then
+            Me.BeginInvoke(New Action(Of System.Windows.Forms.Control())(AddressOf DisposeControls), New Object() {oldControls})
+        Else
+            DisposeControls(oldControls)
+        End If
     End Sub
 
     Private Sub DisposeControls(ByVal oldControls As System.Windows.Forms.Control())

@@ -42,11 +42,7 @@ Partial Public Class frmHRStaffDetail
             myGroup.Controls.Clear()
             ' The rebuild runs inside a Leave of one of these boxes, while focus is still moving to
             ' another: they are disposed once that has finished.
-            If Me.IsHandleCreated Then
-                Me.BeginInvoke(New Action(Of System.Windows.Forms.Control())(AddressOf DisposeControls), New Object() {myOldControls})
-            Else
-                DisposeControls(myOldControls)
-            End If
+            DisposeLater(myOldControls)
 
             'Qualification Type
             Dim myQualType As String = Mid(myGroup.Name, 7)
