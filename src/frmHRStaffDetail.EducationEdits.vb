@@ -90,7 +90,13 @@ Partial Public Class frmHRStaffDetail
                     myExec.Parameters.AddWithValue("?", If(CStr(sender.tag), ""))
 
                 Case Else
-                    ' There is no Try here, so text that is not a date throws to the caller.
+                    ' Text that is not a date saves nothing, and the rebuild shows the stored date
+                    ' again.
+                    If Not IsDate(sender.text) Then
+                        blnTxtChanged = False
+                        Call PopEducationGroup()
+                        Exit Sub
+                    End If
                     dtAttained = CDate(sender.text)
                     strSQL = "UPDATE agHRSTAFFTANDD SET dDATEATTAINED = ? WHERE sTYPE = 'Education' AND sSTAFFID=? AND sLOCATION = ? AND sSUBJECT=?"
                     myExec.Parameters.AddWithValue("?", dtAttained.Date)
@@ -140,11 +146,12 @@ Partial Public Class frmHRStaffDetail
             Next
 
             iNewSeed = s3GBCode.GetNewSeed(myDad)
-            strSQL = "INSERT INTO agHRSTAFFTANDD (SYSHRSTAFFTANDD, sLOCATION, sSUBJECT, sLEVEL, sSTAFFID, sTYPE) VALUES (" & iNewSeed.ToString & ",?,?,?,?,'Education')"
+            strSQL = "INSERT INTO agHRSTAFFTANDD (SYSHRSTAFFTANDD, sLOCATION, sSUBJECT, sLEVEL, dDATEATTAINED, sSTAFFID, sTYPE) VALUES (" & iNewSeed.ToString & ",?,?,?,?,?,'Education')"
             myExec.Parameters.Clear()
             myExec.Parameters.AddWithValue("?", If(strLocation, ""))
             myExec.Parameters.AddWithValue("?", If(strSubject, ""))
             myExec.Parameters.AddWithValue("?", If(strLevel, ""))
+            myExec.Parameters.AddWithValue("?", dtAttained.Date)
             myExec.Parameters.AddWithValue("?", If(myStaffID, ""))
             myExec.CommandText = strSQL
             myExec.Connection = myDad.myOleConnection

@@ -80,6 +80,16 @@ Namespace DevExpress.XtraEditors
         End Sub
         ''' <summary>Typed text becomes the value (raising EditValueChanged if it differs) when the user leaves the editor or presses Enter.</summary>
         Private _typed As Boolean
+        ''' <summary>Text set by the program is read as the value at once, as the editor parses it.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(ByVal value As String)
+                MyBase.Text = value
+                If Not _setting Then _value = If(IsDate(value), CObj(CDate(value)), Nothing) : _typed = False
+            End Set
+        End Property
         Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
             MyBase.OnTextChanged(e)
             If Not _setting Then _typed = True
