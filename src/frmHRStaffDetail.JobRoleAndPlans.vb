@@ -172,6 +172,8 @@ Partial Public Class frmHRStaffDetail
     End Sub
 
     Private Sub bttnOutletDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnOutletDefault.Click
+        ' With no outlet row focused there is no row to make default.
+        If gridviewSalesOutlets.FocusedRowHandle < 0 Then Exit Sub
         'Make all rows not default
         For iAloop = 0 To myOutletTable.Rows.Count - 1
             ' Every default is cleared first so that exactly one row, the focused one, is default
@@ -185,6 +187,7 @@ Partial Public Class frmHRStaffDetail
     End Sub
 
     Private Sub chkCodeReq_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCodeReq.CheckedChanged
+        If gridviewSalesOutlets.FocusedRowHandle < 0 Then Exit Sub
         gridviewSalesOutlets.GetDataRow(gridviewSalesOutlets.FocusedRowHandle).Item("Code Req") = chkCodeReq.Checked.ToString
         gridSalesOutlets.DataSource = myOutletTable
         blnOutletsChanged = True
@@ -247,8 +250,8 @@ Partial Public Class frmHRStaffDetail
 
     Private Sub ReFreshPlanCourses()
         Try
-            ' The same ArrayList is cleared and refilled, then bound again to the grid, so the
-            ' grid always shows only the focused plan's events.
+            ' The same ArrayList is cleared and refilled, then bound again and refreshed, as the
+            ' grid ignores the same list assigned again. It shows only the focused plan's events.
             arrayTrainingCourses.Clear()
             Dim aRecord As TrainingRecord = gridviewPlans.GetRow(gridviewPlans.FocusedRowHandle)
             If aRecord IsNot Nothing Then
@@ -270,6 +273,7 @@ Partial Public Class frmHRStaffDetail
                 End If
 
                 gridCourses.DataSource = arrayTrainingCourses
+                gridCourses.RefreshDataSource()
                 objTrainingRS.Close()
                 ' Columns exist only once the grid has built them from TrainingRecord. "g" shows
                 ' short date plus short time.
