@@ -109,6 +109,9 @@ Public Class HRStaffTests
         UI.Type(myRecord.timeStartMonday, "08:30:00", Keys.Tab)
         Assert.Equal("08:30", Format(Db.Scalar("SELECT dmonstart FROM aghrstaffhours WHERE sstaffid = 'T1'"), "HH:mm"))
         Assert.Equal("08:30:00", myRecord.timeStartMonday.Text)
+        ' A time ended with Enter, while its box still has focus, is saved too.
+        UI.Type(myRecord.timeStartMonday, "08:45:00", Keys.Enter)
+        Assert.Equal("08:45", Format(Db.Scalar("SELECT dmonstart FROM aghrstaffhours WHERE sstaffid = 'T1'"), "HH:mm"))
         myRecord.chkTuesday.Checked = True
         UI.Pump()
         Dim myRow As DataRow = Db.Rows("SELECT dtuestart, dtuefin, dtuelunchstart FROM aghrstaffhours WHERE sstaffid = 'T1' AND iweek = 1").Rows(0)
@@ -197,6 +200,12 @@ Public Class HRStaffTests
         Assert.Equal("Manager|South|True|Contract|26000|" & Format(Today, "dd/MM/yyyy"), myRow(0) & "|" & myRow(1) & "|" & myRow(2) & "|" & myRow(3) & "|" & myRow(4) & "|" & Format(myRow(5), "dd/MM/yyyy"))
         Assert.Equal("True|False", String.Join("|", Db.Rows("SELECT sdefault FROM s3staffoutlets WHERE sstaffoutletid = 50 ORDER BY soutletid").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString)))
         Assert.Equal("Start Date As Manager", myRecord.lblStartTitle.Text)
+        ' With every outlet removed, Default and Code Req have no row to change.
+        myRecord.bttnOutletRemove.PerformClick()
+        myRecord.bttnOutletRemove.PerformClick()
+        myRecord.bttnOutletDefault.PerformClick()
+        myRecord.chkCodeReq.Checked = Not myRecord.chkCodeReq.Checked
+        Assert.Equal(0, myRecord.gridviewSalesOutlets.RowCount)
         UI.CloseMain(myMain)
     End Sub
 
@@ -214,6 +223,10 @@ Public Class HRStaffTests
         Dim myRows As DataTable = Db.Rows("SELECT slocation, ssubject, slevel, ddateattained FROM aghrstafftandd WHERE sstaffid = 'T1' AND stype = 'Education'")
         Assert.Equal(1, myRows.Rows.Count)
         Assert.Equal("Town School / English / A / 01/07/2010", String.Join(" / ", myRows.Rows(0)(0), myRows.Rows(0)(1), myRows.Rows(0)(2), Format(myRows.Rows(0)(3), "dd/MM/yyyy")))
+        ' A date that is no date keeps the stored one, shown again.
+        UI.Type(myRecord.scrollEducation.Controls("dateAttainTown School"), "31/02/2010", Keys.Tab)
+        Assert.Equal("01/07/2010", myRecord.scrollEducation.Controls("dateAttainTown School").Text)
+        Assert.Equal("01/07/2010", Format(Db.Scalar("SELECT ddateattained FROM aghrstafftandd WHERE stype = 'Education'"), "dd/MM/yyyy"))
         UI.Type(myRecord.scrollProfessional.Controls("txtQualNew"), "First Aid", Keys.Tab)
         UI.Type(myRecord.scrollProfessional.Controls("txtLevelFirst Aid"), "Level 3", Keys.Tab)
         Assert.Equal("First Aid / Level 3", Db.Scalar("SELECT ssubject || ' / ' || slevel FROM aghrstafftandd WHERE stype = 'Professional'"))
@@ -225,6 +238,9 @@ Public Class HRStaffTests
         CType(myRecord.scrollEducation.Controls("bttnRemoveTown School"), Button).PerformClick()
         UI.Pump()
         Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM aghrstafftandd WHERE stype = 'Education'"))
+        ' A date typed into the new row adds a row with that date.
+        UI.Type(myRecord.scrollEducation.Controls("dateNewAttain"), "01/09/2008", Keys.Tab)
+        Assert.Equal("01/09/2008", Format(Db.Scalar("SELECT ddateattained FROM aghrstafftandd WHERE stype = 'Education'"), "dd/MM/yyyy"))
         UI.CloseMain(myMain)
     End Sub
 
