@@ -299,6 +299,13 @@ Partial Public Class frmMachineProcessList
 
 
             Next
+            ' Only the orders that the cut list was read from (due within the weeks pulled, live,
+            ' of the chosen kind and, unless batching all, of the chosen type) are batched and
+            ' lose their parts.
+            Dim sOrders As String = " AND ORDERID IN (SELECT s3ORDERS.SYSID FROM s3ORDERS INNER JOIN s3ORDERINFO ON s3ORDERINFO.sORDERID = s3ORDERS.SYSID" & _
+                " INNER JOIN s3ORDERTYPE ON s3ORDERS.SYSID = s3ORDERTYPE.sORDID WHERE s3ORDERINFO.sACTDATE < '" & Format(MyDate.AddDays((ReturnWeeks() + 1) * 7), "MM/dd/yyyy") & "'" & _
+                " AND s3ORDERS.ORDPROGRESS >= " & cnstAMENDOVER & " AND s3ORDERS.ORDSTATUS = " & cnstLIVEORDER & " AND s3ORDERTYPE.sLEVEL1 = " & getKBBType() & _
+                If(cbbatchall.Checked, "", " AND s3ORDERTYPE.sLEVEL3 = " & If(UCase(cbtype.Text) = "SERVICE", cnstSERVICE, If(UCase(cbtype.Text) = "INTERNAL", cnstINTERNAL, cnstNORMAL))) & ")"
             For i = 0 To GVcutlist.RowCount - 1 'to do all the selected rows
                 If failedRows.Contains(i) Then Continue For
 
@@ -323,7 +330,7 @@ Partial Public Class frmMachineProcessList
                     colorid = "-1"
                 End If
                 'first insert into batches.
-                a = "INSERT INTO s3ORDERBATCH SELECT DISTINCT ORDERID," & batchseed.ToString & "," & GVcutlist.GetRowCellValue(i, "QTY").ToString & ",0 FROM s3ORDERBOM WHERE " & If(cbbatchall.Checked, "", "COLORID=" & colorid & " AND ") & "PARTID=" & GVcutlist.GetRowCellValue(i, "PARTID").ToString
+                a = "INSERT INTO s3ORDERBATCH SELECT DISTINCT ORDERID," & batchseed.ToString & "," & GVcutlist.GetRowCellValue(i, "QTY").ToString & ",0 FROM s3ORDERBOM WHERE " & If(cbbatchall.Checked, "", "COLORID=" & colorid & " AND ") & "PARTID=" & GVcutlist.GetRowCellValue(i, "PARTID").ToString & sOrders
 
 
                 CMD.CommandText = a
@@ -358,7 +365,7 @@ Partial Public Class frmMachineProcessList
                 CMD.CommandText = sql
 
                 If cbbatchall.Checked = False Then
-                    a = "DELETE FROM s3ORDERBOM WHERE COLORID=" & colorid & " AND PARTID=" & GVcutlist.GetRowCellValue(i, "PARTID").ToString
+                    a = "DELETE FROM s3ORDERBOM WHERE COLORID=" & colorid & " AND PARTID=" & GVcutlist.GetRowCellValue(i, "PARTID").ToString & sOrders
                     CMD.CommandText = a
                     Try
                         CMD.ExecuteScalar()
@@ -367,7 +374,7 @@ Partial Public Class frmMachineProcessList
 
                     End Try
                 Else
-                    a = "DELETE FROM s3ORDERBOM WHERE PARTID=" & GVcutlist.GetRowCellValue(i, "PARTID").ToString
+                    a = "DELETE FROM s3ORDERBOM WHERE PARTID=" & GVcutlist.GetRowCellValue(i, "PARTID").ToString & sOrders
                     CMD.CommandText = a
                     Try
                         CMD.ExecuteScalar()

@@ -181,6 +181,8 @@ Public Class MachineProcessListTests
     Public Sub SendPutsTheListOnTheSawInOneBatchAndClearsTheParts()
         NewData()
         AddBom()
+        ' 503, due past the weeks pulled, is not on the list and keeps its part.
+        Db.Exec("INSERT INTO s3orderbom VALUES (503, 1, 201, 1, 1)")
         Dim myMain As frmBellerophon = UI.StartMain()
         Dim myScreen As frmMachineProcessList = OpenScreen(myMain)
         myScreen.tbsendtosaw.PerformClick()
@@ -189,7 +191,7 @@ Public Class MachineProcessListTests
         Assert.Equal(3, mySaw.Rows.Count)
         Assert.Equal("10|1|201|1|2|1|1|1001|1002|False|" & Today.ToString, String.Join("|", mySaw.Rows(0).ItemArray))
         Assert.Equal("1|202|2", mySaw.Rows(1)("colour") & "|" & mySaw.Rows(1)("part") & "|" & mySaw.Rows(1)("qty"))
-        Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM s3orderbom"))
+        Assert.Equal("503", Db.Scalar("SELECT string_agg(orderid::text, ',') FROM s3orderbom"))
         Assert.Equal("501|1001|2|0;501|1001|2|0;502|1001|1|0", String.Join(";", Db.Rows("SELECT * FROM s3orderbatch ORDER BY orderid").Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray))))
         Assert.Equal(0, myScreen.GVcutlist.RowCount)
         Assert.Equal("4", myScreen.tbGT1.Text)
