@@ -130,12 +130,12 @@ Public Class frmMapAnal
             myRs.MoveFirst()
             t = GetNewSeed(myDad).ToString
 
-            Dim ss(1) As Dundas.Maps.WinControl.ShapeSegment
+            Dim ss(0) As Dundas.Maps.WinControl.ShapeSegment
             ss(0).Type = Dundas.Maps.WinControl.SegmentType.Polygon
             ss(0).Length = 2
 
             Dim pts() As Dundas.Maps.WinControl.MapPoint
-            ReDim pts(4)
+            ReDim pts(1)
             pts(0).X = Val(myRs.Fields("LNG").Value)
             pts(0).Y = Val(myRs.Fields("LAT").Value)
             pts(1).X = Val(myRs.Fields("LNG").Value) + size
@@ -711,23 +711,23 @@ Public Class frmMapAnal
         If rbD.Checked Then myValue = "CHARINDEX(' ',POSTCODE)"
         If rbS.Checked Then myValue = "CHARINDEX(' ',POSTCODE)+1"
 
-        ' The three prefix lengths cut "AB12 3CD" into "AB" for area, "AB12 " for district (up to
-        ' and including the space) and "AB12 3" for sector. A postcode with no space gives
-        ' CHARINDEX 0, an empty substring, and so the 'XX99 9XX' bucket.
-        SQL = "SELECT   CASE SUBSTRING(POSTCODE,1," & myValue & ") " & _
-                        "WHEN '' THEN 'XX99 9XX' ELSE  " & _
-                        "SUBSTRING(POSTCODE,1," & myValue & ") END as PCODE, " & _
-                        "s3SALESOUTLETS.NAME, COUNT(s3ORDERS.SYSID) AS sCOUNT " & _
-              "FROM         s3ORDERS " & _
-                        "INNER JOIN s3CUSTOMERADDRESSES ON s3ORDERS.DELADDID = s3CUSTOMERADDRESSES.SYSID " & _
-                        "INNER JOIN s3SALESOUTLETS ON s3ORDERS.SALESOUTLET = s3SALESOUTLETS.SYSID " & _
-              "WHERE s3ORDERS.ORDDATE>='" & Format(CDate(myPeriod.mStart), "MM/dd/yyyy") & "' and s3ORDERS.ORDDATE<='" & Format(CDate(myPeriod.mEnd), "MM/dd/yyyy") & "' " & _
-              "GROUP BY SUBSTRING(POSTCODE,1," & myValue & "), s3SALESOUTLETS.NAME " & _
-              "ORDER BY PCODE ASC ,sCOUNT DESC"
-
-        myRs = New Recordset
-
         Try
+            ' The three prefix lengths cut "AB12 3CD" into "AB" for area, "AB12 " for district (up to
+            ' and including the space) and "AB12 3" for sector. A postcode with no space gives
+            ' CHARINDEX 0, an empty substring, and so the 'XX99 9XX' bucket.
+            SQL = "SELECT   CASE SUBSTRING(POSTCODE,1," & myValue & ") " & _
+                            "WHEN '' THEN 'XX99 9XX' ELSE  " & _
+                            "SUBSTRING(POSTCODE,1," & myValue & ") END as PCODE, " & _
+                            "s3SALESOUTLETS.NAME, COUNT(s3ORDERS.SYSID) AS sCOUNT " & _
+                  "FROM         s3ORDERS " & _
+                            "INNER JOIN s3CUSTOMERADDRESSES ON s3ORDERS.DELADDID = s3CUSTOMERADDRESSES.SYSID " & _
+                            "INNER JOIN s3SALESOUTLETS ON s3ORDERS.SALESOUTLET = s3SALESOUTLETS.SYSID " & _
+                  "WHERE s3ORDERS.ORDDATE>='" & Format(CDate(myPeriod.mStart), "MM/dd/yyyy") & "' and s3ORDERS.ORDDATE<='" & Format(CDate(myPeriod.mEnd), "MM/dd/yyyy") & "' " & _
+                  "GROUP BY SUBSTRING(POSTCODE,1," & myValue & "), s3SALESOUTLETS.NAME " & _
+                  "ORDER BY PCODE ASC ,sCOUNT DESC"
+
+            myRs = New Recordset
+
             myRs.ActiveConnection = myDad.myConnection
             myRs.Open(SQL)
             tvPostCode.Nodes.Clear()

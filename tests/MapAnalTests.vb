@@ -140,6 +140,10 @@ Public Class MapAnalTests
         f.TabControl1.SelectedTab = f.TabPage2
         f.rbA.PerformClick()
         Assert.Equal("AB : Aberdeen : 4[North : 2,West : 2]|BS : Bristol : 1[West : 1]", Tree())
+        ' A chosen period with no row leaves the tree as it was.
+        Db.Exec("DELETE FROM s3accountperiods WHERE pperiodno = 2")
+        f.rbD.PerformClick()
+        Assert.Equal("AB : Aberdeen : 4[North : 2,West : 2]|BS : Bristol : 1[West : 1]", Tree())
         UI.CloseMain(myMain)
     End Sub
 
