@@ -442,6 +442,7 @@ Partial Public Class frmDesignLabel
                 Dim tmpCmd As New OleDbCommand(mySQL, myDAD.myOleConnection)
                 tmpCmd.Parameters.AddWithValue("@STABLE", tmpArr(I).ToString)
                 Dim tmpRdr As OleDbDataReader = tmpCmd.ExecuteReader
+                tmpRdr.Close()
             Next
         Loop
         sRdr.Close()

@@ -577,6 +577,8 @@ Public Class frmShortcutPage
         mySQL &= "SYSSHORTCUTS = '" + ListBoxControl5.Text
         mySQL &= "'"
         myNewRecordSet.Open(mySQL, myDad.myConnection, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockUnspecified)
+        ' With no shortcut listed the key is empty and no row is found.
+        If myNewRecordSet.EOF Then Exit Sub
         TextEdit1.Text = myNewRecordSet.Fields("SCNAME").Value
         ' The stored icon number becomes the list index directly, for example SCICON 4 selects the
         ' fifth icon.
