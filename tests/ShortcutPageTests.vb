@@ -105,6 +105,11 @@ Public Class ShortcutPageTests
         Dim myMain As frmBellerophon = UI.StartMain()
         Dim f As frmShortcutPage = Open(myMain)
         f.editshortcut.PerformClick()
+        ' A shortcut removed since the list was read opens nothing.
+        Db.Exec("DELETE FROM s3shortcuts WHERE sysshortcuts = 13")
+        f.ListBoxControl6.SelectedIndex = 2
+        f.editbtn.PerformClick()
+        Assert.True(f.PanelControl5.Visible)
         f.ListBoxControl6.SelectedIndex = 1
         f.editbtn.PerformClick()
         Assert.Equal("Labels", f.TextEdit1.Text.TrimEnd)
@@ -116,7 +121,7 @@ Public Class ShortcutPageTests
         Dim myRow As DataRow = Db.Rows("SELECT * FROM s3shortcuts WHERE sysshortcuts = 12").Rows(0)
         Assert.Equal("Labs", myRow("scname").ToString.TrimEnd)
         Assert.Equal(7, myRow("scicon"))
-        Assert.Equal("Shorts|Labs|Third", Desktop(myMain))
+        Assert.Equal("Shorts|Labs", Desktop(myMain))
         UI.CloseMain(myMain)
     End Sub
 
