@@ -173,7 +173,7 @@ Partial Public Class frmHRStaffDetail
 
     Private Sub bttnOutletDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnOutletDefault.Click
         ' With no outlet row focused there is no row to make default.
-        If gridviewSalesOutlets.FocusedRowHandle < 0 Then Exit Sub
+        If gridviewSalesOutlets.GetDataRow(gridviewSalesOutlets.FocusedRowHandle) Is Nothing Then Exit Sub
         'Make all rows not default
         For iAloop = 0 To myOutletTable.Rows.Count - 1
             ' Every default is cleared first so that exactly one row, the focused one, is default
@@ -187,7 +187,7 @@ Partial Public Class frmHRStaffDetail
     End Sub
 
     Private Sub chkCodeReq_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCodeReq.CheckedChanged
-        If gridviewSalesOutlets.FocusedRowHandle < 0 Then Exit Sub
+        If gridviewSalesOutlets.GetDataRow(gridviewSalesOutlets.FocusedRowHandle) Is Nothing Then Exit Sub
         gridviewSalesOutlets.GetDataRow(gridviewSalesOutlets.FocusedRowHandle).Item("Code Req") = chkCodeReq.Checked.ToString
         gridSalesOutlets.DataSource = myOutletTable
         blnOutletsChanged = True

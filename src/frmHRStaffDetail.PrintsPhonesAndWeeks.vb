@@ -260,7 +260,8 @@ Partial Public Class frmHRStaffDetail
 
     Private Sub bttnRemovePhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnRemovePhone.Click
         ' The focused grid row is resolved to its own data row, so sorting and deleted rows do
-        ' not shift which myPhoneTable row is removed.
+        ' not shift which myPhoneTable row is removed. With no row focused there is none to remove.
+        If gridviewEPhone.GetDataRow(gridviewEPhone.FocusedRowHandle) Is Nothing Then Exit Sub
         gridviewEPhone.GetDataRow(gridviewEPhone.FocusedRowHandle).Delete()
         blnEPhoneChanged = True
     End Sub

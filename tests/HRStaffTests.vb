@@ -60,6 +60,10 @@ Public Class HRStaffTests
         Assert.Equal("Anne", Db.Scalar("SELECT forename FROM s3staff WHERE staffid = 'T1'"))
         Assert.Equal("2 Main Road", Db.Scalar("SELECT saddress1 FROM aghrstaffdetail WHERE sstaffid = 'T1'"))
         Assert.Equal("Una User", Db.Scalar("SELECT sloggedby FROM aghrstaffdetail WHERE sstaffid = 'T1'"))
+        ' Remove with no phone left has no row to remove.
+        myRecord.bttnRemovePhone.PerformClick()
+        myRecord.bttnRemovePhone.PerformClick()
+        Assert.Equal(0, CType(myRecord.gridEPhone.MainView, DevExpress.XtraGrid.Views.Grid.GridView).RowCount)
         UI.CloseMain(myMain)
     End Sub
 
