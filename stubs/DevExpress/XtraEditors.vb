@@ -57,7 +57,7 @@ Namespace DevExpress.XtraEditors
                 Return _value
             End Get
             Set(ByVal value As Object)
-                If TypeOf value Is String Then value = If(IsDate(value), CObj(CDate(value)), Nothing)
+                If TypeOf value Is String Then value = AsDate(value)
                 If IsDBNull(value) Then value = Nothing
                 _value = value
                 _setting = True
@@ -75,6 +75,10 @@ Namespace DevExpress.XtraEditors
             End Set
         End Property
         Public Shadows Event EditValueChanged As EventHandler
+        ''' <summary>The date that text reads as, or Nothing.</summary>
+        Private Shared Function AsDate(ByVal text As String) As Object
+            Return If(IsDate(text), CObj(CDate(text)), Nothing)
+        End Function
         Protected Overridable Sub OnEditValueChanged(ByVal e As EventArgs)
             RaiseEvent EditValueChanged(Me, e)
         End Sub
@@ -87,7 +91,7 @@ Namespace DevExpress.XtraEditors
             End Get
             Set(ByVal value As String)
                 MyBase.Text = value
-                If Not _setting Then _value = If(IsDate(value), CObj(CDate(value)), Nothing) : _typed = False
+                If Not _setting Then _value = AsDate(value) : _typed = False
             End Set
         End Property
         Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
@@ -97,7 +101,7 @@ Namespace DevExpress.XtraEditors
         Private Sub TakeTyped()
             If Not _typed Then Exit Sub
             _typed = False
-            Dim myValue As Object = If(IsDate(Text), CObj(CDate(Text)), Nothing)
+            Dim myValue As Object = AsDate(Text)
             If Not Equals(myValue, _value) Then EditValue = myValue
         End Sub
         ''' <summary>Mono raises Leave while the editor still has focus (.NET once focus moved on): typed text is taken on Leave, before its handlers, and Focused reads False from then on.</summary>
